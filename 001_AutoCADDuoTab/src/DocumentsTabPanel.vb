@@ -202,4 +202,29 @@ Partial Public Class DocumentsTabPanel
     ''' NullReferenceException.
     ''' </summary>
     Friend CADsList As List(Of CADs)
+
+    Friend Sub IniDocs(ByVal Docs As Document(), ByVal Active As Document)
+        Throw New NotImplementedException()
+    End Sub
+    Friend Sub AddDocs(ByVal Doc As Document)
+        Throw New NotImplementedException()
+    End Sub
+    Friend Sub ChangeDocs(ByVal Doc As Document)
+        Throw New NotImplementedException()
+    End Sub
+    Friend Sub DelDocs(ByVal FileName As String)
+        Throw New NotImplementedException()
+    End Sub
+    Friend Sub HandleMagicHook(ByVal S As MagicHookStr)
+        Throw New NotImplementedException()
+    End Sub
+    Friend Sub Panel2Scroll2Zero()
+        Throw New NotImplementedException()
+    End Sub
+    Friend Sub Panel2Scroll2Last()
+        Throw New NotImplementedException()
+    End Sub
+    Friend Sub Panel2Scroll2Cur()
+        Throw New NotImplementedException()
+    End Sub
 End Class

@@ -443,4 +443,10 @@ Partial Public Class DuoTab
     Public Sub UDP2()
         UDP()
     End Sub
+    ''' <summary>
+    ''' 命令 setsynpoint：指定当前图纸的同步滚动基准点。
+    ''' </summary>
+    Public Sub setsynpoint()
+        Throw New NotImplementedException()
+    End Sub
 End Class

@@ -235,7 +235,7 @@ Module Com
     ''' scales everything, so the total weight taken from each input channel is offset(3). Example:
     ''' {0.2, 0, 0, 1} gives red = r + 0.2g + 0.2b, green = 0.8g and blue = 0.8b.
     ''' </summary>
-    Public Function ColorChange(ByVal img As Bitmap, ByVal offset() As Single) As Bitmap
+    Public Function ColorChange(ByVal img As Bitmap, ByVal ParamArray offset() As Single) As Bitmap
         If img Is Nothing Then Return Nothing
         Dim bmp As Bitmap = img.Clone()
         Dim g As Graphics = Graphics.FromImage(bmp)

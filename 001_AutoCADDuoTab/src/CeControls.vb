@@ -1,0 +1,186 @@
+''' <summary>
+''' 界面所用的"Ce"主题控件：灰色(196,196,196)细边框的平面风格。
+''' </summary>
+Public Class CeButton : Inherits Button
+    Public Sub New()
+        Me.FlatStyle = Windows.Forms.FlatStyle.Flat
+        Me.FlatAppearance.BorderColor = Color.FromArgb(196, 196, 196)
+    End Sub
+End Class
+
+Public Class CeCheckBox : Inherits CheckBox
+End Class
+
+Public Class CeRadioButton : Inherits RadioButton
+End Class
+
+Public Class CeNumericUpDown : Inherits NumericUpDown
+End Class
+
+Public Class CeTrackBar : Inherits TrackBar
+End Class
+
+Public Class CeComboBox : Inherits ComboBox
+    Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        e.DrawBackground()
+        If e.Index >= 0 Then
+            Dim Fc As Color = If((e.State And DrawItemState.Selected) = DrawItemState.Selected, SystemColors.HighlightText, Me.ForeColor)
+            TextRenderer.DrawText(e.Graphics, Me.GetItemText(Me.Items(e.Index)), Me.Font, e.Bounds, Fc, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+        End If
+        MyBase.OnDrawItem(e)
+    End Sub
+End Class
+
+Public Class CeTabControl : Inherits TabControl
+    Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        Dim Bc As Color = If(e.Index = Me.SelectedIndex, Color.White, Color.FromArgb(240, 240, 240))
+        Using B As New SolidBrush(Bc)
+            e.Graphics.FillRectangle(B, e.Bounds)
+        End Using
+        e.Graphics.DrawRectangle(New Pen(Color.FromArgb(196, 196, 196)), e.Bounds)
+        TextRenderer.DrawText(e.Graphics, Me.TabPages(e.Index).Text, Me.Font, e.Bounds, Color.Black, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        MyBase.OnDrawItem(e)
+    End Sub
+End Class
+
+Public Class CeTextbox : Inherits TextBox
+    Public Property BorderColor As Color = Color.FromArgb(196, 196, 196)
+    Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
+        MyBase.WndProc(m)
+        ' WM_PAINT：在控件画完后沿边缘描一圈边框色
+        If m.Msg = &HF Then
+            Using g As Graphics = Graphics.FromHwnd(Me.Handle)
+                g.DrawRectangle(New Pen(BorderColor), 0, 0, Me.Width - 1, Me.Height - 1)
+            End Using
+        End If
+    End Sub
+End Class
+
+''' <summary>
+''' AutoSweeper 的一个文件模式标签。
+''' </summary>
+Public Class ASTextbox : Inherits CeTextbox
+End Class
+
+Public Class CePanel : Inherits Panel
+    Public Property OutColor As Color = Color.FromArgb(196, 196, 196)
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
+        e.Graphics.DrawRectangle(New Pen(OutColor), 0, 0, Me.Width - 1, Me.Height - 1)
+    End Sub
+End Class
+
+Public Class CeGroupBox : Inherits GroupBox
+    Public Property Fcolor As Color = Color.FromArgb(196, 196, 196)
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        Dim Ts As Size = TextRenderer.MeasureText(Me.Text, Me.Font)
+        Dim Top As Integer = Ts.Height \ 2
+        e.Graphics.Clear(Me.BackColor)
+        e.Graphics.DrawRectangle(New Pen(Fcolor), 0, Top, Me.Width - 1, Me.Height - Top - 1)
+        If Me.Text <> "" Then
+            Using B As New SolidBrush(Me.BackColor)
+                e.Graphics.FillRectangle(B, 6, 0, Ts.Width, Ts.Height)
+            End Using
+            TextRenderer.DrawText(e.Graphics, Me.Text, Me.Font, New Point(6, 0), Me.ForeColor)
+        End If
+    End Sub
+End Class
+
+''' <summary>
+''' 图片按钮：平时显示 ImgNomal，按下时显示 ImgDown。
+''' </summary>
+Public Class RecButton : Inherits Button
+    Public Property ImgNomal As Image
+    Public Property ImgDown As Image
+    Public Sub New()
+        Me.FlatStyle = Windows.Forms.FlatStyle.Flat
+        Me.FlatAppearance.BorderSize = 0
+    End Sub
+    Protected Overrides Sub OnMouseDown(ByVal mevent As System.Windows.Forms.MouseEventArgs)
+        If ImgDown IsNot Nothing Then Me.BackgroundImage = ImgDown
+        MyBase.OnMouseDown(mevent)
+    End Sub
+    Protected Overrides Sub OnMouseUp(ByVal mevent As System.Windows.Forms.MouseEventArgs)
+        If ImgNomal IsNot Nothing Then Me.BackgroundImage = ImgNomal
+        MyBase.OnMouseUp(mevent)
+    End Sub
+End Class
+
+''' <summary>
+''' 自绘列表：Force 为真的列表是当前起作用的列表，其选中项以高亮色绘制，否则以浅色绘制。
+''' </summary>
+Public Class CeListBox : Inherits ListBox
+    Public Property Force As Boolean
+    Public Sub DrawSelect()
+        Me.Invalidate()
+    End Sub
+    Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        If e.Index < 0 Then Exit Sub
+        Dim Sel As Boolean = (e.State And DrawItemState.Selected) = DrawItemState.Selected
+        Dim Bc As Color = Me.BackColor
+        If Sel Then Bc = If(Force, SystemColors.Highlight, Color.FromArgb(220, 220, 220))
+        Using B As New SolidBrush(Bc)
+            e.Graphics.FillRectangle(B, e.Bounds)
+        End Using
+        TextRenderer.DrawText(e.Graphics, Me.GetItemText(Me.Items(e.Index)), Me.Font, e.Bounds, If(Sel AndAlso Force, SystemColors.HighlightText, Me.ForeColor), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+    End Sub
+End Class
+
+Public Class CeListView : Inherits ListView
+    Public CheckRunlist As Object
+    Public hasFileIcon As Boolean
+    Protected Overrides Sub OnDrawColumnHeader(ByVal e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs)
+        e.DrawDefault = True
+        MyBase.OnDrawColumnHeader(e)
+    End Sub
+    Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawListViewItemEventArgs)
+        e.DrawDefault = True
+        MyBase.OnDrawItem(e)
+    End Sub
+    Protected Overrides Sub OnDrawSubItem(ByVal e As System.Windows.Forms.DrawListViewSubItemEventArgs)
+        e.DrawDefault = True
+        MyBase.OnDrawSubItem(e)
+    End Sub
+End Class
+
+''' <summary>
+''' 白底灰边的菜单/工具条绘制器。IsMenu 为真时用于下拉菜单（绘制图像边栏），为假时用于工具条。
+''' </summary>
+Public Class CeMenuStripRenderer : Inherits ToolStripRenderer
+    Dim IsMenu As Boolean
+    Public Sub New(ByVal IsMenu As Boolean)
+        Me.IsMenu = IsMenu
+    End Sub
+    Protected Overrides Sub OnRenderToolStripBackground(ByVal e As System.Windows.Forms.ToolStripRenderEventArgs)
+        e.Graphics.Clear(Color.White)
+    End Sub
+    Protected Overrides Sub OnRenderToolStripBorder(ByVal e As System.Windows.Forms.ToolStripRenderEventArgs)
+        e.Graphics.DrawRectangle(New Pen(Color.FromArgb(196, 196, 196)), 0, 0, e.ToolStrip.Width - 1, e.ToolStrip.Height - 1)
+    End Sub
+    Protected Overrides Sub OnRenderImageMargin(ByVal e As System.Windows.Forms.ToolStripRenderEventArgs)
+        If IsMenu Then
+            Using B As New SolidBrush(Color.FromArgb(245, 245, 245))
+                e.Graphics.FillRectangle(B, e.AffectedBounds)
+            End Using
+        End If
+    End Sub
+    Protected Overrides Sub OnRenderMenuItemBackground(ByVal e As System.Windows.Forms.ToolStripItemRenderEventArgs)
+        FillSelected(e)
+    End Sub
+    Protected Overrides Sub OnRenderButtonBackground(ByVal e As System.Windows.Forms.ToolStripItemRenderEventArgs)
+        FillSelected(e)
+    End Sub
+    Private Sub FillSelected(ByVal e As System.Windows.Forms.ToolStripItemRenderEventArgs)
+        If e.Item.Selected OrElse e.Item.Pressed Then
+            Dim R As New Rectangle(1, 1, e.Item.Width - 3, e.Item.Height - 3)
+            Using B As New SolidBrush(Color.FromArgb(229, 243, 255))
+                e.Graphics.FillRectangle(B, R)
+            End Using
+            e.Graphics.DrawRectangle(New Pen(Color.FromArgb(196, 196, 196)), R)
+        End If
+    End Sub
+    Protected Overrides Sub OnRenderSeparator(ByVal e As System.Windows.Forms.ToolStripSeparatorRenderEventArgs)
+        Dim Y As Integer = e.Item.Height \ 2
+        e.Graphics.DrawLine(New Pen(Color.FromArgb(196, 196, 196)), 2, Y, e.Item.Width - 2, Y)
+    End Sub
+End Class

@@ -1,0 +1,35 @@
+''' <summary>
+''' DocsPanels 中的一个图纸标签，Tag 为 DocTag（其 doc 为所对应的 Document）。
+''' </summary>
+Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
+    Public ActiveDoc As Boolean
+End Class
+
+Public Class DocTag
+    Public doc As Autodesk.AutoCAD.ApplicationServices.Document
+End Class
+
+Public Enum PathTipsEnum
+    FullPath
+    FileNameAlways
+    FileNameAuto
+    None
+End Enum
+
+''' <summary>
+''' 同步滚动中的图纸及其基准点。
+''' </summary>
+Public Class SynDocs
+End Class
+
+''' <summary>
+''' 收藏夹。
+''' </summary>
+Public Class FavGroup
+End Class
+
+''' <summary>
+''' 已安装的一个 AutoCAD。
+''' </summary>
+Public Class CADs
+End Class
