@@ -818,7 +818,6 @@ Partial Class DocumentsTabPanel
         '
         'DragTips
         '
-        Me.DragTips.BackColor = System.Drawing.Color.Transparent
         Me.DragTips.OwnerDraw = True
         '
         'SynTimer

@@ -3,6 +3,7 @@
 ''' </summary>
 Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     Public ActiveDoc As Boolean
+    Public Locked As Boolean
 End Class
 
 Public Class DocTag
