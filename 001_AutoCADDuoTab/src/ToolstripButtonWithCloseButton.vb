@@ -18,18 +18,6 @@ Public Enum PathTipsEnum
 End Enum
 
 ''' <summary>
-''' 同步滚动中的图纸及其基准点。
-''' </summary>
-Public Class SynDocs
-End Class
-
-''' <summary>
-''' 收藏夹。
-''' </summary>
-Public Class FavGroup
-End Class
-
-''' <summary>
 ''' 已安装的一个 AutoCAD。
 ''' </summary>
 Public Class CADs
