@@ -60,7 +60,7 @@ Public Class AutoSweeperClass
                     IO.File.SetAttributes(F, IO.FileAttributes.Normal)
                     Select Case Com.ASHStyle
                         Case ASHandleStyle.RecycleBin
-                            My.Computer.FileSystem.DeleteFile(F, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                            FileIO.FileSystem.DeleteFile(F, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Case ASHandleStyle.Rename
                             IO.File.Move(F, F & "!")
                         Case Else

@@ -43,6 +43,7 @@ Public Module TestHost
         Dim done As New ManualResetEvent(False)
         UiContext.Post(Sub()
                            Try
+                               NewWorkDir()
                                body()
                            Catch ex As Exception
                                failure = ex
@@ -79,7 +80,6 @@ Public Module TestHost
                 k.SetValue(CStr(settings(i)), settings(i + 1))
             Next
         End Using
-        NewWorkDir()
         Dialogs.Clear()
         Answers.Clear()
         Host.Interactive = False
@@ -90,7 +90,7 @@ Public Module TestHost
         Pump()
     End Sub
 
-    ''' <summary>A fresh folder holding copies of the stand-in's sample drawings.</summary>
+    ''' <summary>A fresh folder (each test gets one) holding copies of the stand-in's sample drawings.</summary>
     Public Sub NewWorkDir()
         WorkDir = IO.Path.Combine(IO.Path.GetTempPath(), "duotab-tests", Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(WorkDir)
