@@ -4,7 +4,9 @@
 Module ClipApi
     Public Const WM_CLIPBOARDUPDATE As Integer = &H31D
     Public Const WM_DRAWCLIPBOARD As Integer = &H308
+    ''' <summary>每一项的高度（注册表 ClipHeight）。</summary>
     Public ClipHeight As Integer = 100
+    ''' <summary>为 False 时下一次剪贴板变化不被捕捉（面板自己放入的内容）。</summary>
     Public GetClipBoard As Boolean = True
     <System.Runtime.InteropServices.DllImport("user32.dll")> Public Function AddClipboardFormatListener(ByVal hwnd As IntPtr) As Boolean
     End Function

@@ -83,9 +83,7 @@ Public Class ClipBoardContent
         ' relies on this having run first, or RKC would be Nothing.
         RKC = My.Computer.Registry.CurrentUser.CreateSubKey(Autodesk.AutoCAD.DatabaseServices.HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD DuoTab.dll\ClipBoard")
         CommonUse.DbMode = RKC.GetValue("DBMODE", 1)
-        ' This reads "Allclip" while MoreClip_Click writes "AllClip". Registry value names are
-        ' case-insensitive, so both refer to the same value.
-        CommonUse.AllClip = RKC.GetValue("Allclip", 0)
+        CommonUse.AllClip = RKC.GetValue("AllClip", 0)
         CommonUse.SelSty = RKC.GetValue("SelSty", 0)
         CommonUse.ClipBoardHeight = RKC.GetValue("ClipBoardHeight", CommonUse.ClipBoardHeight)
         ' ClipHeight defaults to 100. Nothing in this class writes it back.

@@ -77,6 +77,9 @@ Namespace AcadStandIn
         ''' <summary>Everything acad.exe does at start, without the message loop. A previous session is torn down first.</summary>
         Public Sub Start(ByVal args As String())
             TearDown()
+            ' One escaping an add-in's window (a message handler, such as a control's Load) too, as AutoCAD does.
+            RemoveHandler System.Windows.Forms.Application.ThreadException, AddressOf WindowError
+            AddHandler System.Windows.Forms.Application.ThreadException, AddressOf WindowError
             Dim addins As New List(Of String), drawings As New List(Of String), profile As String = "<<Unnamed Profile>>"
             Dim i As Integer = 0
             Do While i < args.Length
@@ -280,6 +283,8 @@ Namespace AcadStandIn
                         If Not String.IsNullOrEmpty(path) Then OpenDocument(path)
                     Case "QSAVE"
                         QSave(ActiveDocument)
+                    Case "PASTECLIP"
+                        PasteClip(ActiveDocument)
                     Case "QUIT"
                         Quit()
                     Case "PSPACE"
@@ -333,6 +338,10 @@ Namespace AcadStandIn
             If TypeOf ex Is TargetInvocationException AndAlso ex.InnerException IsNot Nothing Then ex = ex.InnerException
             Write(vbLf & "Exception: " & ex.ToString())
             MessageBox.Show(ex.GetType().Name & ": " & ex.Message, "AutoCAD stand-in - unhandled exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Sub
+
+        Private Sub WindowError(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+            ShowError(e.Exception)
         End Sub
 
         ''' <summary>Calls each handler; an exception of one is shown and the others still run.</summary>
@@ -416,6 +425,30 @@ Namespace AcadStandIn
             End If
             doc.Database.SaveAs(path, DwgVersion.Current)
             Write(vbLf & "Saved " & doc.Name)
+        End Sub
+
+        ''' <summary>PASTECLIP: the drawing data on the clipboard (format AutoCAD.r20: entity lines as in a drawing file)
+        ''' is added to the drawing, the lower left of its extents at the insertion point.</summary>
+        Private Sub PasteClip(ByVal doc As Document)
+            Dim data As Object = Clipboard.GetData("AutoCAD.r" & Application.Version.Major)
+            If data Is Nothing Then Write(vbLf & "No drawing data on the clipboard.") : Return
+            Dim pt As Autodesk.AutoCAD.EditorInput.PromptPointResult = doc.Editor.GetPoint("Specify insertion point:")
+            If pt.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then Return
+            Dim tmp As String = IO.Path.GetTempFileName(), src As New Database
+            IO.File.WriteAllText(tmp, Drawing.Version & vbLf & CStr(data))
+            Try
+                Drawing.Read(src, tmp)
+            Finally
+                IO.File.Delete(tmp)
+            End Try
+            If src.Entities.Count = 0 Then Return
+            Dim x As Double = src.Entities.Min(Function(e) e.GeometricExtents.MinPoint.X), y As Double = src.Entities.Min(Function(e) e.GeometricExtents.MinPoint.Y)
+            For Each e As Entity In src.Entities
+                Dim moved As List(Of Point2d) = e.Points.Select(Function(p) New Point2d(p.X - x + pt.Value.X, p.Y - y + pt.Value.Y)).ToList()
+                e.Points.Clear() : e.Points.AddRange(moved)
+                doc.Database.Append(e)
+            Next
+            ShowDocument()
         End Sub
 
         ''' <summary>QUIT: QuitWillStart, every drawing closed, Terminate of the add-ins, the windows closed.</summary>
