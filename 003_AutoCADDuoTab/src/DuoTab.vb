@@ -97,6 +97,8 @@ Partial Public Class DuoTab
         DM.CopyTo(doco, 0)
         '记录集合中的图纸
         Com.TP = New DocumentsTabPanel
+        ' 彩蛋已发现（EGG）：显示工作组通信菜单并开始收听局域网消息
+        If Global.AutoCAD_DuoTab.UDP.EggOn() Then Com.TP.ToolStripSeparator6.Visible = True : Com.TP.LocalMsg.Visible = True : Global.AutoCAD_DuoTab.UDP.Listen()
         Com.PM = New ProgressMeter
         Com.PM.SetLimit(100)
 

@@ -1,8 +1,11 @@
 ''' <summary>
-''' 本机的识别码。
+''' 本机的识别码：由计算机名和用户名算出，同一台机器上不变。
 ''' </summary>
 Module GetSystemCode
     Public Function j() As String
-        Throw New NotImplementedException()
+        Using M As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
+            Dim H() As Byte = M.ComputeHash(Text.Encoding.UTF8.GetBytes(Environment.MachineName & "\" & Environment.UserName))
+            Return BitConverter.ToString(H).Replace("-", "")
+        End Using
     End Function
 End Module

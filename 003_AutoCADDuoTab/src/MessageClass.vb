@@ -1,10 +1,13 @@
 ''' <summary>
-''' 一条局域网消息。
+''' 一条局域网消息。一行文字："标志|工作名|内容"。
 ''' </summary>
 Public Class MessageClass
     Public Enum MsgFlags
+        ''' <summary>查询在线（@LIST）</summary>
         Online
         Message
+        ''' <summary>对 Online 的回答，内容为空，工作名为回答者</summary>
+        OnlineBack
     End Enum
     Public Text As String
     Public Flag As MsgFlags
@@ -14,7 +17,18 @@ Public Class MessageClass
         Me.Flag = Flag
         Me.WorkName = WorkName
     End Sub
+    ''' <summary>
+    ''' 工作名中的"|"换成空格；内容是最后一个字段，可以含"|"。
+    ''' </summary>
     Public Function CovertToString() As String
-        Throw New NotImplementedException()
+        Return Flag.ToString() & "|" & Replace(WorkName & "", "|", " ") & "|" & Text
+    End Function
+    ''' <summary>
+    ''' 由一行文字还原消息；不合格式的行返回 Nothing。
+    ''' </summary>
+    Public Shared Function FromString(ByVal Line As String) As MessageClass
+        Dim S() As String = Line.Split(New Char() {"|"c}, 3)
+        If S.Length < 3 OrElse Not [Enum].IsDefined(GetType(MsgFlags), S(0)) Then Return Nothing
+        Return New MessageClass(S(2), [Enum].Parse(GetType(MsgFlags), S(0)), S(1))
     End Function
 End Class
