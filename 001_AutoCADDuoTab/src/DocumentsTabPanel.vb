@@ -202,29 +202,327 @@ Partial Public Class DocumentsTabPanel
     ''' NullReferenceException.
     ''' </summary>
     Friend CADsList As List(Of CADs)
+    ''' <summary>
+    ''' 上次异常退出时仍打开的图纸（IniDocs 从 CrashDeal 读出）。
+    ''' </summary>
+    Friend CrashFileList As New List(Of String)
 
+    ''' <summary>
+    ''' 本插件的注册表项：设置、CrashDeal、备注名等都在其下。
+    ''' </summary>
+    Friend Shared ReadOnly Property AppKeyName As String
+        Get
+            Return HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD DuoTab.dll"
+        End Get
+    End Property
+    ''' <summary>
+    ''' 着色后的主题图片：0–2 为标签的左、中、右，3–5 为当前图纸标签的（RefreshTabs 按 Com.C_R… 给 Com.LL… 着色）。
+    ''' </summary>
+    Friend ThemeBm As Bitmap()
+    ''' <summary>拖放标签时鼠标下的标签，以及放下后是放在它之后（向右拖）还是之前。</summary>
+    Friend DropTarget As ToolstripButtonWithCloseButton, DropAfter As Boolean
+    ''' <summary>上次 RefreshTabs 时的设置（CheckTime 比较它，设置一变标签栏就按新设置显示）。</summary>
+    Dim LookSig As String
+    Dim ThumTip As String
+
+    ''' <summary>
+    ''' 从注册表读出各项设置（值名即 AboutTab 所存的），标签颜色 Theme（"R,G,B,W"，即 AboutTab 的滑块值）与主题 themeico。
+    ''' </summary>
+    Friend Sub ReadSettings()
+        Using Reg As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName)
+            Dim F As Func(Of String, Boolean) = Function(N) Reg.GetValue(N, 0) = 1
+            IsShowThum = F("SHOWTHUM") : IsShowFileIcon = F("SHOWICON") : ShowVer = F("SHOWVER") : IsWhite = F("WHITE")
+            ShowMenuAni = F("MenuAni") : ShortLab = F("ShortLab") : ShortLabLength = F("ShortLabLength") : SaveBak = F("SaveBak")
+            OneHide = F("ONEHIDE") : MidClose = F("MidClose") : HideExtension = F("HideExtension") : HideMenu = F("HideMenu")
+            SaveRemarkName = F("SaveRemark") : ShowDataChange = F("ShowDataChange") : ShowCloseButton = F("ShowCloseButton")
+            MaxLabLength = Reg.GetValue("MaxLabLength", 500)
+            PathTips = Reg.GetValue("PathTips", 0)
+            Dim Th() As String = CStr(Reg.GetValue("Theme", "0,0,0,50")).Split(",")
+            Com.C_R = Th(0) : Com.C_G = Th(1) : Com.C_B = Th(2) : Com.C_W = Th(3)
+            Dim Ico As String = Reg.GetValue("themeico", "")
+            If Ico <> "" AndAlso Ico <> "预设" Then
+                Try
+                    ThemeClass.SetTheme(Ico)
+                Catch ex As Exception
+                End Try
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>所有标签，按显示顺序。</summary>
+    Friend Function Tabs() As ToolstripButtonWithCloseButton()
+        Return DocsPanels.Items.OfType(Of ToolstripButtonWithCloseButton)().ToArray()
+    End Function
+
+    ''' <summary>
+    ''' 按当前设置重新显示标签栏：菜单栏、主题图片、每个标签的文字/提示/图标/宽度、滚动范围、OneHide、状态栏图标。
+    ''' </summary>
+    Friend Sub RefreshTabs()
+        MenuBa.Visible = Not HideMenu
+        ExtraCMD.Visible = Not HideMenu
+        DocsPanels.ShowItemToolTips = Not IsShowThum
+        ThemeBm = New Bitmap() {Com.LL, Com.ML, Com.RL, Com.LL2, Com.ML2, Com.RL2}.Select(Function(B) Com.ColorChange(B, Com.C_R / 100, Com.C_G / 100, Com.C_B / 100, Com.C_W / 50)).ToArray()
+        Dim Tbs() As ToolstripButtonWithCloseButton = Tabs()
+        ' 未设置最大标签宽度时，长标签截到让所有标签放得下的平均宽度
+        Averagewidth = Math.Max(40, (Panel1.Width - DocsPanels.Padding.Horizontal) \ Math.Max(1, Tbs.Count(Function(T) T.Available)) - 40)
+        Dim W As Integer = DocsPanels.Padding.Horizontal
+        For Each Tb As ToolstripButtonWithCloseButton In Tbs
+            Tb.Refit()
+            If Tb.Available Then W += Tb.Width + Tb.Margin.Horizontal
+        Next
+        Panel2.Width = W
+        DocsPanels.PerformLayout()
+        Panel2Left = Math.Min(0, Math.Max(Panel1.Width - Panel2.Width, Panel2Left))
+        Panel2.Left = Panel2Left
+        If Com.DTP IsNot Nothing AndAlso Not Com.IsBase Then Com.DTP.Visible = Not OneHide OrElse Tbs.Length > 1
+        Try
+            Com.SetFileCountIcon()
+        Catch ex As Exception
+        End Try
+        DocsPanels.Invalidate()
+        LookSig = Look()
+    End Sub
+
+    Private Function Look() As String
+        Return String.Join(",", New Object() {IsShowThum, IsShowFileIcon, ShowVer, IsWhite, ShortLab, ShortLabLength, MaxLabLength, OneHide, HideExtension, HideMenu, _
+                                              ShowCloseButton, CInt(PathTips), Com.C_R, Com.C_G, Com.C_B, Com.C_W, Com.LL.GetHashCode, Com.LL2.GetHashCode, Panel1.Width})
+    End Function
+
+    Private Sub CheckTime_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles CheckTime.Tick
+        If Look() <> LookSig Then RefreshTabs()
+    End Sub
+
+    ''' <summary>
+    ''' 启动时：读设置，取出上次异常退出时 CrashDeal 中留下的图纸（CrashFileList），再为每个打开的图纸建标签并记入 CrashDeal。
+    ''' </summary>
     Friend Sub IniDocs(ByVal Docs As Document(), ByVal Active As Document)
-        Throw New NotImplementedException()
+        Me.Docs = Docs
+        ReadSettings()
+        ClosedFile = New List(Of String)
+        Com.WGS = New FavGroup
+        crashs = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\CrashDeal")
+        For Each N As String In crashs.GetValueNames()
+            CrashFileList.Add(crashs.GetValue(N))
+            crashs.DeleteValue(N)
+        Next
+        Panel2Left = 0
+        For Each D As Document In Docs
+            AddDocs(D)
+        Next
+        ChangeDocs(Active)
+        CheckTime.Start()
     End Sub
+
+    ''' <summary>
+    ''' 新建或打开的图纸：加一个标签（文件归类时放在同目录文件的标签之后），记入 CrashDeal。
+    ''' </summary>
     Friend Sub AddDocs(ByVal Doc As Document)
-        Throw New NotImplementedException()
+        Dim Tb As New ToolstripButtonWithCloseButton(Doc, Me)
+        Tb.Refit()
+        Dim At As Integer = DocsPanels.Items.Count
+        If ShowDataChange Then
+            Dim Dir As String = IO.Path.GetDirectoryName(Tb.FileName)
+            For I As Integer = DocsPanels.Items.Count - 1 To 0 Step -1
+                If String.Equals(IO.Path.GetDirectoryName(CType(DocsPanels.Items(I), ToolstripButtonWithCloseButton).FileName), Dir, StringComparison.OrdinalIgnoreCase) Then At = I + 1 : Exit For
+            Next
+        End If
+        DocsPanels.Items.Insert(At, Tb)
+        AddHandler Tb.MouseEnter, AddressOf Tab_MouseEnter
+        AddHandler Tb.MouseLeave, AddressOf Tab_MouseLeave
+        AddHandler Doc.Database.SaveComplete, AddressOf Doc_SaveComplete
+        RecordCrash(Tb.FileName)
+        RefreshTabs()
     End Sub
+
+    ''' <summary>打开着的图纸记在 CrashDeal 下（值名与数据都是完整路径）；未保存过的新图没有文件，不记。</summary>
+    Private Sub RecordCrash(ByVal FileName As String)
+        If IO.Path.IsPathRooted(FileName) Then crashs.SetValue(FileName, FileName)
+    End Sub
+
+    ''' <summary>
+    ''' 图纸保存后（另存为后标签显示新名称）：CrashDeal 改记新文件；自动备份开启时做一个备份。
+    ''' </summary>
+    Private Sub Doc_SaveComplete(ByVal sender As Object, ByVal e As DatabaseIOEventArgs)
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            If Tb.Tag.doc.Database Is sender AndAlso Not String.Equals(Tb.FileName, e.FileName, StringComparison.OrdinalIgnoreCase) Then
+                crashs.DeleteValue(Tb.FileName, False)
+            End If
+        Next
+        RecordCrash(e.FileName)
+        RefreshTabs()
+    End Sub
+
+    ''' <summary>
+    ''' 激活的图纸：标记它的标签并滚动到它。
+    ''' </summary>
     Friend Sub ChangeDocs(ByVal Doc As Document)
-        Throw New NotImplementedException()
+        CurDoc = Doc
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            Tb.ActiveDoc = Tb.Tag.doc Is Doc
+            If Tb.ActiveDoc Then ActiveTbn1 = Tb
+            Tb.Invalidate()
+        Next
+        Panel2Scroll2Cur()
     End Sub
+
+    ''' <summary>
+    ''' 关闭的图纸：去掉它的标签，从 CrashDeal 中删除。
+    ''' </summary>
     Friend Sub DelDocs(ByVal FileName As String)
-        Throw New NotImplementedException()
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            If String.Equals(Tb.FileName, FileName, StringComparison.OrdinalIgnoreCase) Then
+                DocsPanels.Items.Remove(Tb)
+                If Tb Is ActiveTbn1 Then ActiveTbn1 = Nothing
+                If Tb Is DragTbn Then DragTbn = Nothing : TbnisMouseDown = False : IsDropping = False
+                Tb.Dispose()
+                Exit For
+            End If
+        Next
+        crashs.DeleteValue(FileName, False)
+        RefreshTabs()
+    End Sub
+
+    ''' <summary>像 AutoCAD 关闭图纸那样关闭标签的图纸（在当前事件处理完之后）。</summary>
+    Friend Sub CloseTab(ByVal Tb As ToolstripButtonWithCloseButton)
+        Dim Doc As Document = Tb.Tag.doc
+        BeginInvoke(New MethodInvoker(Sub() Doc.Window.Close()))
+    End Sub
+
+    ''' <summary>
+    ''' 左键：按下后移动超过 5 像素开始拖放标签；中键：记下按下的标签（MidClose）。
+    ''' </summary>
+    Private Sub DocsPanels_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DocsPanels.MouseDown
+        Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
+        If Tb Is Nothing Then Exit Sub
+        If e.Button = MouseButtons.Left Then
+            DragTbn = Tb : PO = e.Location : TbnisMouseDown = True
+        ElseIf e.Button = MouseButtons.Middle Then
+            MouseMiddleTbn = Tb : MouseMiddlePoint = e.Location
+        End If
+        Tb.Invalidate()
+    End Sub
+
+    Private Sub DocsPanels_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DocsPanels.MouseMove
+        Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
+        If TbnisMouseDown AndAlso Not IsDropping AndAlso Math.Abs(e.X - PO.X) > 5 Then IsDropping = True
+        If IsDropping Then
+            If DropTarget IsNot Nothing Then DropTarget.Invalidate()
+            DropTarget = If(Tb Is DragTbn, Nothing, Tb)
+            DropAfter = Tb IsNot Nothing AndAlso DocsPanels.Items.IndexOf(Tb) > DocsPanels.Items.IndexOf(DragTbn)
+        End If
+        ' 关闭按钮随鼠标变化
+        If Tb IsNot Nothing Then Tb.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' 左键：拖放时把标签移到放下处的标签的位置；否则点在关闭按钮上关闭图纸，点在标签上切换到它的图纸（并取消选择）。
+    ''' 中键：MidClose 时关闭按下与松开都在其上的未锁定标签。右键：标签菜单。
+    ''' </summary>
+    Private Sub DocsPanels_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DocsPanels.MouseUp
+        Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
+        If e.Button = MouseButtons.Left AndAlso TbnisMouseDown Then
+            TbnisMouseDown = False
+            If IsDropping Then
+                IsDropping = False
+                If DropTarget IsNot Nothing Then DropTarget.Invalidate()
+                DropTarget = Nothing
+                If Tb IsNot Nothing AndAlso Tb IsNot DragTbn Then
+                    Dim I As Integer = DocsPanels.Items.IndexOf(Tb)
+                    DocsPanels.Items.Remove(DragTbn)
+                    DocsPanels.Items.Insert(I, DragTbn)
+                    RefreshTabs()
+                End If
+            ElseIf Tb IsNot Nothing AndAlso Tb Is DragTbn Then
+                If Tb.ShowClose AndAlso Tb.CloseRect.Contains(e.Location - New Size(Tb.Bounds.Location)) Then
+                    CloseTab(Tb)
+                Else
+                    For Each T As ToolstripButtonWithCloseButton In Tabs()
+                        If T.Chosen Then T.Chosen = False : T.Invalidate()
+                    Next
+                    If Not Tb.ActiveDoc Then Core.Application.DocumentManager.MdiActiveDocument = Tb.Tag.doc
+                End If
+            End If
+        ElseIf e.Button = MouseButtons.Middle Then
+            If MidClose AndAlso Tb IsNot Nothing AndAlso Tb Is MouseMiddleTbn AndAlso Not Tb.Locked Then CloseTab(Tb)
+            MouseMiddleTbn = Nothing
+        ElseIf e.Button = MouseButtons.Right AndAlso Tb IsNot Nothing Then
+            WhosParent = Tb
+            Rmenu.Show(DocsPanels, e.Location)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' ShowThum：鼠标移到标签上时，ImgToolTips1 显示图纸的缩略图和按 PathTips 的提示。
+    ''' </summary>
+    Private Sub Tab_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
+        If Not IsShowThum Then Exit Sub
+        Dim Tb As ToolstripButtonWithCloseButton = sender
+        Try
+            HBitmap = CType(Tb.Tag.doc, Document).Database.ThumbnailBitmap
+        Catch ex As Exception
+            HBitmap = Nothing
+        End Try
+        ThumTip = Tb.ToolTipText
+        If HBitmap Is Nothing AndAlso ThumTip = "" Then Exit Sub
+        ImgToolTips1.Show(If(ThumTip = "", " ", ThumTip), DocsPanels, Tb.Bounds.Left, Tb.Bounds.Bottom + 2)
+    End Sub
+
+    Private Sub Tab_MouseLeave(ByVal sender As Object, ByVal e As EventArgs)
+        If IsShowThum Then ImgToolTips1.Hide(DocsPanels)
+    End Sub
+
+    Private Sub ImgToolTips1_Popup(ByVal sender As Object, ByVal e As PopupEventArgs) Handles ImgToolTips1.Popup
+        Dim T As Size = If(ThumTip = "", Size.Empty, TextRenderer.MeasureText(ThumTip, Font))
+        Dim B As Size = If(HBitmap Is Nothing, Size.Empty, HBitmap.Size)
+        e.ToolTipSize = New Size(Math.Max(B.Width, T.Width) + 8, B.Height + T.Height + 8)
+    End Sub
+
+    Private Sub ImgToolTips1_Draw(ByVal sender As Object, ByVal e As DrawToolTipEventArgs) Handles ImgToolTips1.Draw
+        e.DrawBackground()
+        e.DrawBorder()
+        Dim Y As Integer = 4
+        If HBitmap IsNot Nothing Then e.Graphics.DrawImage(HBitmap, 4, 4, HBitmap.Width, HBitmap.Height) : Y += HBitmap.Height
+        If ThumTip <> "" Then TextRenderer.DrawText(e.Graphics, ThumTip, Font, New Point(4, Y), Color.Black)
     End Sub
     Friend Sub HandleMagicHook(ByVal S As MagicHookStr)
         Throw New NotImplementedException()
     End Sub
+    ''' <summary>
+    ''' 标签比标签栏宽时滚动：Panel2（装着 DocsPanels）在 Panel1 中左移，Panel2Left 为目标位置，Panel2Scroll 逐步移过去。
+    ''' </summary>
+    Private Sub ScrollTo(ByVal Left As Integer)
+        Panel2Left = Math.Min(0, Math.Max(Panel1.Width - Panel2.Width, Left))
+        If Panel2Scroll Is Nothing Then
+            Panel2Scroll = New System.Windows.Forms.Timer With {.Interval = 15}
+            AddHandler Panel2Scroll.Tick, AddressOf Panel2Scroll_Tick
+        End If
+        Panel2Scroll.Start()
+    End Sub
+
+    Private Sub Panel2Scroll_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim D As Integer = Panel2Left - Panel2.Left
+        If Math.Abs(D) < 4 Then
+            Panel2.Left = Panel2Left
+            Panel2Scroll.Stop()
+        Else
+            Panel2.Left += D \ 3
+        End If
+    End Sub
+
     Friend Sub Panel2Scroll2Zero()
-        Throw New NotImplementedException()
+        ScrollTo(0)
     End Sub
     Friend Sub Panel2Scroll2Last()
-        Throw New NotImplementedException()
+        ScrollTo(Panel1.Width - Panel2.Width)
     End Sub
+    ''' <summary>当前图纸的标签不在可见范围内时滚动到刚好看得见它。</summary>
     Friend Sub Panel2Scroll2Cur()
-        Throw New NotImplementedException()
+        If ActiveTbn1 Is Nothing OrElse Not ActiveTbn1.Available Then Exit Sub
+        Dim B As Rectangle = ActiveTbn1.Bounds
+        If B.Left + Panel2Left < 0 Then
+            ScrollTo(-B.Left)
+        ElseIf B.Right + Panel2Left > Panel1.Width Then
+            ScrollTo(Panel1.Width - B.Right)
+        End If
     End Sub
 End Class

@@ -1,9 +1,179 @@
+Imports Autodesk.AutoCAD.ApplicationServices
 ''' <summary>
 ''' DocsPanels 中的一个图纸标签，Tag 为 DocTag（其 doc 为所对应的 Document）。
+''' 标签自己画：主题图片（左、中、右，当前图纸用第二套）、文件图标、DWG 版本、标签文字、锁、关闭按钮。
 ''' </summary>
 Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     Public ActiveDoc As Boolean
     Public Locked As Boolean
+    ''' <summary>只显示图标（标签菜单"图标显示"）。</summary>
+    Public OnlyIcon As Boolean
+    ''' <summary>被"选择"选中：保存、关闭等菜单项作用于所有选中的标签。</summary>
+    Public Chosen As Boolean
+    ''' <summary>备注名，不为空时代替文件名显示。</summary>
+    Public Remark As String = ""
+    ''' <summary>图纸的完整文件名（新图为 DrawingN.dwg），Refit 时更新；关闭事件按它找到标签。</summary>
+    Friend FileName As String = ""
+    ''' <summary>标签文字被截短了。</summary>
+    Friend Shorted As Boolean
+    ''' <summary>ShowVer 时文件的 DWG 版本（文件前六个字节经 Com.ConvertVersion），否则为空。</summary>
+    Friend Ver As String = ""
+    Dim P As DocumentsTabPanel
+    Dim IconKey As String = ""
+    Dim TextX, VerX As Integer
+    Shared VerFont As New Font("Arial", 6.75!)
+
+    Public Sub New(ByVal Doc As Document, ByVal Panel As DocumentsTabPanel)
+        Tag = New DocTag With {.doc = Doc}
+        P = Panel
+        AutoSize = False
+        AutoToolTip = False
+        Margin = New Padding(0, 0, 1, 0)
+    End Sub
+
+    ''' <summary>关闭按钮的位置（标签内的坐标）。</summary>
+    Friend ReadOnly Property CloseRect As Rectangle
+        Get
+            Return New Rectangle(Width - 19, (Height - 16) \ 2, 16, 16)
+        End Get
+    End Property
+
+    ''' <summary>显示关闭按钮：设置了总是显示，或鼠标在标签上；锁定的标签没有关闭按钮。</summary>
+    Friend ReadOnly Property ShowClose As Boolean
+        Get
+            Return Not Locked AndAlso (P.ShowCloseButton OrElse Hover)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 按 TP 的设置重新算出标签文字、版本、图标、提示和宽度。
+    ''' </summary>
+    Friend Sub Refit()
+        Dim Doc As Document = CType(Tag, DocTag).doc
+        Try
+            FileName = Doc.Name
+        Catch ex As Exception
+        End Try
+        Dim Lab As String = IO.Path.GetFileName(FileName)
+        If P.HideExtension Then Lab = IO.Path.GetFileNameWithoutExtension(FileName)
+        If Remark <> "" Then Lab = Remark
+        ' 长标签处理：截到最大标签宽度（像素），未设置宽度时截到平均宽度
+        Shorted = False
+        If P.ShortLab Then
+            Dim Max As Integer = If(P.ShortLabLength, P.MaxLabLength, P.Averagewidth)
+            If TextRenderer.MeasureText(Lab, Font).Width > Max Then
+                Shorted = True
+                Do While Lab.Length > 1 AndAlso TextRenderer.MeasureText(Lab & "…", Font).Width > Max
+                    Lab = Lab.Remove(Lab.Length - 1)
+                Loop
+                Lab &= "…"
+            End If
+        End If
+        Text = Lab
+
+        Ver = ""
+        If P.ShowVer Then
+            Try
+                Dim B(5) As Byte
+                Using F As New IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+                    F.Read(B, 0, 6)
+                End Using
+                Ver = Com.ConvertVersion(System.Text.Encoding.ASCII.GetString(B))
+            Catch ex As Exception
+            End Try
+        End If
+
+        IconKey = ""
+        If P.IsShowFileIcon OrElse OnlyIcon Then
+            IconKey = IO.Path.GetExtension(FileName).ToLower
+            If Not P.FileIcon.Images.ContainsKey(IconKey) Then Com.GetFileIcon(IconKey)
+        End If
+
+        Select Case P.PathTips
+            Case PathTipsEnum.FullPath
+                ToolTipText = FileName
+            Case PathTipsEnum.FileNameAlways
+                ToolTipText = IO.Path.GetFileName(FileName)
+            Case PathTipsEnum.FileNameAuto
+                ' 只在标签上看不全文件名时提示
+                ToolTipText = If(OnlyIcon OrElse Lab <> IO.Path.GetFileName(FileName), IO.Path.GetFileName(FileName), "")
+            Case Else
+                ToolTipText = ""
+        End Select
+
+        Dim X As Integer = 6
+        If IconKey <> "" Then X += 18
+        VerX = X
+        If Ver <> "" Then X += TextRenderer.MeasureText(Ver, VerFont).Width
+        TextX = X
+        If Not OnlyIcon Then X += TextRenderer.MeasureText(Lab, Font).Width
+        Size = New Size(X + 22, 22)
+    End Sub
+
+    ''' <summary>鼠标在标签上。</summary>
+    Friend Hover As Boolean
+    Protected Overrides Sub OnMouseEnter(ByVal e As EventArgs)
+        Hover = True
+        Invalidate()
+        MyBase.OnMouseEnter(e)
+    End Sub
+    Protected Overrides Sub OnMouseLeave(ByVal e As EventArgs)
+        Hover = False
+        Invalidate()
+        MyBase.OnMouseLeave(e)
+    End Sub
+
+    Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+        Dim G As Graphics = e.Graphics
+        Dim W As Integer = Width, H As Integer = Height
+        ' 主题图片：左、中（拉伸）、右
+        Dim Bm() As Bitmap = P.ThemeBm
+        If Bm IsNot Nothing Then
+            Dim I As Integer = If(ActiveDoc, 3, 0)
+            G.DrawImage(Bm(I), 0, 0, Bm(I).Width, H)
+            G.DrawImage(Bm(I + 1), Bm(I).Width, 0, W - Bm(I).Width - Bm(I + 2).Width, H)
+            G.DrawImage(Bm(I + 2), W - Bm(I + 2).Width, 0, Bm(I + 2).Width, H)
+        End If
+        If Chosen Then
+            Using B As New SolidBrush(Color.FromArgb(70, SystemColors.Highlight))
+                G.FillRectangle(B, 0, 0, W, H)
+            End Using
+        End If
+        Dim Frame As Color = If(ActiveDoc, Com.RecPen(0), If(Hover, Com.RecPen(3), Com.RecPen(1)))
+        If Frame.A > 0 Then
+            Using Pn As New Pen(Frame)
+                G.DrawRectangle(Pn, 0, 0, W - 1, H - 1)
+            End Using
+        End If
+        If ActiveDoc AndAlso Com.RecPen(2).A > 0 Then
+            Using Pn As New Pen(Com.RecPen(2))
+                G.DrawLine(Pn, 1, 1, W - 2, 1)
+            End Using
+        End If
+        ' 拖放的目标：插入位置画一条竖线
+        If P.DropTarget Is Me Then G.FillRectangle(SystemBrushes.Highlight, If(P.DropAfter, W - 2, 0), 0, 2, H)
+
+        If IconKey <> "" AndAlso P.FileIcon.Images.ContainsKey(IconKey) Then G.DrawImage(P.FileIcon.Images(IconKey), 6, (H - 16) \ 2, 16, 16)
+        Dim Fc As Color = If(P.IsWhite, Color.White, Color.Black)
+        Dim Tf As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix
+        If Ver <> "" Then TextRenderer.DrawText(G, Ver, VerFont, New Rectangle(VerX, 0, W, H), Fc, Tf)
+        If Not OnlyIcon Then TextRenderer.DrawText(G, Text, Font, New Rectangle(TextX, 0, W, H), Fc, Tf)
+
+        Dim C As Rectangle = CloseRect
+        If Locked Then
+            ' 锁：锁身与锁梁
+            Using Pn As New Pen(Fc)
+                G.DrawArc(Pn, C.X + 5, C.Y + 2, 6, 8, 180, 180)
+                G.FillRectangle(New SolidBrush(Fc), C.X + 3, C.Y + 7, 10, 7)
+            End Using
+        ElseIf ShowClose Then
+            ' 关闭按钮：平时、鼠标在上、按下
+            Dim M As Point = Point.Empty
+            If Owner IsNot Nothing Then M = Owner.PointToClient(Control.MousePosition) - New Size(Bounds.Location)
+            Dim S As Integer = If(C.Contains(M), If(Control.MouseButtons = MouseButtons.Left, 2, 1), 0)
+            G.DrawImage(Com.CloseB(S), C)
+        End If
+    End Sub
 End Class
 
 Public Class DocTag
@@ -18,7 +188,11 @@ Public Enum PathTipsEnum
 End Enum
 
 ''' <summary>
-''' 已安装的一个 AutoCAD。
+''' 已安装的一个 AutoCAD（注册表中带 AcadLocation 的产品项）。
 ''' </summary>
 Public Class CADs
+    ''' <summary>产品名（ProductName，没有时为版本项名）。</summary>
+    Public Name As String
+    ''' <summary>acad.exe 的完整路径。</summary>
+    Public Exe As String
 End Class

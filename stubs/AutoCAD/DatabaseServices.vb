@@ -184,6 +184,17 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
     End Class
 
+    Public Class DatabaseIOEventArgs
+        Inherits EventArgs
+        Public ReadOnly FileName As String
+
+        Friend Sub New(ByVal fileName As String)
+            Me.FileName = fileName
+        End Sub
+    End Class
+
+    Public Delegate Sub DatabaseIOEventHandler(ByVal sender As Object, ByVal e As DatabaseIOEventArgs)
+
     Public Class Database
         Implements IDisposable
         Friend ReadOnly Entities As New List(Of Entity)
@@ -287,7 +298,33 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             AcadStandIn.Drawing.Write(Me, full)
             DwgPath = full
             AcadStandIn.Host.ShowDocument()
+            AcadStandIn.Host.Raise(SaveCompleteEvent, Me, New DatabaseIOEventArgs(full))
         End Sub
+
+        ''' <summary>Raised after the drawing was written (to its new name after a save under another name).</summary>
+        Public Event SaveComplete As DatabaseIOEventHandler
+
+        ''' <summary>The drawing's preview picture: the model space entities drawn in 160×120 pixels.</summary>
+        Public ReadOnly Property ThumbnailBitmap As Bitmap
+            Get
+                Dim bm As New Bitmap(160, 120), ents As List(Of Entity) = Entities.FindAll(Function(e) Not e.InPaperSpace)
+                Using g As Graphics = Graphics.FromImage(bm)
+                    g.Clear(Color.FromArgb(33, 40, 48))
+                    If ents.Count = 0 Then Return bm
+                    Dim x0 As Double = Ext(False, False).X, y0 As Double = Ext(False, False).Y, x1 As Double = Ext(False, True).X, y1 As Double = Ext(False, True).Y
+                    Dim k As Double = 0.9 * Math.Min(160 / Math.Max(x1 - x0, 1.0E-09), 120 / Math.Max(y1 - y0, 1.0E-09))
+                    For Each e As Entity In ents
+                        Dim pts As PointF() = e.Points.Select(Function(p) New PointF(CSng(80 + (p.X - (x0 + x1) / 2) * k), CSng(60 - (p.Y - (y0 + y1) / 2) * k))).ToArray()
+                        If TypeOf e Is BlockReference OrElse TypeOf e Is Viewport Then
+                            g.DrawRectangle(Pens.Khaki, Math.Min(pts(0).X, pts(1).X), Math.Min(pts(0).Y, pts(1).Y), Math.Abs(pts(1).X - pts(0).X), Math.Abs(pts(1).Y - pts(0).Y))
+                        Else
+                            g.DrawLines(Pens.Gainsboro, pts)
+                        End If
+                    Next
+                End Using
+                Return bm
+            End Get
+        End Property
 
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
