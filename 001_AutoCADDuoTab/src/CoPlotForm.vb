@@ -93,7 +93,7 @@ Partial Public Class CoPlotForm
 
         '加载纸张大小
         Try
-            PaperList.Text = RegKeys.GetValue("Paper")
+            PaperList.SelectedItem = PaperList.Items.Cast(Of Paper)().FirstOrDefault(Function(P) P.Name = RegKeys.GetValue("Paper"))
             If PaperList.SelectedItem Is Nothing Then
                 PaperList.SelectedIndex = 0
             End If

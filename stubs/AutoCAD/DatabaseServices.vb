@@ -124,8 +124,27 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Inherits Entity
     End Class
 
+    ''' <summary>A drawing file marks a closed polyline by repeating its first vertex at the end; like AutoCAD,
+    ''' the closed polyline then has Closed set and counts that vertex once.</summary>
     Public Class Polyline
         Inherits Entity
+
+        Public ReadOnly Property Closed As Boolean
+            Get
+                Return Points.Count > 3 AndAlso Points(0).X = Points(Points.Count - 1).X AndAlso Points(0).Y = Points(Points.Count - 1).Y
+            End Get
+        End Property
+
+        Public ReadOnly Property NumberOfVertices As Integer
+            Get
+                Return Points.Count - If(Closed, 1, 0)
+            End Get
+        End Property
+
+        Public Function GetPoint2dAt(ByVal index As Integer) As Point2d
+            If index < 0 OrElse index >= NumberOfVertices Then Throw New ArgumentOutOfRangeException("index", "eInvalidIndex")
+            Return Points(index)
+        End Function
     End Class
 
     Public Class BlockReference

@@ -83,13 +83,25 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>The record the plot engine writes for one sheet.</summary>
+        ''' <summary>The record the plot engine writes for one sheet: the settings, and what they give on the paper
+        ''' (mm): the size of the plotted window (turned by the rotation, times the scale) and where it lies in the
+        ''' printable area (centred, or at the origin).</summary>
         Friend Function Record(ByVal copies As Integer) As String
             Dim f As IFormatProvider = CultureInfo.InvariantCulture
-            Return "device=" & Device & vbLf & "paper=" & Media & vbLf & "stylesheet=" & StyleSheet & vbLf & "type=" & Type.ToString() & vbLf &
+            Dim k As Double = Scale.Numerator / Scale.Denominator
+            Dim w As Double = (Window.MaxPoint.X - Window.MinPoint.X) * k, h As Double = (Window.MaxPoint.Y - Window.MinPoint.Y) * k
+            If Rotation = PlotRotation.Degrees090 OrElse Rotation = PlotRotation.Degrees270 Then
+                Dim t As Double = w : w = h : h = t
+            End If
+            Dim size As Point2d = PlotPaperSize, m As Extents2d = PlotPaperMargins
+            Dim o As Point2d = Origin
+            If Centered Then o = New Point2d((size.X - m.MinPoint.X - m.MaxPoint.X - w) / 2, (size.Y - m.MinPoint.Y - m.MaxPoint.Y - h) / 2)
+            Return "device=" & Device & vbLf & String.Format(f, "paper={0} ({1} x {2} mm)", Media, size.X, size.Y) & vbLf &
+                "stylesheet=" & StyleSheet & vbLf & "type=" & Type.ToString() & vbLf &
                 String.Format(f, "window={0},{1},{2},{3}", Window.MinPoint.X, Window.MinPoint.Y, Window.MaxPoint.X, Window.MaxPoint.Y) & vbLf &
                 "rotation=" & Rotation.ToString() & vbLf & "scale=" & Scale.ToString() & vbLf &
-                If(Centered, "centered=True", String.Format(f, "origin={0},{1}", Origin.X, Origin.Y)) & vbLf &
+                String.Format(f, "plotted={0} x {1} mm", Math.Round(w, 2), Math.Round(h, 2)) & vbLf &
+                String.Format(f, "{0}={1},{2}", If(Centered, "centered", "origin"), Math.Round(o.X, 2), Math.Round(o.Y, 2)) & vbLf &
                 "copies=" & copies & vbLf
         End Function
     End Class
@@ -201,11 +213,12 @@ Namespace Autodesk.AutoCAD.PlottingServices
         Friend Name As String, Width, Height, Margin As Double
     End Class
 
-    ''' <summary>The plot devices: "None", a file device and a printer, each with its media.</summary>
+    ''' <summary>The plot devices: "None" (it has paper sizes for page setups but does not plot), a file device
+    ''' and a printer, each with its media.</summary>
     Friend Class PlotDevice
         Friend Name, Extension As String, Capability As PlotToFileCapability, Media As New List(Of PlotMedia)
         Friend Shared ReadOnly All As New List(Of PlotDevice) From {
-            New PlotDevice("None", "", PlotToFileCapability.NoPlotToFile, ""),
+            New PlotDevice("None", "", PlotToFileCapability.NoPlotToFile, "ISO_A4_(210.00_x_297.00_MM) 210 297 0|ISO_A3_(297.00_x_420.00_MM) 297 420 0"),
             New PlotDevice("DWG To PDF.pc3", ".pdf", PlotToFileCapability.MustPlotToFile,
                            "ISO_full_bleed_A4_(297.00_x_210.00_MM) 297 210 0|ISO_full_bleed_A3_(420.00_x_297.00_MM) 420 297 0|ISO_A2_(594.00_x_420.00_MM) 594 420 5"),
             New PlotDevice("Office Laser", ".prn", PlotToFileCapability.PlotToFileAllowed, "A4 210 297 4.2|A3 297 420 4.2")}
@@ -314,7 +327,8 @@ Namespace Autodesk.AutoCAD.PlottingServices
 
         Public Sub BeginPage(ByVal pageInfo As PlotPageInfo, ByVal plotInfo As PlotInfo, ByVal lastPage As Boolean, ByVal parameters As Object)
             Move(2, 3)
-            Sheets.Append("document=" & Document & vbLf & plotInfo.Validated.Record(Copies) & vbLf)
+            Dim layout As Autodesk.AutoCAD.DatabaseServices.Layout = TryCast(plotInfo.Layout.Obj, Autodesk.AutoCAD.DatabaseServices.Layout)
+            Sheets.Append("document=" & Document & vbLf & "layout=" & If(layout Is Nothing, "", layout.LayoutName) & vbLf & plotInfo.Validated.Record(Copies) & vbLf)
         End Sub
 
         Public Sub BeginGenerateGraphics(ByVal parameters As Object)
