@@ -484,8 +484,15 @@ Partial Public Class DocumentsTabPanel
         If HBitmap IsNot Nothing Then e.Graphics.DrawImage(HBitmap, 4, 4, HBitmap.Width, HBitmap.Height) : Y += HBitmap.Height
         If ThumTip <> "" Then TextRenderer.DrawText(e.Graphics, ThumTip, Font, New Point(4, Y), Color.Black)
     End Sub
+    ''' <summary>
+    ''' 运行 MagicHook 快捷键：把它的命令发送到当前图纸的命令行（末尾没有空格或换行时补一个回车）。
+    ''' </summary>
     Friend Sub HandleMagicHook(ByVal S As MagicHookStr)
-        Throw New NotImplementedException()
+        Dim Doc As Document = Core.Application.DocumentManager.MdiActiveDocument
+        If Doc Is Nothing Then Exit Sub
+        Dim Cmd As String = S.Command
+        If Not (Cmd.EndsWith(" ") OrElse Cmd.EndsWith(vbLf) OrElse Cmd.EndsWith(vbCr)) Then Cmd &= vbLf
+        Doc.SendStringToExecute(Cmd, True, False, True)
     End Sub
     ''' <summary>
     ''' 标签比标签栏宽时滚动：Panel2（装着 DocsPanels）在 Panel1 中左移，Panel2Left 为目标位置，Panel2Scroll 逐步移过去。

@@ -163,6 +163,19 @@ Partial Public Class DuoTab
             End If
         End If
 
+        ' 快捷键：键盘钩子（user32）；鼠标手势：子类化每个图纸窗口（标签栏上的滚轮也由它处理）
+        If HL.GetValue("USEHOTKEY", 0) = 1 Then
+            Com.UseHotKey = True
+            Try
+                Com.SetHook()
+            Catch ex As Exception
+            End Try
+        End If
+        Com.TP.UseGesture = HL.GetValue("UseGesture", 0) <> 0
+        For Each D As Document In doco
+            AddGestureTo(D)
+        Next
+
         Com.TP.IniDocs(doco, MDoc)
 
         HL.Close()
@@ -223,11 +236,26 @@ Partial Public Class DuoTab
     Private Sub DocCreat(ByVal sender As Object, ByVal e As Autodesk.AutoCAD.ApplicationServices.DocumentCollectionEventArgs)
 
         Com.TP.AddDocs(e.Document)
-
+        AddGestureTo(e.Document)
     End Sub
 
     Private Sub DocActive(ByVal sender As Object, ByVal e As Autodesk.AutoCAD.ApplicationServices.DocumentCollectionEventArgs)
         Com.TP.ChangeDocs(e.Document)
+        ' 别的程序换掉了窗口过程时重新挂上手势
+        Try
+            GestureClass.ChageGesture(e.Document.Window.Handle)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' GestureClass 调用 user32，失败（如其它平台）时跳过，启动照常进行。
+    ''' </summary>
+    Private Sub AddGestureTo(ByVal Doc As Document)
+        Try
+            GestureClass.AddGesture(Doc.Window.Handle)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub DocClose(ByVal sender As Object, ByVal e As Autodesk.AutoCAD.ApplicationServices.DocumentDestroyedEventArgs)

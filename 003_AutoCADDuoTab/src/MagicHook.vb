@@ -1,5 +1,7 @@
 ''' <summary>
 ''' MagicHook：用户在注册表中定义的快捷键及其要执行的命令。
+''' 保存在插件键下的子键 MagicHook 中：值名是快捷键（修饰键与按键的 Keys 组合值，十进制），
+''' 值是要执行的命令，例如 "393286"（Ctrl+Alt+F）= "ZOOM E"。
 ''' </summary>
 Module MagicHookMod
     Public Structure MagicHookStr
@@ -7,7 +9,22 @@ Module MagicHookMod
         Public Command As String
     End Structure
 
+    ''' <summary>
+    ''' 键盘钩子中调用：找到修饰键加按键 wParam 的快捷键时填写 S 并返回 True。
+    ''' </summary>
     Public Function CheckMagicHook(ByVal Modifiers As Keys, ByVal wParam As Integer, ByRef S As MagicHookStr) As Boolean
-        Throw New NotImplementedException()
+        Try
+            Dim Reg As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(Autodesk.AutoCAD.DatabaseServices.HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD Duotab.dll\MagicHook")
+            If Reg Is Nothing Then Return False
+            Dim K As Keys = Modifiers Or CType(wParam, Keys)
+            Dim Cmd As String = Reg.GetValue(CInt(K).ToString, "")
+            Reg.Close()
+            If Cmd = "" Then Return False
+            S.Keys = K
+            S.Command = Cmd
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 End Module
