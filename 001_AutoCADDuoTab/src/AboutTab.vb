@@ -642,4 +642,70 @@ Partial Public Class AboutTab
         RegKey.Close()
     End Sub
 
+    ''' <summary>
+    ''' 下面新加的处理程序在 AboutTab_Load 填好控件之后才保存：Load 先把 Pathtips 设为 0、逐个设置滑块，
+    ''' 那时保存会盖掉还没读出的值。这个 Load 处理程序写在 AboutTab_Load 之后，也在它之后运行。
+    ''' </summary>
+    Dim Loaded As Boolean
+    Private Sub AboutTab_Loaded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Loaded = True
+    End Sub
+
+    Private Sub SetOption(ByVal Name As String, ByVal Value As Object)
+        Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.RegistryProductRootKey & "\Applications\AutoCAD Duotab.dll", True)
+        RegKey.SetValue(Name, Value)
+        RegKey.Close()
+    End Sub
+
+    Private Sub Pathtips_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pathtips.SelectedIndexChanged
+        If Not Loaded Then Exit Sub
+        SetOption("PathTips", Pathtips.SelectedIndex)
+        TP.PathTips = Pathtips.SelectedIndex
+    End Sub
+
+    Private Sub baseloc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles baseloc.SelectedIndexChanged
+        ' 停靠位置在重新启动 AutoCAD 后生效（见 BasePos 的提示）。
+        If Loaded Then SetOption("BASESTLoc", baseloc.SelectedIndex)
+    End Sub
+
+    Private Sub ASHandle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ASHandle.SelectedIndexChanged
+        If Not Loaded Then Exit Sub
+        SetOption("AutoSweeperHandle", ASHandle.SelectedIndex)
+        ASHStyle = ASHandle.SelectedIndex
+    End Sub
+
+    Private Sub MaxLabelLength_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MaxLabelLength.ValueChanged
+        If Not Loaded Then Exit Sub
+        SetOption("MaxLabLength", CInt(MaxLabelLength.Value))
+        TP.MaxLabLength = MaxLabelLength.Value
+        TP.RefreshTabs()
+    End Sub
+
+    ''' <summary>
+    ''' 颜色滑块的值存为 Theme 值 "R,G,B,W"，即 Com.C_R、C_G、C_B、C_W（标签栏按它们给标签图片着色）。
+    ''' </summary>
+    Private Sub Colour_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RValue.ValueChanged, GValue.ValueChanged, BValue.ValueChanged, WValue.ValueChanged
+        If Not Loaded Then Exit Sub
+        C_R = RValue.Value : C_G = GValue.Value : C_B = BValue.Value : C_W = WValue.Value
+        SetOption("Theme", C_R & "," & C_G & "," & C_B & "," & C_W)
+        TP.RefreshTabs()
+    End Sub
+
+    Private Sub CurTheme_Chosen(ByVal sender As Object, ByVal e As System.EventArgs) Handles CurTheme.SelectedValueChanged
+        If Not Loaded Then Exit Sub
+        SetOption("themeico", CurTheme.SelectedItem)
+        IniThemeICO(CurTheme.SelectedItem)
+        TP.RefreshTabs()
+    End Sub
+
+    ''' <summary>
+    ''' SweeperPanel 中的模式（可在各自的框中修改）在关闭时存为多字符串值 AutoSweeper（AutoSweeperClass.GetASFile
+    ''' 读它）。
+    ''' </summary>
+    Private Sub AboutTab_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If Not Loaded Then Exit Sub
+        ASFiles = SweeperPanel.Controls.OfType(Of ASTextbox)().Select(Function(A) A.Text).Where(Function(S) S <> "").ToArray()
+        SetOption("AutoSweeper", ASFiles)
+    End Sub
+
 End Class

@@ -1,5 +1,59 @@
+Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
-''' 重新初始化 DuoTab 的设置。
+''' 重新初始化 DuoTab 的设置：删除本插件注册表项下的选项值，只留加载所需的 LOADER、MANAGED、LOADCTRLS、
+''' DESCRIPTION（DuoTab.Initialize 所写）与显示方式 BASEST（更改它要重启 AutoCAD），颜色回到 "0,0,0,50"，
+''' 主题回到预设；子项（加载配置、收藏、批量打印、浮动菜单等）不动。也可以取消。
+''' AboutTab.ReIniApp_Click 先禁用了标签栏，关闭时（确定或取消）把它交还。
 ''' </summary>
 Public Class IniApp : Inherits Form
+    Shared ReadOnly Kept As String() = {"LOADER", "MANAGED", "LOADCTRLS", "DESCRIPTION", "BASEST"}
+    Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Location = New Point(146, 78), .Size = New Size(75, 26)}
+    Friend WithEvents CeButton2 As New CeButton With {.Text = "取消", .Location = New Point(227, 78), .Size = New Size(75, 26)}
+
+    Public Sub New()
+        Me.Text = "重新初始化"
+        Me.Icon = My.Resources.acad_exe
+        Me.Font = New Font("微软雅黑", 9.0!)
+        Me.BackColor = Color.FromArgb(241, 245, 248)
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.TopMost = True
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.ClientSize = New Size(314, 116)
+        Me.AcceptButton = CeButton1
+        Me.CancelButton = CeButton2
+        Me.Controls.AddRange(New Control() {New Label With {.Text = "将DuoTab的设置恢复为默认值？" & vbLf & "加载配置、收藏、批量打印和浮动菜单的设置不变。", .Location = New Point(12, 14), .AutoSize = True}, CeButton1, CeButton2})
+    End Sub
+
+    Private Sub CeButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click
+        Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD DuoTab.dll", True)
+        For Each N As String In RegKey.GetValueNames()
+            If Not Kept.Contains(N, StringComparer.OrdinalIgnoreCase) Then RegKey.DeleteValue(N)
+        Next
+        RegKey.SetValue("Theme", "0,0,0,50")
+        RegKey.Close()
+        ThemeClass.ResetTheme()
+        Com.ASFiles = AutoSweeperClass.GetASFile()
+        Com.ASHStyle = AutoSweeperClass.GetASStyle()
+        Com.TP.ReadSettings()
+        Me.Close()
+    End Sub
+
+    Private Sub CeButton2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton2.Click
+        Me.Close()
+    End Sub
+
+    Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+        MyBase.OnFormClosed(e)
+        Com.TP.DocsPanels.Enabled = True
+        Com.TP.MenuBa.Enabled = True
+        Com.TP.ExtraCMD.Enabled = True
+        Com.TP.RefreshTabs()
+        ' Mono 在模态的 AboutTab 被 Dispose（ReIniApp_Click）后不再启用它所禁用的窗口（.NET 会启用）
+        For Each F As Form In Application.OpenForms
+            F.Enabled = True
+        Next
+    End Sub
 End Class

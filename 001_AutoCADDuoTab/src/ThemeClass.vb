@@ -1,14 +1,78 @@
+Imports System.IO.Packaging
 ''' <summary>
-''' 主题：插件目录下 "AutoCAD DuoTab Themes" 中的 *.dtheme 文件。
+''' 主题：插件目录下 "AutoCAD DuoTab Themes" 中的 *.dtheme 文件。它是一个 zip 包（System.IO.Packaging），
+''' 内含标签图片 L.png、M.png、R.png（左、中、右）与当前图纸的 L2.png、M2.png、R2.png，可选的关闭按钮
+''' Close0.png、Close1.png、Close2.png（平时、悬停、按下），以及说明文字 Theme.txt（UTF-8，"/n" 为换行）。
+''' M.png 兼作 AboutTab 的预览图。主题名不分大小写（AboutTab 列出的是大写名）。
 ''' </summary>
 Public Class ThemeClass
-    Public Shared Sub ResetTheme()
-        Throw New NotImplementedException()
-    End Sub
+    Shared ReadOnly TabParts As String() = {"L", "M", "R", "L2", "M2", "R2"}
+
+    ''' <summary>
+    ''' 把主题的图片放到 Com 的标签图片上；主题不存在、读不出或缺少标签图片时返回 False，图片不变。
+    ''' </summary>
     Public Shared Function SetTheme(ByVal Name As String) As Boolean
-        Throw New NotImplementedException()
+        Dim T As Dictionary(Of String, Object)
+        Try
+            T = ReadTheme(Name)
+        Catch ex As Exception
+            Return False
+        End Try
+        If T Is Nothing OrElse Not TabParts.All(Function(P) T.ContainsKey(P)) Then Return False
+        Com.LL = T("L") : Com.ML = T("M") : Com.RL = T("R")
+        Com.LL2 = T("L2") : Com.ML2 = T("M2") : Com.RL2 = T("R2")
+        For i As Integer = 0 To 2
+            If T.ContainsKey("Close" & i) Then Com.CloseB(i) = T("Close" & i)
+        Next
+        Return True
     End Function
+
+    ''' <summary>
+    ''' 恢复内置（My.Resources）的标签与关闭按钮图片。
+    ''' </summary>
+    Public Shared Sub ResetTheme()
+        Com.LL = My.Resources.L : Com.ML = My.Resources.M : Com.RL = My.Resources.R
+        Com.LL2 = My.Resources.L2 : Com.ML2 = My.Resources.M2 : Com.RL2 = My.Resources.R2
+        Com.CloseB = New Bitmap() {My.Resources.Close0, My.Resources.Close1, My.Resources.Close2}
+    End Sub
+
+    ''' <summary>
+    ''' (0) 预览图（主题的 M.png），(1) 说明文字（没有时为空）。主题不存在或读不出时抛出异常。
+    ''' </summary>
     Public Shared Function GetThum(ByVal Name As String) As Object()
-        Throw New NotImplementedException()
+        Dim T As Dictionary(Of String, Object) = ReadTheme(Name)
+        If T Is Nothing Then Throw New IO.FileNotFoundException("没有主题 " & Name)
+        Return New Object() {T("M"), If(T.ContainsKey("Theme"), T("Theme"), "")}
+    End Function
+
+    ''' <summary>
+    ''' 主题包的各部分，按不含扩展名的部件名：图片为 Bitmap，Theme.txt 为 String。没有这个主题时为 Nothing。
+    ''' </summary>
+    Private Shared Function ReadTheme(ByVal Name As String) As Dictionary(Of String, Object)
+        Dim Dir As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "AutoCAD DuoTab Themes")
+        If Name = "" OrElse Not IO.Directory.Exists(Dir) Then Return Nothing
+        Dim F As String = IO.Directory.GetFiles(Dir, "*.dtheme").FirstOrDefault(Function(P) String.Equals(IO.Path.GetFileNameWithoutExtension(P), Name, StringComparison.OrdinalIgnoreCase))
+        If F Is Nothing Then Return Nothing
+        Dim T As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        Com.ZipPackaging = Package.Open(F, IO.FileMode.Open, IO.FileAccess.Read)
+        Try
+            For Each Part As PackagePart In Com.ZipPackaging.GetParts()
+                Dim N As String = IO.Path.GetFileName(Part.Uri.OriginalString)
+                Using S As IO.Stream = Part.GetStream()
+                    If N.EndsWith(".png", StringComparison.OrdinalIgnoreCase) Then
+                        ' 复制一份，图片不再依赖包中的流
+                        Using B As New Bitmap(S)
+                            T(IO.Path.GetFileNameWithoutExtension(N)) = New Bitmap(B)
+                        End Using
+                    ElseIf N.Equals("Theme.txt", StringComparison.OrdinalIgnoreCase) Then
+                        T("Theme") = New IO.StreamReader(S, System.Text.Encoding.UTF8).ReadToEnd()
+                    End If
+                End Using
+            Next
+        Finally
+            Com.ZipPackaging.Close()
+            Com.ZipPackaging = Nothing
+        End Try
+        Return T
     End Function
 End Class

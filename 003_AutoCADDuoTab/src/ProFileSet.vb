@@ -1,5 +1,60 @@
+Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
-''' 选择不加载 DuoTab 的 AutoCAD 配置。
+''' 选择不加载 DuoTab 的 AutoCAD 配置。列出 AutoCAD 的配置（产品注册表项下 Profiles 的子项），
+''' 勾选的配置存为本插件 ProFiles 子项下的值（值名与数据都是配置名；DuoTab.CheckLoad 比较其数据与 CPROFILE），
+''' 以后在这些配置中启动 AutoCAD 时 DuoTab 不加载。
 ''' </summary>
 Public Class ProFileSet : Inherits Form
+    Friend ProList As New CheckedListBox With {.Location = New Point(12, 52), .Size = New Size(296, 150), .CheckOnClick = True, .IntegralHeight = False}
+    Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Location = New Point(152, 212), .Size = New Size(75, 26)}
+    Friend CeButton2 As New CeButton With {.Text = "取消", .Location = New Point(233, 212), .Size = New Size(75, 26), .DialogResult = Windows.Forms.DialogResult.Cancel}
+
+    Public Sub New()
+        Me.Text = "DuoTab加载配置管理"
+        Me.Icon = My.Resources.acad_exe
+        Me.Font = New Font("微软雅黑", 9.0!)
+        Me.BackColor = Color.FromArgb(241, 245, 248)
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.ClientSize = New Size(320, 250)
+        Me.AcceptButton = CeButton1
+        Me.CancelButton = CeButton2
+        Me.Controls.AddRange(New Control() {New Label With {.Text = "勾选不加载DuoTab的AutoCAD配置，" & vbLf & "重新启动AutoCAD后生效：", .Location = New Point(10, 10), .AutoSize = True}, ProList, CeButton1, CeButton2})
+
+        Dim NotLoad As New List(Of String)
+        Using K As Microsoft.Win32.RegistryKey = ProFilesKey()
+            For Each N As String In K.GetValueNames()
+                NotLoad.Add(CStr(K.GetValue(N)))
+            Next
+        End Using
+        Using K As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Profiles")
+            If K IsNot Nothing Then
+                ' 默认值是当前配置名（CPROFILE 的写法）；Mono 的注册表把子项名存成小写，这里换回原来的写法
+                Dim Cur As String = CStr(K.GetValue(""))
+                For Each N As String In K.GetSubKeyNames()
+                    If String.Equals(N, Cur, StringComparison.OrdinalIgnoreCase) Then N = Cur
+                    ProList.Items.Add(N, NotLoad.Contains(N))
+                Next
+            End If
+        End Using
+    End Sub
+
+    Private Function ProFilesKey() As Microsoft.Win32.RegistryKey
+        Return My.Computer.Registry.CurrentUser.CreateSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD DuoTab.dll\ProFiles")
+    End Function
+
+    Private Sub CeButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click
+        Using K As Microsoft.Win32.RegistryKey = ProFilesKey()
+            For Each N As String In K.GetValueNames()
+                K.DeleteValue(N)
+            Next
+            For Each N As String In ProList.CheckedItems
+                K.SetValue(N, N)
+            Next
+        End Using
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
 End Class
