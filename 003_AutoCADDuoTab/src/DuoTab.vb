@@ -87,6 +87,7 @@ Partial Public Class DuoTab
         AddHandler Acad.DocumentManager.DocumentActivated, AddressOf DocActive
         AddHandler Acad.DocumentManager.DocumentDestroyed, AddressOf DocClose
         AddHandler Application.QuitWillStart, AddressOf AppQuit
+        MouseMenuMod.IniMM()
 
         MDoc = Acad.DocumentManager.MdiActiveDocument
         doco = Nothing

@@ -117,6 +117,8 @@ Public Class MouseMenuSettting
     End Property
 
     Private Sub EntityList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EntityList.SelectedIndexChanged
+        ' 换选对象前，先把增删、排序过的命令存回原对象
+        RefreshCMDlist()
         ' The Force flags mark which of the two entity lists is active. Selecting in one list
         ' clears the mark on the other.
         SySEntityList.Force = False
@@ -135,6 +137,7 @@ Public Class MouseMenuSettting
     End Sub
 
     Private Sub SySEntityList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SySEntityList.SelectedIndexChanged
+        RefreshCMDlist()
         SySEntityList.Force = True
         EntityList.Force = False
         Try
