@@ -17,7 +17,28 @@ End Class
 Public Class CeNumericUpDown : Inherits NumericUpDown
 End Class
 
-Public Class CeTrackBar : Inherits TrackBar
+''' <summary>
+''' 设计器在 BeginInit 与 EndInit 之间设置的 Value 到 EndInit 才生效，像 .NET 的 TrackBar 那样（Mono 的 TrackBar
+''' 当场按默认的 0..10 范围检查，AboutTab 的 Wtext 设为 50 时就出错）。
+''' </summary>
+Public Class CeTrackBar : Inherits TrackBar : Implements System.ComponentModel.ISupportInitialize
+    Dim Initializing As Boolean, Pending As Integer?
+    Public Shadows Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        Initializing = True
+    End Sub
+    Public Shadows Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        Initializing = False
+        If Pending.HasValue Then MyBase.Value = Pending.Value
+        Pending = Nothing
+    End Sub
+    Public Shadows Property Value As Integer
+        Get
+            Return If(Pending, MyBase.Value)
+        End Get
+        Set(ByVal v As Integer)
+            If Initializing Then Pending = v Else MyBase.Value = v
+        End Set
+    End Property
 End Class
 
 Public Class CeComboBox : Inherits ComboBox
