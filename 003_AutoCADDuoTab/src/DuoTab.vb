@@ -478,6 +478,12 @@ Partial Public Class DuoTab
     ''' 命令 setsynpoint：指定当前图纸的同步滚动基准点。
     ''' </summary>
     Public Sub setsynpoint()
-        Throw New NotImplementedException()
+        Dim Doc As Document = Acad.DocumentManager.MdiActiveDocument
+        Dim Res As PromptPointResult = Doc.Editor.GetPoint(vbLf & "指定本图纸的同步滚动基准点: ")
+        If Res.Status <> PromptStatus.OK Then Exit Sub
+        If Com.TP.SynDocs Is Nothing Then Com.TP.SynDocs = New SynDocs
+        Com.TP.SynDocs(Doc) = Res.Value
+        ' 其它图纸按新的基准点对齐到本图纸
+        Com.TP.SynDocs.LastSize = Double.NaN
     End Sub
 End Class

@@ -66,6 +66,10 @@ Namespace Autodesk.AutoCAD.ApplicationServices
             formToShow.Show()
         End Sub
 
+        Public Shared Sub Quit()
+            AcadStandIn.Host.Quit()
+        End Sub
+
         Friend Shared Sub OnQuitWillStart()
             AcadStandIn.Host.Raise(QuitWillStartEvent, Nothing, EventArgs.Empty)
         End Sub
@@ -257,6 +261,15 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         Public Sub SendStringToExecute(ByVal command As String, ByVal activate As Boolean, ByVal wrapUpInactiveDoc As Boolean, ByVal echoCommand As Boolean)
             AcadStandIn.Host.Send(command, Me, echoCommand)
         End Sub
+
+        ''' <summary>The shown window: View, else the extents of the current space (0,0 100,100 when it is empty).</summary>
+        Friend Function ShownView() As Double()
+            If View IsNot Nothing Then Return View
+            Dim ents As List(Of Entity) = Db.SpaceEntities()
+            If ents.Count = 0 Then Return {0, 0, 100, 100}
+            Return {ents.Min(Function(x) x.GeometricExtents.MinPoint.X), ents.Min(Function(x) x.GeometricExtents.MinPoint.Y),
+                    ents.Max(Function(x) x.GeometricExtents.MaxPoint.X), ents.Max(Function(x) x.GeometricExtents.MaxPoint.Y)}
+        End Function
 
         Friend Sub OnImpliedSelectionChanged()
             AcadStandIn.Host.Raise(ImpliedSelectionChangedEvent, Me, EventArgs.Empty)

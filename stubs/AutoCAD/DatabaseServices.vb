@@ -203,6 +203,14 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
     End Class
 
+    ''' <summary>A view (only as Editor.GetCurrentView gives it and SetCurrentView takes it).</summary>
+    Public Class ViewTableRecord
+        Inherits DBObject
+        Public Property CenterPoint As Point2d
+        Public Property Height As Double
+        Public Property Width As Double
+    End Class
+
     Public Class DatabaseIOEventArgs
         Inherits EventArgs
         Public ReadOnly FileName As String

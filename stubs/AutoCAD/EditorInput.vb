@@ -180,6 +180,18 @@ Namespace Autodesk.AutoCAD.EditorInput
             Return New PromptResult(PromptStatus.OK, s)
         End Function
 
+        ''' <summary>The drawing's view: the centre, height and width of its shown window.</summary>
+        Public Function GetCurrentView() As ViewTableRecord
+            Dim v As Double() = Doc.ShownView()
+            Return New ViewTableRecord With {.CenterPoint = New Point2d((v(0) + v(2)) / 2, (v(1) + v(3)) / 2), .Height = v(3) - v(1), .Width = v(2) - v(0)}
+        End Function
+
+        Public Sub SetCurrentView(ByVal value As ViewTableRecord)
+            Dim c As Point2d = value.CenterPoint
+            Doc.View = {c.X - value.Width / 2, c.Y - value.Height / 2, c.X + value.Width / 2, c.Y + value.Height / 2}
+            AcadStandIn.Host.Form.Canvas.Invalidate()
+        End Sub
+
         Public Function GetPoint(ByVal message As String) As PromptPointResult
             Return GetPoint(New PromptPointOptions(message))
         End Function

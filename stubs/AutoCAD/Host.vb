@@ -46,6 +46,8 @@ Namespace AcadStandIn
         Private Busy, Waiting, Answered, Quitting As Boolean
         Private Answer As String
         Private DrawingCount As Integer
+        ''' <summary>SYSWINDOWS: "" one drawing shown, "H" the drawings tiled one above another, "V" side by side.</summary>
+        Friend Tiling As String = ""
 
         Public ReadOnly Property MainForm As Form
             Get
@@ -135,7 +137,7 @@ Namespace AcadStandIn
             PlotEngine.Busy = False : PlotConfigManager.CurrentConfig = New PlotConfig(PlotDevice.All(0))
             Commands.Clear() : Palettes.Clear() : Loaded.Clear() : Apps.Clear() : Instances.Clear() : Recent.Clear()
             Pending.Clear() : Script.Clear() : Log.Length = 0
-            Partial0 = "" : Busy = False : Waiting = False : Quitting = False : DrawingCount = 0
+            Partial0 = "" : Busy = False : Waiting = False : Quitting = False : DrawingCount = 0 : Tiling = ""
         End Sub
 
         ' ---------- add-ins ----------
@@ -285,6 +287,10 @@ Namespace AcadStandIn
                         QSave(ActiveDocument)
                     Case "PASTECLIP"
                         PasteClip(ActiveDocument)
+                    Case "SYSWINDOWS"
+                        Dim opt As String = Prompt("Enter an option [Cascade/tile Horizontal/tile Vertical/Arrange icons]:")
+                        If opt IsNot Nothing Then opt = opt.TrimStart("_"c).ToUpperInvariant()
+                        If opt <> "" AndAlso "CHV".Contains(opt(0)) Then Tiling = If(opt(0) = "C"c, "", opt(0).ToString()) : Form.Canvas.Invalidate()
                     Case "QUIT"
                         Quit()
                     Case "PSPACE"
@@ -546,6 +552,9 @@ Namespace AcadStandIn
                 Case "DWGTITLED" : Return CShort(If(d IsNot Nothing AndAlso d.Database.Filename <> "", 1, 0))
                 Case "TILEMODE" : Return CShort(If(d Is Nothing OrElse d.Database.TileMode, 1, 0))
                 Case "CTAB" : Return If(d Is Nothing, "Model", d.Database.CurrentLayout.LayoutName)
+                Case "VIEWCTR", "VIEWSIZE"
+                    Dim v As Double() = ActiveDocument.ShownView()
+                    Return If(name.ToUpperInvariant() = "VIEWSIZE", CObj(v(3) - v(1)), New Point3d((v(0) + v(2)) / 2, (v(1) + v(3)) / 2, 0))
             End Select
             If Not Vars.ContainsKey(name) Then Throw New ArgumentException("eInvalidInput: unknown system variable " & name)
             Return Vars(name)
@@ -598,6 +607,7 @@ Namespace AcadStandIn
             AddHandler Layouts.SelectedIndexChanged, AddressOf Layouts_SelectedIndexChanged
             AddHandler Canvas.Paint, AddressOf Canvas_Paint
             AddHandler Canvas.Resize, Sub() Canvas.Invalidate()
+            AddHandler Canvas.MouseDown, AddressOf Canvas_MouseDown
         End Sub
 
         Private Sub Input_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
@@ -661,31 +671,59 @@ Namespace AcadStandIn
             Canvas.Invalidate()
         End Sub
 
-        ''' <summary>Draws the entities of the current space in the drawing's view (its extents unless zoomed to a window).</summary>
+        ''' <summary>The drawings shown and their areas: the active one, or all of them tiled (SYSWINDOWS).</summary>
+        Private Function Tiles() As List(Of Tuple(Of Document, Rectangle))
+            Dim ds As List(Of Document) = If(Host.Tiling = "", New List(Of Document) From {Host.Docs.Active}, Host.Docs.List)
+            Dim n As Integer = ds.Count, cw As Integer = Canvas.Width, ch As Integer = Canvas.Height
+            Return ds.Where(Function(x) x IsNot Nothing).Select(Function(x, i) Tuple.Create(x, If(Host.Tiling = "V", New Rectangle(i * cw \ n, 0, cw \ n, ch),
+                                                                                                   New Rectangle(0, i * ch \ n, cw, ch \ n)))).ToList()
+        End Function
+
+        ''' <summary>Drawing units to pixels for a view shown in an area.</summary>
+        Private Shared Function Scale(ByVal v As Double(), ByVal r As Rectangle) As Double
+            Return 0.9 * Math.Min(r.Width / Math.Max(v(2) - v(0), 1.0E-09), r.Height / Math.Max(v(3) - v(1), 1.0E-09))
+        End Function
+
         Private Sub Canvas_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
-            Dim d As Document = Host.Docs.Active
-            If d Is Nothing Then Return
-            Dim ents As List(Of Entity) = d.Database.SpaceEntities()
-            Dim v As Double() = d.View
-            If v Is Nothing Then
-                v = {0, 0, 100, 100}
-                If ents.Count > 0 Then v = {ents.Min(Function(x) x.GeometricExtents.MinPoint.X), ents.Min(Function(x) x.GeometricExtents.MinPoint.Y),
-                                            ents.Max(Function(x) x.GeometricExtents.MaxPoint.X), ents.Max(Function(x) x.GeometricExtents.MaxPoint.Y)}
-            End If
-            Dim w As Double = Math.Max(v(2) - v(0), 1.0E-09), h As Double = Math.Max(v(3) - v(1), 1.0E-09)
-            Dim s As Double = 0.9 * Math.Min(Canvas.Width / w, Canvas.Height / h)
-            Dim map As Func(Of Point2d, PointF) = Function(p) New PointF(CSng(Canvas.Width / 2 + (p.X - (v(0) + v(2)) / 2) * s), CSng(Canvas.Height / 2 - (p.Y - (v(1) + v(3)) / 2) * s))
-            For Each ent As Entity In ents
+            For Each t As Tuple(Of Document, Rectangle) In Tiles()
+                e.Graphics.SetClip(t.Item2)
+                PaintDrawing(e.Graphics, t.Item1, t.Item2)
+                If Host.Tiling <> "" Then
+                    e.Graphics.DrawRectangle(If(t.Item1 Is Host.Docs.Active, Pens.Orange, Pens.Gray), t.Item2.X, t.Item2.Y, t.Item2.Width - 1, t.Item2.Height - 1)
+                    e.Graphics.DrawString(IO.Path.GetFileName(t.Item1.Name), Font, Brushes.White, t.Item2.X + 3, t.Item2.Y + 3)
+                End If
+            Next
+        End Sub
+
+        ''' <summary>Draws the entities of the current space in the drawing's view (its extents unless zoomed to a window).</summary>
+        Private Sub PaintDrawing(ByVal g As Graphics, ByVal d As Document, ByVal area As Rectangle)
+            Dim v As Double() = d.ShownView()
+            Dim s As Double = Scale(v, area)
+            Dim map As Func(Of Point2d, PointF) = Function(p) New PointF(CSng(area.X + area.Width / 2 + (p.X - (v(0) + v(2)) / 2) * s), CSng(area.Y + area.Height / 2 - (p.Y - (v(1) + v(3)) / 2) * s))
+            For Each ent As Entity In d.Database.SpaceEntities()
                 Dim pen As Pen = If(d.Selection.Contains(ent), Pens.Orange, Pens.Gainsboro)
                 Dim pts As PointF() = ent.Points.Select(map).ToArray()
                 If TypeOf ent Is BlockReference OrElse TypeOf ent Is Viewport Then
                     Dim r As RectangleF = RectangleF.FromLTRB(Math.Min(pts(0).X, pts(1).X), Math.Min(pts(0).Y, pts(1).Y), Math.Max(pts(0).X, pts(1).X), Math.Max(pts(0).Y, pts(1).Y))
-                    e.Graphics.DrawRectangle(If(TypeOf ent Is Viewport, Pens.SkyBlue, pen), r.X, r.Y, r.Width, r.Height)
-                    If TypeOf ent Is BlockReference Then e.Graphics.DrawString(CType(ent, BlockReference).BlockName, Font, Brushes.Khaki, r.X + 2, r.Y + 2)
+                    g.DrawRectangle(If(TypeOf ent Is Viewport, Pens.SkyBlue, pen), r.X, r.Y, r.Width, r.Height)
+                    If TypeOf ent Is BlockReference Then g.DrawString(CType(ent, BlockReference).BlockName, Font, Brushes.Khaki, r.X + 2, r.Y + 2)
                 Else
-                    e.Graphics.DrawLines(pen, pts)
+                    g.DrawLines(pen, pts)
                 End If
             Next
+        End Sub
+
+        ''' <summary>A click in a tiled drawing activates it; in the active drawing the left button zooms in and the right
+        ''' button zooms out, centred on the point clicked.</summary>
+        Private Sub Canvas_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+            Dim t As Tuple(Of Document, Rectangle) = Tiles().FirstOrDefault(Function(a) a.Item2.Contains(e.Location))
+            If t Is Nothing Then Return
+            If t.Item1 IsNot Host.Docs.Active Then Host.Activate(t.Item1) : Return
+            Dim v As Double() = t.Item1.ShownView(), s As Double = Scale(v, t.Item2), f As Double = If(e.Button = MouseButtons.Right, 1.25, 0.8)
+            Dim x As Double = (v(0) + v(2)) / 2 + (e.X - t.Item2.X - t.Item2.Width / 2) / s, y As Double = (v(1) + v(3)) / 2 - (e.Y - t.Item2.Y - t.Item2.Height / 2) / s
+            Dim w As Double = (v(2) - v(0)) * f / 2, h As Double = (v(3) - v(1)) * f / 2
+            t.Item1.View = {x - w, y - h, x + w, y + h}
+            Canvas.Invalidate()
         End Sub
     End Class
 

@@ -1,0 +1,207 @@
+Imports Autodesk.AutoCAD.ApplicationServices
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports Acad = Autodesk.AutoCAD.ApplicationServices.Application
+
+''' <summary>
+''' 主菜单（MainMenu 下拉 MainMenuS）、收藏夹（WorkGroup）、异常关闭的文件和同步滚动。
+''' </summary>
+Partial Public Class DocumentsTabPanel
+    ''' <summary>WorkGroup 弹出的收藏夹菜单，每次弹出时按 Com.WGS 重建。</summary>
+    Friend FavMenu As New ContextMenuStrip
+
+    Public Sub New()
+        InitializeComponent()
+        MainMenu.DropDown = MainMenuS
+        Crashdeal.DropDown = CrashFiles
+        ' 设计器中禁用；悬浮菜单设置只能从这里打开
+        MouseMenu.Enabled = True
+    End Sub
+
+    ''' <summary>各标签的图纸，按标签顺序；SkipLocked 时略过锁定的标签。</summary>
+    Private Function TabDocs(ByVal SkipLocked As Boolean) As Document()
+        Return Tabs().Where(Function(T) Not (SkipLocked AndAlso T.Locked)).Select(Function(T) CType(T.Tag.doc, Document)).ToArray()
+    End Function
+
+    ''' <summary>保存图纸；未命名的先询问文件名，取消时返回 False。</summary>
+    Private Function SaveDwg(ByVal Doc As Document) As Boolean
+        Dim Path As String = Doc.GetAcadDocument.FullName
+        If Path = "" Then
+            Using D As New SaveFileDialog With {.FileName = IO.Path.GetFileName(Doc.Name), .Filter = "AutoCAD 图形 (*.dwg)|*.dwg"}
+                If D.ShowDialog() <> DialogResult.OK Then Return False
+                Path = D.FileName
+            End Using
+        End If
+        Using Doc.LockDocument()
+            Doc.Database.SaveAs(Path, DwgVersion.Current)
+        End Using
+        Return True
+    End Function
+
+    ''' <summary>打开图纸；已打开的切换过去。</summary>
+    Friend Sub OpenDwgFile(ByVal FileName As String)
+        For Each D As Document In Acad.DocumentManager
+            If String.Equals(D.Name, FileName, StringComparison.OrdinalIgnoreCase) Then Acad.DocumentManager.MdiActiveDocument = D : Exit Sub
+        Next
+        Try
+            Acad.DocumentManager.Open(FileName, False)
+        Catch ex As Exception
+            MsgBox(ex.Message, 64, "无法打开文件")
+        End Try
+    End Sub
+
+    Private Sub SaveAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAll.Click
+        For Each D As Document In TabDocs(False)
+            SaveDwg(D)
+        Next
+    End Sub
+
+    ''' <summary>保存并关闭、不保存关闭：锁定的标签保留。</summary>
+    Private Sub CloseAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAndCloseAll.Click, CloseNotSave.Click
+        For Each D As Document In TabDocs(True)
+            If sender Is CloseNotSave OrElse SaveDwg(D) Then D.CloseAndDiscard()
+        Next
+    End Sub
+
+    ''' <summary>（全部保存后）关闭所有图纸并退出 AutoCAD；有图纸未能保存则不退出。</summary>
+    Private Sub Exit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAllThenExit.Click, NoSaveThenExit.Click
+        Dim Ds As Document() = TabDocs(False)
+        If sender Is SaveAllThenExit AndAlso Not Ds.All(AddressOf SaveDwg) Then Exit Sub
+        For Each D As Document In Ds
+            D.CloseAndDiscard()
+        Next
+        Acad.Quit()
+    End Sub
+
+    Private Sub ShowAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowAll.Click
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            Tb.Visible = True
+        Next
+        RefreshTabs()
+    End Sub
+
+    ''' <summary>异常关闭的文件（CrashFileList）列在 CrashFiles 中，没有时不可用。</summary>
+    Private Sub MainMenuS_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MainMenuS.Opening
+        Do While CrashFiles.Items.Count > 2
+            CrashFiles.Items(2).Dispose()
+        Loop
+        If CrashFileList IsNot Nothing Then
+            For Each F As String In CrashFileList
+                CrashFiles.Items.Add(F, Nothing, Sub() OpenCrashFile(F))
+            Next
+        End If
+        Crashdeal.Enabled = CrashFiles.Items.Count > 2
+    End Sub
+
+    Private Sub OpenAllCrashfiles_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenAllCrashfiles.Click
+        For Each F As String In CrashFileList.ToArray()
+            OpenCrashFile(F)
+        Next
+    End Sub
+
+    Private Sub OpenCrashFile(ByVal F As String)
+        CrashFileList.Remove(F)
+        OpenDwgFile(F)
+    End Sub
+
+    ''' <summary>收藏夹：点击打开，"移除"中点击移除。</summary>
+    Private Sub WorkGroup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WorkGroup.Click
+        FavMenu.Items.Clear()
+        Dim Rm As New ToolStripMenuItem("移除")
+        For Each F As String In Com.WGS.Files
+            FavMenu.Items.Add(IO.Path.GetFileName(F), Nothing, Sub() OpenDwgFile(F)).ToolTipText = F
+            Rm.DropDownItems.Add(IO.Path.GetFileName(F), Nothing, Sub() Com.WGS.Remove(F)).ToolTipText = F
+        Next
+        If FavMenu.Items.Count = 0 Then
+            FavMenu.Items.Add("收藏夹中没有文件").Enabled = False
+        Else
+            FavMenu.Items.Add(New ToolStripSeparator)
+            FavMenu.Items.Add(Rm)
+        End If
+        FavMenu.Show(MenuBa, WorkGroup.Bounds.Left, WorkGroup.Bounds.Bottom)
+    End Sub
+
+    ''' <summary>添加收藏时收藏夹按钮的动画（Com.WG）。</summary>
+    Friend Sub FlashWorkGroup()
+        Dim N As Integer = 0
+        Dim T As New Timer With {.Interval = 60}
+        AddHandler T.Tick, Sub()
+                               WorkGroup.Image = Com.WG({1, 2, 3, 2, 1, 0}(N))
+                               N += 1
+                               If N = 6 Then T.Dispose()
+                           End Sub
+        T.Start()
+    End Sub
+
+    ''' <summary>同步滚动开关；开启时显示平铺和校准基准点。</summary>
+    Private Sub SynViewButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SynViewButton.Click
+        SynViewButton.Checked = Not SynViewButton.Checked
+        PareToStyle.Visible = SynViewButton.Checked
+        SetSynPoint.Visible = SynViewButton.Checked
+        If SynDocs Is Nothing Then SynDocs = New SynDocs
+        SynDocs.Last = Nothing
+        SynTimer.Enabled = SynViewButton.Checked
+    End Sub
+
+    Private Sub SynTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles SynTimer.Tick
+        Try
+            SynDocs.Follow()
+        Catch ex As Exception
+            If SynViewButton.Checked Then SynViewButton.PerformClick()
+            MsgBox(ex.Message, 64, "同步滚动已关闭")
+        End Try
+    End Sub
+
+    ''' <summary>像 SYSWINDOWS 一样水平或垂直平铺图纸窗口。</summary>
+    Private Sub PareTo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PareToH.Click, PareToV.Click
+        Acad.DocumentManager.MdiActiveDocument.SendStringToExecute("_SYSWINDOWS " & If(sender Is PareToH, "_H ", "_V "), True, False, False)
+    End Sub
+
+    ''' <summary>各图纸都以原点为基准点，按当前图纸重新对齐。</summary>
+    Private Sub SameSynPoint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SameSynPoint.Click
+        SynDocs.Clear()
+        SynDocs.LastSize = Double.NaN
+    End Sub
+
+    Private Sub CustomSynPoint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CustomSynPoint.Click
+        Acad.DocumentManager.MdiActiveDocument.SendStringToExecute("setsynpoint ", True, False, False)
+    End Sub
+
+    Private Sub ClipB_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ClipB.Click
+        Acad.DocumentManager.MdiActiveDocument.SendStringToExecute("CLIPBOARD ", True, False, False)
+    End Sub
+
+    Private Sub CoPlotButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CoPlotButton.Click
+        If CoplotClass.PlotForm Is Nothing Then
+            CoplotClass.PlotForm = New CoPlotForm
+            Acad.ShowModelessDialog(CoplotClass.PlotForm)
+        Else
+            CoplotClass.PlotForm.Activate()
+        End If
+    End Sub
+
+    Private Sub MouseMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MouseMenu.Click
+        If MouseMenuMod.MMS Is Nothing Then
+            MouseMenuMod.MMS = New MouseMenuSettting
+            Acad.ShowModelessDialog(MouseMenuMod.MMS)
+        Else
+            MouseMenuMod.MMS.Activate()
+        End If
+    End Sub
+
+    Private Sub MouseGesture_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MouseGesture.Click
+        Using G As New GestureForm
+            G.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub AboutTab_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Settings.Click, AboutTab.Click
+        Using A As New Global.AutoCAD_DuoTab.AboutTab
+            A.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub LocalMsg_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LocalMsg.Click
+        Global.AutoCAD_DuoTab.UDP.UDPSet = New LocalWorkSet
+        Global.AutoCAD_DuoTab.UDP.UDPSet.ShowDialog()
+    End Sub
+End Class

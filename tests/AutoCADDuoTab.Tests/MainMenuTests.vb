@@ -1,0 +1,176 @@
+Imports AcadStandIn
+Imports Autodesk.AutoCAD.ApplicationServices
+Imports Autodesk.AutoCAD.Geometry
+Imports AutoCAD_DuoTab
+
+''' <summary>J5: the main menu, the favourites, the files of an abnormal exit and synchronised views.</summary>
+Public Class MainMenuTests
+    Private Shared Function TP() As DocumentsTabPanel
+        Return Com.TP
+    End Function
+
+    Private Shared Function Doc(ByVal name As String) As Document
+        Return Application.DocumentManager.Cast(Of Document)().First(Function(d) IO.Path.GetFileName(d.Name) = name)
+    End Function
+
+    Private Shared Function OpenNames() As String()
+        Return Application.DocumentManager.Cast(Of Document)().Select(Function(d) IO.Path.GetFileName(d.Name)).ToArray()
+    End Function
+
+    Private Shared Function CenterOf(ByVal name As String) As Point2d
+        Return Doc(name).Editor.GetCurrentView().CenterPoint
+    End Function
+
+    <Fact>
+    Public Sub SaveAllSavesEveryDrawingAndCloseNotSaveSparesTheLockedTab()
+        Run(Sub()
+                Dim files As String() = {"frames.dwg", "plain.dwg", "polyframes.dwg"}
+                Start(files)
+                Assert.Same(TP.MainMenuS, TP.MainMenu.DropDown)
+                For Each f As String In files
+                    IO.File.Delete(Sample(f))
+                Next
+                TP.SaveAll.PerformClick()
+                Assert.True(files.All(Function(f) IO.File.Exists(Sample(f))))
+                TP.DocsPanels.Items.OfType(Of ToolstripButtonWithCloseButton)().First(Function(t) t.Tag.doc Is Doc("plain.dwg")).Locked = True
+                TP.CloseNotSave.PerformClick()
+                Pump()
+                Assert.Equal({"plain.dwg"}, OpenNames())
+                Assert.Equal(1, TP.DocsPanels.Items.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnUnnamedDrawingNotGivenANameIsKeptOpenAndStopsTheSavingExit()
+        Run(Sub()
+                Start({"plain.dwg"})
+                Application.DocumentManager.Add("")
+                Pump()
+                TP.SaveAllThenExit.PerformClick()
+                Assert.Equal(2, Application.DocumentManager.Count)
+                TP.SaveAndCloseAll.PerformClick()
+                Assert.Equal({"Drawing1.dwg"}, OpenNames())
+                TP.NoSaveThenExit.PerformClick()
+                Assert.Equal(0, Application.DocumentManager.Count)
+                Assert.True(Host.MainForm.IsDisposed)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheDrawingsLeftOpenByAnAbnormalExitAreListedAndReopened()
+        Run(Sub()
+                Start({"plain.dwg"})
+                Application.DocumentManager.Open(Sample("frames.dwg"))
+                ' The stand-in is started again without quitting, as after a crash.
+                Host.Start({"/ld", AddInPath(), Sample("polyframes.dwg")})
+                Pump()
+                TP.MainMenu.ShowDropDown()
+                Pump()
+                Assert.True(TP.Crashdeal.Enabled)
+                Assert.Equal({Sample("plain.dwg"), Sample("frames.dwg")}, TP.CrashFiles.Items.Cast(Of ToolStripItem)().Skip(2).Select(Function(i) i.Text))
+                TP.CrashFiles.Items(3).PerformClick()
+                Assert.Equal({"polyframes.dwg", "frames.dwg"}, OpenNames())
+                TP.OpenAllCrashfiles.PerformClick()
+                Assert.Equal({"polyframes.dwg", "frames.dwg", "plain.dwg"}, OpenNames())
+                TP.MainMenu.HideDropDown()
+                TP.MainMenu.ShowDropDown()
+                Pump()
+                Assert.False(TP.Crashdeal.Enabled)
+                TP.MainMenu.HideDropDown()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OtherDrawingsFollowTheActiveViewEachOffsetByItsBasePoint()
+        Run(Sub()
+                Start({"frames.dwg", "plain.dwg"})
+                TP.SynViewButton.PerformClick()
+                Assert.True(TP.PareToStyle.Available AndAlso TP.SetSynPoint.Available)
+                Host.Queue("10,20")
+                TP.CustomSynPoint.PerformClick()
+                Pump()
+                Assert.Equal(New Point3d(10, 20, 0), TP.SynDocs(Doc("plain.dwg")))
+                Application.AcadApplication.ZoomWindow(New Double() {0, 0, 0}, New Double() {40, 30, 0})
+                Pump(300)
+                Assert.Equal(New Point2d(20 - 10, 15 - 20), CenterOf("frames.dwg"))
+                Assert.Equal(30.0, Doc("frames.dwg").Editor.GetCurrentView().Height)
+                TP.PareToV.PerformClick()
+                Pump()
+                Assert.Contains("Arrange icons]: _V", Host.History)
+                TP.SynViewButton.PerformClick()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheDrawingSwitchedToLeadsAndTheOriginBaseRealignsAtOnce()
+        Run(Sub()
+                Start({"frames.dwg", "plain.dwg"})
+                TP.SynViewButton.PerformClick()
+                Host.Queue("10,20")
+                Host.Command("setsynpoint")
+                Dim before As Point2d = CenterOf("plain.dwg")
+                Application.DocumentManager.MdiActiveDocument = Doc("frames.dwg")
+                Pump(300)
+                Assert.Equal(before, CenterOf("plain.dwg"))
+                Application.AcadApplication.ZoomWindow(New Double() {100, 100, 0}, New Double() {140, 130, 0})
+                Pump(300)
+                Assert.Equal(New Point2d(130, 135), CenterOf("plain.dwg"))
+                TP.SameSynPoint.PerformClick()
+                Pump(300)
+                Assert.Equal(New Point2d(120, 115), CenterOf("plain.dwg"))
+                TP.SynViewButton.PerformClick()
+                Application.AcadApplication.ZoomExtents()
+                Pump(300)
+                Assert.Equal(New Point2d(120, 115), CenterOf("plain.dwg"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FavouritesAreKeptInOrderOpenedAndRemoved()
+        Run(Sub()
+                Start({"plain.dwg"})
+                Dim files As New List(Of String) From {Sample("frames.dwg")}
+                files.AddRange(Enumerable.Range(1, 10).Select(Function(i) Sample("f" & i & ".dwg")))
+                For Each f As String In files.Concat(files)
+                    Com.WGS.Add(f)
+                Next
+                Assert.Equal(files, New FavGroup().Files)
+                TP.WorkGroup.PerformClick()
+                TP.FavMenu.Items(0).PerformClick()
+                Pump()
+                Assert.Equal(Sample("frames.dwg"), Application.DocumentManager.MdiActiveDocument.Name)
+                CType(TP.FavMenu.Items.Cast(Of ToolStripItem)().Last(), ToolStripMenuItem).DropDownItems(0).PerformClick()
+                TP.FavMenu.Close()
+                Assert.Equal(files.Skip(1), New FavGroup().Files)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheToolItemsOpenTheirFormsAndCommands()
+        Run(Sub()
+                Start({"plain.dwg"})
+                CommonUse.ClipBoardPanel = Nothing
+                TP.ClipB.PerformClick()
+                Pump()
+                Assert.NotNull(CommonUse.ClipBoardPanel)
+                Dialogs.Clear() ' the palette's clipboard listener is user32 (Windows only)
+                CoplotClass.PlotForm = Nothing
+                TP.CoPlotButton.PerformClick()
+                Dim plot As CoPlotForm = CoplotClass.PlotForm
+                TP.CoPlotButton.PerformClick()
+                Assert.Same(plot, CoplotClass.PlotForm)
+                Assert.True(plot.Visible)
+                MouseMenuMod.MMS = Nothing
+                TP.MouseMenu.PerformClick()
+                Dim mm As MouseMenuSettting = MouseMenuMod.MMS
+                TP.MouseMenu.PerformClick()
+                Assert.Same(mm, MouseMenuMod.MMS)
+                Assert.True(mm.Visible)
+                TP.Settings.PerformClick()
+                TP.AboutTab.PerformClick()
+                TP.MouseGesture.PerformClick()
+                TP.LocalMsg.PerformClick()
+                Assert.Equal({"关于 DuoTab", "关于 DuoTab", "鼠标手势", "工作组通信设置"}, Dialogs)
+            End Sub)
+    End Sub
+End Class
