@@ -326,6 +326,7 @@ Partial Public Class DocumentsTabPanel
                 If String.Equals(IO.Path.GetDirectoryName(CType(DocsPanels.Items(I), ToolstripButtonWithCloseButton).FileName), Dir, StringComparison.OrdinalIgnoreCase) Then At = I + 1 : Exit For
             Next
         End If
+        If SaveRemarkName Then Tb.Remark = StoredRemark(Tb.FileName)
         DocsPanels.Items.Insert(At, Tb)
         AddHandler Tb.MouseEnter, AddressOf Tab_MouseEnter
         AddHandler Tb.MouseLeave, AddressOf Tab_MouseLeave
@@ -346,9 +347,11 @@ Partial Public Class DocumentsTabPanel
         For Each Tb As ToolstripButtonWithCloseButton In Tabs()
             If Tb.Tag.doc.Database Is sender AndAlso Not String.Equals(Tb.FileName, e.FileName, StringComparison.OrdinalIgnoreCase) Then
                 crashs.DeleteValue(Tb.FileName, False)
+                If SaveRemarkName Then Tb.Remark = StoredRemark(e.FileName)
             End If
         Next
         RecordCrash(e.FileName)
+        If SaveBak Then MakeBak(e.FileName)
         RefreshTabs()
     End Sub
 
@@ -531,5 +534,261 @@ Partial Public Class DocumentsTabPanel
         ElseIf B.Right + Panel2Left > Panel1.Width Then
             ScrollTo(Panel1.Width - B.Right)
         End If
+    End Sub
+
+    ' ---------------- 标签菜单 Rmenu（右击标签时 WhosParent 为该标签） ----------------
+
+    <DllImport("shell32.dll", CharSet:=CharSet.Unicode)> _
+    Private Shared Function SHObjectProperties(ByVal hwnd As IntPtr, ByVal shopObjectType As Integer, ByVal pszObjectName As String, ByVal pszPropertyPage As String) As Boolean
+    End Function
+
+    Private Function Tab() As ToolstripButtonWithCloseButton
+        Return WhosParent
+    End Function
+
+    ''' <summary>菜单所作用的标签：右击的标签已被选中时为所有选中的标签，否则只是它。</summary>
+    Private Function Targets() As ToolstripButtonWithCloseButton()
+        If Tab().Chosen Then Return Tabs().Where(Function(T) T.Chosen).ToArray()
+        Return New ToolstripButtonWithCloseButton() {Tab()}
+    End Function
+
+    ''' <summary>
+    ''' 按右击的标签准备菜单：要有文件才能用的项、锁定/图标显示的勾、备注名、已安装的 AutoCAD、同目录的图纸、可移动磁盘。
+    ''' </summary>
+    Private Sub Rmenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Rmenu.Opening
+        If Tab() Is Nothing OrElse Tab().IsDisposed Then e.Cancel = True : Exit Sub
+        Dim FileName As String = Tab().FileName
+        Dim HasFile As Boolean = IO.File.Exists(FileName)
+        For Each It As ToolStripItem In New ToolStripItem() {ShowInDirs, CopyToSys, MakeABak, PasteToSTicks, SendMeTo, ShowSysPro}
+            It.Enabled = HasFile
+        Next
+        LockMe.Checked = Tab().Locked
+        OnlyICON.Checked = Tab().OnlyIcon
+        SetRemark.Text = If(Tab().Remark = "", "设置备注名", Tab().Remark)
+
+        If CADsList Is Nothing Then CADsList = FindCADs()
+        OpenInNewProcess.DropDownItems.Clear()
+        If CADsList.Count > 1 Then
+            For Each C As CADs In CADsList
+                OpenInNewProcess.DropDownItems.Add(C.Name, Nothing, Sub() OpenInCAD(C)).ToolTipText = C.Exe
+            Next
+        End If
+        OpenInNewProcess.Enabled = HasFile AndAlso CADsList.Count > 0
+
+        MoreDwgs.DropDownItems.Clear()
+        If HasFile Then
+            For Each F As String In IO.Directory.GetFiles(IO.Path.GetDirectoryName(FileName), "*.dwg")
+                If Not String.Equals(F, FileName, StringComparison.OrdinalIgnoreCase) Then MoreDwgs.DropDownItems.Add(IO.Path.GetFileName(F), Nothing, Sub() OpenDwgFile(F))
+            Next
+        End If
+        MoreDwgs.Enabled = MoreDwgs.DropDownItems.Count > 0
+
+        Do While RemoteDisk.Items.Count > 1
+            RemoteDisk.Items(1).Dispose()
+        Loop
+        For Each D As IO.DriveInfo In IO.DriveInfo.GetDrives()
+            If D.DriveType = IO.DriveType.Removable AndAlso D.IsReady Then RemoteDisk.Items.Add(D.Name & " " & D.VolumeLabel, Nothing, Sub() SendTo(D.RootDirectory.FullName))
+        Next
+        Nothins.Visible = RemoteDisk.Items.Count = 1
+    End Sub
+
+    ''' <summary>在资源管理器中打开图纸所在的文件夹并选中它。</summary>
+    Private Sub ShowInDirs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowInDirs.Click
+        Try
+            Shell("Explorer /select,""" & Tab().FileName & """")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub SaveMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveMe.Click
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            SaveDwg(T.Tag.doc)
+        Next
+    End Sub
+
+    ''' <summary>另存为：图纸改用新文件名（保存完成后标签显示新名称）。</summary>
+    Private Sub SaveMeAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveMeAs.Click
+        Dim Doc As Document = Tab().Tag.doc
+        Using D As New SaveFileDialog With {.Filter = "AutoCAD 图形 (*.dwg)|*.dwg", .FileName = IO.Path.GetFileName(Doc.Name)}
+            If IO.File.Exists(Doc.Name) Then D.InitialDirectory = IO.Path.GetDirectoryName(Doc.Name)
+            If D.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Using Doc.LockDocument()
+                Doc.Database.SaveAs(D.FileName, DwgVersion.Current)
+            End Using
+        End Using
+    End Sub
+
+    Private Sub CloseMeExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseMeExit.Click
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            Dim Doc As Document = T.Tag.doc
+            If SaveDwg(Doc) Then Doc.CloseAndDiscard()
+        Next
+    End Sub
+
+    Private Sub DisCardMeExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DisCardMeExit.Click
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            CType(T.Tag.doc, Document).CloseAndDiscard()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 在图纸旁做一个备份：文件名带上时间（同一秒内再加序号），以后的备份不会覆盖它。返回备份的文件名。
+    ''' </summary>
+    Friend Function MakeBak(ByVal FileName As String) As String
+        Dim Bak As String = IO.Path.Combine(IO.Path.GetDirectoryName(FileName), IO.Path.GetFileNameWithoutExtension(FileName) & "_" & Now.ToString("yyyyMMdd_HHmmss"))
+        Dim B As String = Bak & ".bak", N As Integer = 1
+        Do While IO.File.Exists(B)
+            N += 1
+            B = Bak & "_" & N & ".bak"
+        Loop
+        IO.File.Copy(FileName, B)
+        Return B
+    End Function
+
+    Private Sub MakeABak_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MakeABak.Click
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            If IO.File.Exists(T.FileName) Then MakeBak(T.FileName)
+        Next
+    End Sub
+
+    ''' <summary>把图纸文件作为文件复制到系统剪贴板（可在资源管理器中粘贴）。</summary>
+    Private Sub CopyToSys_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToSys.Click
+        Dim Fs As New System.Collections.Specialized.StringCollection
+        Fs.AddRange(Targets().Select(Function(T) T.FileName).Where(AddressOf IO.File.Exists).ToArray())
+        DropFile = New DataObject
+        DropFile.SetFileDropList(Fs)
+        Clipboard.SetDataObject(DropFile, True)
+    End Sub
+
+    ''' <summary>
+    ''' 已安装的 AutoCAD：注册表 Software\Autodesk\AutoCAD\R*\ACAD-* 中 AcadLocation 下有 acad.exe 的产品（先本机，后当前用户）。
+    ''' </summary>
+    Private Function FindCADs() As List(Of CADs)
+        Dim L As New List(Of CADs)
+        For Each Root As RegistryKey In New RegistryKey() {Registry.LocalMachine, Registry.CurrentUser}
+            Using A As RegistryKey = Root.OpenSubKey("Software\Autodesk\AutoCAD")
+                If A Is Nothing Then Continue For
+                For Each R As String In A.GetSubKeyNames()
+                    Using RK As RegistryKey = A.OpenSubKey(R)
+                        For Each P As String In RK.GetSubKeyNames()
+                            Using PK As RegistryKey = RK.OpenSubKey(P)
+                                Dim Loc As String = PK.GetValue("AcadLocation", "")
+                                If Loc = "" Then Continue For
+                                Dim Exe As String = IO.Path.Combine(Loc, "acad.exe")
+                                If IO.File.Exists(Exe) AndAlso Not L.Exists(Function(C) String.Equals(C.Exe, Exe, StringComparison.OrdinalIgnoreCase)) Then
+                                    L.Add(New CADs With {.Name = PK.GetValue("ProductName", "AutoCAD " & R), .Exe = Exe})
+                                End If
+                            End Using
+                        Next
+                    End Using
+                Next
+            End Using
+        Next
+        Return L
+    End Function
+
+    ''' <summary>在另一个 AutoCAD 进程中打开图纸；设置了"在新进程打开前保存"时先保存。</summary>
+    Private Sub OpenInCAD(ByVal C As CADs)
+        Dim Tb As ToolstripButtonWithCloseButton = Tab()
+        Using Reg As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(AppKeyName)
+            If Reg.GetValue("SaveOrNotInNewProcess", 0) = 1 Then SaveDwg(Tb.Tag.doc)
+        End Using
+        Try
+            Process.Start(C.Exe, """" & Tb.FileName & """")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub OpenInNewProcess_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenInNewProcess.Click
+        If OpenInNewProcess.DropDownItems.Count = 0 AndAlso CADsList.Count = 1 Then OpenInCAD(CADsList(0))
+    End Sub
+
+    Private Sub PasteToSTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PasteToSTicks.Click
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            If IO.File.Exists(T.FileName) Then Com.WGS.Add(T.FileName)
+        Next
+    End Sub
+
+    ''' <summary>锁定（再点解锁）：锁定的标签没有关闭按钮，不被全部关闭、关闭其它与中键关闭。</summary>
+    Private Sub LockMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LockMe.Click
+        Dim L As Boolean = Not Tab().Locked
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            T.Locked = L
+        Next
+        RefreshTabs()
+    End Sub
+
+    ''' <summary>隐藏标签（主菜单"取消隐藏"重新显示）。</summary>
+    Private Sub hideMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles hideMe.Click
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            T.Visible = False
+        Next
+        RefreshTabs()
+    End Sub
+
+    Private Sub OnlyICON_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OnlyICON.Click
+        Dim O As Boolean = Not Tab().OnlyIcon
+        For Each T As ToolstripButtonWithCloseButton In Targets()
+            T.OnlyIcon = O
+        Next
+        RefreshTabs()
+    End Sub
+
+    ''' <summary>全选，或选中与右击的图纸同一目录的标签。点击标签取消选择。</summary>
+    Private Sub Choose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ChooseAll.Click, ChooseChain.Click
+        Dim Dir As String = IO.Path.GetDirectoryName(Tab().FileName)
+        For Each T As ToolstripButtonWithCloseButton In Tabs()
+            T.Chosen = sender Is ChooseAll OrElse String.Equals(IO.Path.GetDirectoryName(T.FileName), Dir, StringComparison.OrdinalIgnoreCase)
+        Next
+        DocsPanels.Invalidate()
+    End Sub
+
+    ''' <summary>备注名（空为取消）；保存备注名时按文件记在注册表 Remarks 下，再次打开该文件时显示。</summary>
+    Private Sub SetRemark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetRemark.Click
+        Dim Tb As ToolstripButtonWithCloseButton = Tab()
+        Tb.Remark = InputBox("备注名（留空则显示文件名）：", "设置备注名", Tb.Remark).Trim
+        If SaveRemarkName AndAlso IO.Path.IsPathRooted(Tb.FileName) Then
+            Using K As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\Remarks")
+                If Tb.Remark = "" Then K.DeleteValue(Tb.FileName, False) Else K.SetValue(Tb.FileName, Tb.Remark)
+            End Using
+        End If
+        RefreshTabs()
+    End Sub
+
+    Private Function StoredRemark(ByVal FileName As String) As String
+        Using K As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\Remarks")
+            Return K.GetValue(FileName, "")
+        End Using
+    End Function
+
+    ''' <summary>发送到可移动磁盘的根目录。</summary>
+    Private Sub SendTo(ByVal Root As String)
+        Try
+            For Each T As ToolstripButtonWithCloseButton In Targets()
+                IO.File.Copy(T.FileName, IO.Path.Combine(Root, IO.Path.GetFileName(T.FileName)), True)
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>关闭其它未锁定的图纸（像 AutoCAD 关闭图纸那样）。</summary>
+    Private Sub CloseOthers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseOthers.Click
+        Dim Keep() As ToolstripButtonWithCloseButton = Targets()
+        For Each T As ToolstripButtonWithCloseButton In Tabs()
+            If Not Keep.Contains(T) AndAlso Not T.Locked Then CloseTab(T)
+        Next
+    End Sub
+
+    ''' <summary>Windows 的文件属性对话框（shell32）。</summary>
+    Private Sub ShowSysPro_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowSysPro.Click
+        Try
+            ' SHOP_FILEPATH
+            SHObjectProperties(Handle, 2, Tab().FileName, Nothing)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 End Class
