@@ -67,8 +67,9 @@ Public Class MainMenuTests
                 TP.MainMenu.ShowDropDown()
                 Pump()
                 Assert.True(TP.Crashdeal.Enabled)
-                Assert.Equal({Sample("plain.dwg"), Sample("frames.dwg")}, TP.CrashFiles.Items.Cast(Of ToolStripItem)().Skip(2).Select(Function(i) i.Text))
-                TP.CrashFiles.Items(3).PerformClick()
+                ' Mono's registry lists values in no fixed order.
+                Assert.Equal({Sample("frames.dwg"), Sample("plain.dwg")}, TP.CrashFiles.Items.Cast(Of ToolStripItem)().Skip(2).Select(Function(i) i.Text).OrderBy(Function(t) t))
+                TP.CrashFiles.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = Sample("frames.dwg")).PerformClick()
                 Assert.Equal({"polyframes.dwg", "frames.dwg"}, OpenNames())
                 TP.OpenAllCrashfiles.PerformClick()
                 Assert.Equal({"polyframes.dwg", "frames.dwg", "plain.dwg"}, OpenNames())

@@ -48,6 +48,8 @@ Public Module TestHost
                            Catch ex As Exception
                                failure = ex
                            Finally
+                               ' Leave no registered add-in behind for a stand-in started by hand.
+                               Registry.CurrentUser.DeleteSubKeyTree(Host.ProductKey, False)
                                done.Set()
                            End Try
                        End Sub, Nothing)
@@ -73,6 +75,9 @@ Public Module TestHost
     End Function
 
     Private Sub Launch(ByVal withAddIn As Boolean, ByVal drawings As String(), ByVal settings() As Object)
+        ' The last session's strip would keep its timers running into this one.
+        If AutoCAD_DuoTab.Com.TP IsNot Nothing Then AutoCAD_DuoTab.Com.TP.Dispose()
+        AutoCAD_DuoTab.Com.TP = Nothing
         Registry.CurrentUser.DeleteSubKeyTree(Host.ProductKey, False)
         Using k As RegistryKey = Registry.CurrentUser.CreateSubKey(AppKeyName)
             k.SetValue("BASEST", 0)
