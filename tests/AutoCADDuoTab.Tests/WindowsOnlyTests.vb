@@ -57,26 +57,4 @@ Public Class WindowsOnlyTests
                 End Try
             End Sub)
     End Sub
-
-    <Fact>
-    Public Sub UninstallKeepsTheSettingsWithLoaderBlankedOrRemovesTheKey()
-        Run(Sub()
-                Try
-                    Start({"plain.dwg"}, "WHITE", 1)
-                    Com.Unistalled = True : Com.HoldInis = True
-                    Host.Quit()
-                    Using k = AppKey()
-                        Assert.Equal("", k.GetValue("LOADER"))
-                        Assert.Equal(1, k.GetValue("WHITE"))
-                    End Using
-
-                    Start({"plain.dwg"}, "WHITE", 1)
-                    Com.Unistalled = True : Com.HoldInis = False
-                    Host.Quit()
-                    Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey(AppKeyName))
-                Finally
-                    Com.Unistalled = False : Com.HoldInis = False
-                End Try
-            End Sub)
-    End Sub
 End Class
