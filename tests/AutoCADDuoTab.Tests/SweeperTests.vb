@@ -1,4 +1,5 @@
 Imports AutoCAD_DuoTab
+Imports Autodesk.AutoCAD.ApplicationServices
 
 ''' <summary>J9: AutoSweeper, at the start and on its own rules.</summary>
 Public Class SweeperTests
@@ -9,6 +10,18 @@ Public Class SweeperTests
                 Start({"plain.dwg"}, "AutoSweeper", New String() {"acad.lsp"}, "AutoSweeperHandle", 2)
                 Assert.False(IO.File.Exists(Sample("acad.lsp")))
                 Assert.True(IO.File.Exists(Sample("acad.lsp!")))
+                Assert.Contains(Dialogs, Function(d) d.StartsWith("AutoSweeper确认"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningADrawingSweepsItsFolderFirstWithItsName()
+        Run(Sub()
+                Start({"plain.dwg"}, "AutoSweeper", New String() {"@me.lsp"})
+                IO.File.WriteAllText(Sample("frames.lsp"), "(virus)")
+                Application.DocumentManager.Open(Sample("frames.dwg"), False)
+                Pump()
+                Assert.False(IO.File.Exists(Sample("frames.lsp")))
                 Assert.Contains(Dialogs, Function(d) d.StartsWith("AutoSweeper确认"))
             End Sub)
     End Sub
