@@ -633,9 +633,9 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' 在图纸旁做一个备份：文件名带上时间（同一秒内再加序号），以后的备份不会覆盖它。返回备份的文件名。
+    ''' 在图纸旁做一个备份：文件名带上时间（同一秒内再加序号），以后的备份不会覆盖它。
     ''' </summary>
-    Friend Function MakeBak(ByVal FileName As String) As String
+    Private Sub MakeBak(ByVal FileName As String)
         Dim Bak As String = IO.Path.Combine(IO.Path.GetDirectoryName(FileName), IO.Path.GetFileNameWithoutExtension(FileName) & "_" & Now.ToString("yyyyMMdd_HHmmss"))
         Dim B As String = Bak & ".bak", N As Integer = 1
         Do While IO.File.Exists(B)
@@ -643,8 +643,7 @@ Partial Public Class DocumentsTabPanel
             B = Bak & "_" & N & ".bak"
         Loop
         IO.File.Copy(FileName, B)
-        Return B
-    End Function
+    End Sub
 
     Private Sub MakeABak_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MakeABak.Click
         For Each T As ToolstripButtonWithCloseButton In Targets()
@@ -711,11 +710,11 @@ Partial Public Class DocumentsTabPanel
         Next
     End Sub
 
-    ''' <summary>锁定（再点解锁）：锁定的标签没有关闭按钮，不被全部关闭、关闭其它与中键关闭。</summary>
-    Private Sub LockMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LockMe.Click
-        Dim L As Boolean = Not Tab().Locked
+    ''' <summary>锁定、图标显示（再点取消）：锁定的标签没有关闭按钮，不被全部关闭、关闭其它与中键关闭。</summary>
+    Private Sub LockMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LockMe.Click, OnlyICON.Click
+        Dim O As Boolean = Not CType(sender, ToolStripMenuItem).Checked
         For Each T As ToolstripButtonWithCloseButton In Targets()
-            T.Locked = L
+            If sender Is LockMe Then T.Locked = O Else T.OnlyIcon = O
         Next
         RefreshTabs()
     End Sub
@@ -724,14 +723,6 @@ Partial Public Class DocumentsTabPanel
     Private Sub hideMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles hideMe.Click
         For Each T As ToolstripButtonWithCloseButton In Targets()
             T.Visible = False
-        Next
-        RefreshTabs()
-    End Sub
-
-    Private Sub OnlyICON_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OnlyICON.Click
-        Dim O As Boolean = Not Tab().OnlyIcon
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            T.OnlyIcon = O
         Next
         RefreshTabs()
     End Sub

@@ -14,8 +14,6 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     Public Remark As String = ""
     ''' <summary>图纸的完整文件名（新图为 DrawingN.dwg），Refit 时更新；关闭事件按它找到标签。</summary>
     Friend FileName As String = ""
-    ''' <summary>标签文字被截短了。</summary>
-    Friend Shorted As Boolean
     ''' <summary>ShowVer 时文件的 DWG 版本（文件前六个字节经 Com.ConvertVersion），否则为空。</summary>
     Friend Ver As String = ""
     Dim P As DocumentsTabPanel
@@ -54,23 +52,6 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
             FileName = Doc.Name
         Catch ex As Exception
         End Try
-        Dim Lab As String = IO.Path.GetFileName(FileName)
-        If P.HideExtension Then Lab = IO.Path.GetFileNameWithoutExtension(FileName)
-        If Remark <> "" Then Lab = Remark
-        ' 长标签处理：截到最大标签宽度（像素），未设置宽度时截到平均宽度
-        Shorted = False
-        If P.ShortLab Then
-            Dim Max As Integer = If(P.ShortLabLength, P.MaxLabLength, P.Averagewidth)
-            If TextRenderer.MeasureText(Lab, Font).Width > Max Then
-                Shorted = True
-                Do While Lab.Length > 1 AndAlso TextRenderer.MeasureText(Lab & "…", Font).Width > Max
-                    Lab = Lab.Remove(Lab.Length - 1)
-                Loop
-                Lab &= "…"
-            End If
-        End If
-        Text = Lab
-
         Ver = ""
         If P.ShowVer Then
             Try
@@ -89,6 +70,27 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
             If Not P.FileIcon.Images.ContainsKey(IconKey) Then Com.GetFileIcon(IconKey)
         End If
 
+        Dim X As Integer = 6
+        If IconKey <> "" Then X += 18
+        VerX = X
+        If Ver <> "" Then X += TextRenderer.MeasureText(Ver, VerFont).Width
+        TextX = X
+
+        Dim Lab As String = IO.Path.GetFileName(FileName)
+        If P.HideExtension Then Lab = IO.Path.GetFileNameWithoutExtension(FileName)
+        If Remark <> "" Then Lab = Remark
+        ' 长标签处理：截到最大标签宽度（像素），未设置宽度时截到平均宽度（除去图标与版本所占的宽度）
+        If P.ShortLab Then
+            Dim Max As Integer = If(P.ShortLabLength, P.MaxLabLength, Math.Max(40, P.Averagewidth + 6 - TextX))
+            If TextRenderer.MeasureText(Lab, Font).Width > Max Then
+                Do While Lab.Length > 1 AndAlso TextRenderer.MeasureText(Lab & "…", Font).Width > Max
+                    Lab = Lab.Remove(Lab.Length - 1)
+                Loop
+                Lab &= "…"
+            End If
+        End If
+        Text = Lab
+
         Select Case P.PathTips
             Case PathTipsEnum.FullPath
                 ToolTipText = FileName
@@ -101,11 +103,6 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
                 ToolTipText = ""
         End Select
 
-        Dim X As Integer = 6
-        If IconKey <> "" Then X += 18
-        VerX = X
-        If Ver <> "" Then X += TextRenderer.MeasureText(Ver, VerFont).Width
-        TextX = X
         If Not OnlyIcon Then X += TextRenderer.MeasureText(Lab, Font).Width
         Size = New Size(X + 22, 22)
     End Sub

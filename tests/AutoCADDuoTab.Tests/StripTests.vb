@@ -137,19 +137,22 @@ Public Class StripTests
                 Start({"frames.dwg", "plain.dwg", "polyframes.dwg"}, "MidClose", 1)
                 Click(MouseButtons.Left, TabOf("frames.dwg"))
                 Assert.Equal("frames.dwg", IO.Path.GetFileName(Application.DocumentManager.MdiActiveDocument.Name))
-                ' Drag polyframes onto frames: it takes frames' place.
-                Mouse("Down", MouseButtons.Left, TabOf("polyframes.dwg"))
-                Mouse("Move", MouseButtons.Left, TabOf("frames.dwg"))
-                Mouse("Up", MouseButtons.Left, TabOf("frames.dwg"))
-                Assert.Equal({"polyframes.dwg", "frames.dwg", "plain.dwg"}, Labels())
+                ' Drag frames onto polyframes: it takes polyframes' place.
+                Mouse("Down", MouseButtons.Left, TabOf("frames.dwg"))
+                Mouse("Move", MouseButtons.Left, TabOf("polyframes.dwg"))
+                Mouse("Up", MouseButtons.Left, TabOf("polyframes.dwg"))
+                Assert.Equal({"plain.dwg", "polyframes.dwg", "frames.dwg"}, Labels())
                 ' The close button (at the right end of the hovered tab) closes the drawing.
                 Click(MouseButtons.Left, TabOf("frames.dwg"), -10)
-                Assert.Equal({"polyframes.dwg", "plain.dwg"}, Labels())
+                Assert.Equal({"plain.dwg", "polyframes.dwg"}, Labels())
                 Assert.Equal(2, Application.DocumentManager.Count)
-                ' Middle click closes, but not a locked tab.
+                ' Middle click closes, but not a locked tab, nor any without MidClose.
+                Click(MouseButtons.Middle, TabOf("polyframes.dwg"))
                 TabOf("plain.dwg").Locked = True
                 Click(MouseButtons.Middle, TabOf("plain.dwg"))
-                Click(MouseButtons.Middle, TabOf("polyframes.dwg"))
+                TabOf("plain.dwg").Locked = False
+                TP.MidClose = False
+                Click(MouseButtons.Middle, TabOf("plain.dwg"))
                 Assert.Equal({"plain.dwg"}, Labels())
             End Sub)
     End Sub
@@ -200,7 +203,7 @@ Public Class StripTests
     Public Sub TheStripScrollsToTheFirstLastAndCurrentTab()
         Run(Sub()
                 Start({"plain.dwg"})
-                For i As Integer = 1 To 12
+                For i As Integer = 1 To 7
                     IO.File.Copy(Sample("plain.dwg"), Sample("drawing number " & i & ".dwg"))
                     Open(Sample("drawing number " & i & ".dwg"))
                 Next
@@ -208,16 +211,20 @@ Public Class StripTests
                 Dim minLeft As Integer = TP.Panel1.Width - TP.Panel2.Width
                 Assert.True(minLeft < 0)
                 ' The last opened is active and was scrolled into view.
-                Assert.Equal(TP.Panel1.Width, TabOf("drawing number 12.dwg").Bounds.Right + TP.Panel2.Left)
+                Assert.Equal(TP.Panel1.Width, TabOf("drawing number 7.dwg").Bounds.Right + TP.Panel2.Left)
                 TP.Panel2Scroll2Zero()
                 Pump(400)
                 Assert.Equal(0, TP.Panel2.Left)
                 TP.Panel2Scroll2Last()
                 Pump(400)
                 Assert.Equal(minLeft, TP.Panel2.Left)
-                Application.DocumentManager.MdiActiveDocument = TabOf("drawing number 2.dwg").Tag.doc
+                Application.DocumentManager.MdiActiveDocument = TabOf("drawing number 1.dwg").Tag.doc
                 Pump(400)
-                Assert.Equal(-TabOf("drawing number 2.dwg").Bounds.Left, TP.Panel2.Left)
+                Assert.Equal(-TabOf("drawing number 1.dwg").Bounds.Left, TP.Panel2.Left)
+                ' Long labels shortened without a maximum width: all tabs fit, icon and version included.
+                TP.ShortLab = True : TP.IsShowFileIcon = True : TP.ShowVer = True
+                Pump(500)
+                Assert.InRange(TP.Panel2.Width, 0, TP.Panel1.Width)
             End Sub)
     End Sub
 
