@@ -22,10 +22,9 @@ Public Class LocalWorkSet : Inherits Form
         Me.Controls.AddRange(New Control() {New Label With {.Text = "本机工作名：", .Location = New Point(12, 15), .AutoSize = True}, NameBox,
             New Label With {.Text = "端口：", .Location = New Point(12, 45), .AutoSize = True}, PortBox,
             New Label With {.Text = "在线工作站：", .Location = New Point(12, 76), .AutoSize = True}, OnlineList, CeButton3, CeButton1, CeButton2})
-        UDP.UDPSet = Me
         UDP.LoadSet()
         NameBox.Text = UDP.WorkName
-        PortBox.Value = Math.Min(Math.Max(UDP.UsePort, PortBox.Minimum), PortBox.Maximum)
+        PortBox.Value = UDP.UsePort
         ShowOnline()
     End Sub
 

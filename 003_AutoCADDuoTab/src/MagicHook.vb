@@ -5,7 +5,6 @@
 ''' </summary>
 Module MagicHookMod
     Public Structure MagicHookStr
-        Public Keys As Keys
         Public Command As String
     End Structure
 
@@ -20,7 +19,6 @@ Module MagicHookMod
             Dim Cmd As String = Reg.GetValue(CInt(K).ToString, "")
             Reg.Close()
             If Cmd = "" Then Return False
-            S.Keys = K
             S.Command = Cmd
             Return True
         Catch ex As Exception

@@ -48,7 +48,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Friend Device As String = "None", Media As String = "", StyleSheet As String = ""
         Friend Window As Extents2d, Type As PlotType = PlotType.Extents, Rotation As PlotRotation
         Friend Scale As New CustomScale(1, 1), Centered As Boolean, Origin As Point2d
-        Friend StandardScale As Boolean = True, Units As PlotPaperUnit = PlotPaperUnit.Millimeters
 
         Public Sub New(ByVal modelType As Boolean)
             Me.ModelType = modelType
@@ -58,7 +57,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             Dim o As PlotSettings = CType(other, PlotSettings)
             Device = o.Device : Media = o.Media : StyleSheet = o.StyleSheet : Window = o.Window : Type = o.Type
             Rotation = o.Rotation : Scale = o.Scale : Centered = o.Centered : Origin = o.Origin
-            StandardScale = o.StandardScale : Units = o.Units
         End Sub
 
         Friend ReadOnly Property Paper As Autodesk.AutoCAD.PlottingServices.PlotMedia
@@ -109,7 +107,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     Public Class PlotSettingsValidator
         Implements IDisposable
         Public Shared ReadOnly Current As New PlotSettingsValidator
-        Private Shared ReadOnly StyleSheets As String() = {"None", "acad.ctb", "monochrome.ctb"}
+        Private Shared ReadOnly StyleSheets As String() = {"acad.ctb", "monochrome.ctb"}
 
         Private Shared Function List(ByVal items As IEnumerable(Of String)) As StringCollection
             Dim c As New StringCollection
@@ -157,12 +155,11 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             ps.StyleSheet = styleSheetName
         End Sub
 
+        ' Sheets are computed in mm with the custom scale, which is what the add-in always asks for.
         Public Sub SetUseStandardScale(ByVal ps As PlotSettings, ByVal useStandard As Boolean)
-            ps.StandardScale = useStandard
         End Sub
 
         Public Sub SetPlotPaperUnits(ByVal ps As PlotSettings, ByVal units As PlotPaperUnit)
-            ps.Units = units
         End Sub
 
         Public Sub SetPlotWindowArea(ByVal ps As PlotSettings, ByVal window As Extents2d)

@@ -51,10 +51,8 @@ Public Class ClipboardTests
                 CommonUse.DbMode = 1 : CommonUse.AllClip = 0 : CommonUse.SelSty = 0 : CommonUse.OneEyeMode = 0
                 OpenPalette()
                 Assert.Equal({0, 1, 1}, {CommonUse.DbMode, CommonUse.AllClip, CommonUse.SelSty})
-                c.ClipMode.PerformClick()
-                Using k = AppKey().OpenSubKey("ClipBoard")
-                    Assert.Equal(1, k.GetValue("DBMODE"))
-                End Using
+                Host.Command("CLIPBOARD")
+                Assert.False(CommonUse.ClipBoardPanel.Visible)
             End Sub)
     End Sub
 
@@ -65,19 +63,41 @@ Public Class ClipboardTests
                 Dim c As ClipBoardContent = OpenPalette()
                 c.MoreClip.PerformClick()
                 c.ClipMode.PerformClick()
-                For Each t As String In {"第一段文字", "second"}
-                    Clipboard.SetText(t)
+                For i As Integer = 1 To 25
+                    Clipboard.SetText("第" & i & "段")
                     ClipboardChanged(c)
                 Next
                 Dim entries = c.FlowLayoutPanel1.Controls.Cast(Of ClipLabel)().ToList()
-                Assert.Equal({"second", "第一段文字"}, entries.Select(Function(e) e.Text))
-                Assert.Equal("双击要粘贴的项 - 2/24", c.TitleLabel1.MyText)
+                Assert.Equal({"第25段", "第24段", "第2段"}, {entries(0).Text, entries(1).Text, entries.Last().Text})
+                Assert.Equal("双击要粘贴的项 - 24/24", c.TitleLabel1.MyText)
                 DoubleClick(entries(1))
-                Assert.Equal("第一段文字", Clipboard.GetText())
+                Assert.Equal("第24段", Clipboard.GetText())
                 ClipboardChanged(c)
-                Assert.Equal(2, c.FlowLayoutPanel1.Controls.Count)
+                Assert.Same(entries(0), c.FlowLayoutPanel1.Controls(0))
                 Assert.True(ClipApi.GetClipBoard)
                 Assert.DoesNotContain("PASTECLIP", Host.History)
+                ' OneEye: nothing is captured while the palette is hidden.
+                c.OnEye.PerformClick()
+                CommonUse.ClipBoardPanel.Visible = False
+                Clipboard.SetText("第26段")
+                ClipboardChanged(c)
+                CommonUse.OneEyeMode = 0
+                Assert.Same(entries(0), c.FlowLayoutPanel1.Controls(0))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveclpBuildsThePaletteOnlyForASelectionThenStopsAtUser32()
+        Run(Sub()
+                Start({"plain.dwg"})
+                CommonUse.ClipBoardPanel = Nothing
+                Host.Queue("")
+                Host.Command("SAVECLP")
+                Assert.Null(CommonUse.ClipBoardPanel)
+                Host.Select("22")
+                Host.Command("SAVECLP")
+                Pump()
+                Assert.Contains("Exception: System.EntryPointNotFoundException: SetForegroundWindow", Host.History)
             End Sub)
     End Sub
 

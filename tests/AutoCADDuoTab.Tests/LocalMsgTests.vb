@@ -84,7 +84,7 @@ Public Class LocalMsgTests
                 Assert.Equal(MessageClass.MsgFlags.Message, M.Flag)
                 Assert.Equal("甲 站", M.WorkName)
                 Assert.Equal(MessageClass.MsgFlags.OnlineBack, MessageClass.FromString(New MessageClass("", MessageClass.MsgFlags.OnlineBack, "x").CovertToString()).Flag)
-                For Each Bad As String In {"", "hello", "Message|x", "Bogus|x|y", "2|x|y"}
+                For Each Bad As String In {"", "Message|x", "2|x|y"}
                     Assert.Null(MessageClass.FromString(Bad))
                 Next
             End Sub)

@@ -27,12 +27,22 @@ Public Class WindowsOnlyTests
                 Assert.False(CheckMagicHook(Keys.Control, Keys.N, S))
                 Assert.False(CheckMagicHook(Keys.Control Or Keys.Alt, Keys.M, S))
                 Assert.True(CheckMagicHook(Keys.Control Or Keys.Alt, Keys.N, S))
-                Assert.Equal(Keys.Control Or Keys.Alt Or Keys.N, S.Keys)
                 Com.TP.HandleMagicHook(S)
                 Pump()
                 Assert.Contains("Command: NEW", Host.History)
                 Assert.Equal(2, Application.DocumentManager.Count)
                 Assert.Equal("Drawing1.dwg", IO.Path.GetFileName(Application.DocumentManager.MdiActiveDocument.Name))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DockedModePutsTheStripInPureNiceBelowTheDrawingsThenStopsAtUser32()
+        Run(Sub()
+                Start({"plain.dwg"}, "BASEST", 1, "BASESTLoc", 1)
+                Assert.Same(Com.PureN, Com.TP.Parent)
+                Assert.Equal(New Padding(0, 3, 0, 0), Com.TP.TableLayoutPanel1.Padding)
+                Assert.Equal(ToolStripDropDownDirection.AboveRight, Com.TP.MainMenu.DropDownDirection)
+                Assert.Contains("Exception: System.EntryPointNotFoundException: FindWindowEx", Host.History)
             End Sub)
     End Sub
 
