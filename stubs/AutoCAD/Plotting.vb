@@ -107,7 +107,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     Public Class PlotSettingsValidator
         Implements IDisposable
         Public Shared ReadOnly Current As New PlotSettingsValidator
-        Private Shared ReadOnly StyleSheets As String() = {"acad.ctb", "monochrome.ctb"}
+        Private Shared ReadOnly StyleSheets As String() = {"None", "acad.ctb", "monochrome.ctb"}
 
         Private Shared Function List(ByVal items As IEnumerable(Of String)) As StringCollection
             Dim c As New StringCollection
