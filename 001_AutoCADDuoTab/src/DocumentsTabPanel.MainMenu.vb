@@ -170,22 +170,19 @@ Partial Public Class DocumentsTabPanel
         Acad.DocumentManager.MdiActiveDocument.SendStringToExecute("CLIPBOARD ", True, False, False)
     End Sub
 
+    ''' <summary>多图打印、悬浮菜单设置：同时只开一个，已开着的激活它。</summary>
+    Private Shared Sub ShowOne(Of T As {Form, New})(ByRef F As T)
+        If F IsNot Nothing Then F.Activate() : Exit Sub
+        F = New T
+        Acad.ShowModelessDialog(F)
+    End Sub
+
     Private Sub CoPlotButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CoPlotButton.Click
-        If CoplotClass.PlotForm Is Nothing Then
-            CoplotClass.PlotForm = New CoPlotForm
-            Acad.ShowModelessDialog(CoplotClass.PlotForm)
-        Else
-            CoplotClass.PlotForm.Activate()
-        End If
+        ShowOne(CoplotClass.PlotForm)
     End Sub
 
     Private Sub MouseMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MouseMenu.Click
-        If MouseMenuMod.MMS Is Nothing Then
-            MouseMenuMod.MMS = New MouseMenuSettting
-            Acad.ShowModelessDialog(MouseMenuMod.MMS)
-        Else
-            MouseMenuMod.MMS.Activate()
-        End If
+        ShowOne(MouseMenuMod.MMS)
     End Sub
 
     Private Sub MouseGesture_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MouseGesture.Click

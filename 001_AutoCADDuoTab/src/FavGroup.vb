@@ -39,7 +39,7 @@ Public Class FavGroup
         End Using
     End Sub
     Private Shared Function Key() As Microsoft.Win32.RegistryKey
-        Return My.Computer.Registry.CurrentUser.CreateSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD DuoTab.dll\FavGroup")
+        Return My.Computer.Registry.CurrentUser.CreateSubKey(DocumentsTabPanel.AppKeyName & "\FavGroup")
     End Function
 End Class
 

@@ -1,34 +1,19 @@
-Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
 ''' 重新初始化 DuoTab 的设置：删除本插件注册表项下的选项值，只留加载所需的 LOADER、MANAGED、LOADCTRLS、
-''' DESCRIPTION（DuoTab.Initialize 所写）与显示方式 BASEST（更改它要重启 AutoCAD），颜色回到 "0,0,0,50"，
+''' DESCRIPTION（DuoTab.Initialize 所写）、显示方式 BASEST（更改它要重启 AutoCAD）与浮动菜单的开关 UseMM，颜色回到 "0,0,0,50"，
 ''' 主题回到预设；子项（加载配置、收藏、批量打印、浮动菜单等）不动。也可以取消。
 ''' AboutTab.ReIniApp_Click 先禁用了标签栏，关闭时（确定或取消）把它交还。
 ''' </summary>
-Public Class IniApp : Inherits Form
-    Shared ReadOnly Kept As String() = {"LOADER", "MANAGED", "LOADCTRLS", "DESCRIPTION", "BASEST"}
-    Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Location = New Point(146, 78), .Size = New Size(75, 26)}
-    Friend WithEvents CeButton2 As New CeButton With {.Text = "取消", .Location = New Point(227, 78), .Size = New Size(75, 26)}
+Public Class IniApp : Inherits CeDialog
+    Shared ReadOnly Kept As String() = {"LOADER", "MANAGED", "LOADCTRLS", "DESCRIPTION", "BASEST", "UseMM"}
 
     Public Sub New()
-        Me.Text = "重新初始化"
-        Me.Icon = My.Resources.acad_exe
-        Me.Font = New Font("微软雅黑", 9.0!)
-        Me.BackColor = Color.FromArgb(241, 245, 248)
-        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
-        Me.ShowInTaskbar = False
+        MyBase.New("重新初始化", New Size(314, 116), "将DuoTab的设置恢复为默认值？" & vbLf & "加载配置、收藏、批量打印和浮动菜单的设置不变。")
         Me.TopMost = True
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.ClientSize = New Size(314, 116)
-        Me.AcceptButton = CeButton1
-        Me.CancelButton = CeButton2
-        Me.Controls.AddRange(New Control() {New Label With {.Text = "将DuoTab的设置恢复为默认值？" & vbLf & "加载配置、收藏、批量打印和浮动菜单的设置不变。", .Location = New Point(12, 14), .AutoSize = True}, CeButton1, CeButton2})
     End Sub
 
     Private Sub CeButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click
-        Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD DuoTab.dll", True)
+        Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(DocumentsTabPanel.AppKeyName, True)
         For Each N As String In RegKey.GetValueNames()
             If Not Kept.Contains(N, StringComparer.OrdinalIgnoreCase) Then RegKey.DeleteValue(N)
         Next
@@ -55,5 +40,31 @@ Public Class IniApp : Inherits Form
         For Each F As Form In Application.OpenForms
             F.Enabled = True
         Next
+    End Sub
+End Class
+
+''' <summary>
+''' DuoTab 的小对话框（ProFileSet、IniApp）：固定边框、居中，左上是提示，右下是"确定"（CeButton1）和"取消"（CeButton2）。
+''' </summary>
+Public Class CeDialog : Inherits Form
+    Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Size = New Size(75, 26)}
+    Friend WithEvents CeButton2 As New CeButton With {.Text = "取消", .Size = New Size(75, 26), .DialogResult = Windows.Forms.DialogResult.Cancel}
+
+    Public Sub New(ByVal Title As String, ByVal Size As Size, ByVal Prompt As String)
+        Me.Text = Title
+        Me.Icon = My.Resources.acad_exe
+        Me.Font = New Font("微软雅黑", 9.0!)
+        Me.BackColor = Color.FromArgb(241, 245, 248)
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.ClientSize = Size
+        CeButton1.Location = New Point(Size.Width - 168, Size.Height - 38)
+        CeButton2.Location = New Point(Size.Width - 87, Size.Height - 38)
+        Me.AcceptButton = CeButton1
+        Me.CancelButton = CeButton2
+        Me.Controls.AddRange(New Control() {New Label With {.Text = Prompt, .Location = New Point(10, 12), .AutoSize = True}, CeButton1, CeButton2})
     End Sub
 End Class

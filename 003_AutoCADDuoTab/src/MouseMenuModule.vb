@@ -32,7 +32,7 @@ Module MouseMenuMod
     ''' 插件启动时：读入设置，按 UseMM 挂鼠标钩子，并让已打开与以后打开的图纸在选择集改变时调用 SelectChange。
     ''' </summary>
     Public Sub IniMM()
-        Dim ThisApp As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD Duotab.dll")
+        Dim ThisApp As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(DocumentsTabPanel.AppKeyName)
         UseMM = ThisApp.GetValue("UseMM", 0) = 1
         MMWindow.Clear()
         MM_Keys.Clear()

@@ -4,25 +4,12 @@ Imports Autodesk.AutoCAD.DatabaseServices
 ''' 勾选的配置存为本插件 ProFiles 子项下的值（值名与数据都是配置名；DuoTab.CheckLoad 比较其数据与 CPROFILE），
 ''' 以后在这些配置中启动 AutoCAD 时 DuoTab 不加载。
 ''' </summary>
-Public Class ProFileSet : Inherits Form
+Public Class ProFileSet : Inherits CeDialog
     Friend ProList As New CheckedListBox With {.Location = New Point(12, 52), .Size = New Size(296, 150), .CheckOnClick = True, .IntegralHeight = False}
-    Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Location = New Point(152, 212), .Size = New Size(75, 26)}
-    Friend CeButton2 As New CeButton With {.Text = "取消", .Location = New Point(233, 212), .Size = New Size(75, 26), .DialogResult = Windows.Forms.DialogResult.Cancel}
 
     Public Sub New()
-        Me.Text = "DuoTab加载配置管理"
-        Me.Icon = My.Resources.acad_exe
-        Me.Font = New Font("微软雅黑", 9.0!)
-        Me.BackColor = Color.FromArgb(241, 245, 248)
-        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
-        Me.ShowInTaskbar = False
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.ClientSize = New Size(320, 250)
-        Me.AcceptButton = CeButton1
-        Me.CancelButton = CeButton2
-        Me.Controls.AddRange(New Control() {New Label With {.Text = "勾选不加载DuoTab的AutoCAD配置，" & vbLf & "重新启动AutoCAD后生效：", .Location = New Point(10, 10), .AutoSize = True}, ProList, CeButton1, CeButton2})
+        MyBase.New("DuoTab加载配置管理", New Size(320, 250), "勾选不加载DuoTab的AutoCAD配置，" & vbLf & "重新启动AutoCAD后生效：")
+        Me.Controls.Add(ProList)
 
         Dim NotLoad As New List(Of String)
         Using K As Microsoft.Win32.RegistryKey = ProFilesKey()
@@ -43,7 +30,7 @@ Public Class ProFileSet : Inherits Form
     End Sub
 
     Private Function ProFilesKey() As Microsoft.Win32.RegistryKey
-        Return My.Computer.Registry.CurrentUser.CreateSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD DuoTab.dll\ProFiles")
+        Return My.Computer.Registry.CurrentUser.CreateSubKey(DocumentsTabPanel.AppKeyName & "\ProFiles")
     End Function
 
     Private Sub CeButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click

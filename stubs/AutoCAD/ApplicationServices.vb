@@ -262,13 +262,19 @@ Namespace Autodesk.AutoCAD.ApplicationServices
             AcadStandIn.Host.Send(command, Me, echoCommand)
         End Sub
 
-        ''' <summary>The shown window: View, else the extents of the current space (0,0 100,100 when it is empty).</summary>
+        ''' <summary>The shown window: View, else the extents of the current space with a margin (0,0 100,100 when it is
+        ''' empty), widened to the proportions of the drawing's window as AutoCAD fits a view to it.</summary>
         Friend Function ShownView() As Double()
-            If View IsNot Nothing Then Return View
+            Dim v As Double() = View
             Dim ents As List(Of Entity) = Db.SpaceEntities()
-            If ents.Count = 0 Then Return {0, 0, 100, 100}
-            Return {ents.Min(Function(x) x.GeometricExtents.MinPoint.X), ents.Min(Function(x) x.GeometricExtents.MinPoint.Y),
-                    ents.Max(Function(x) x.GeometricExtents.MaxPoint.X), ents.Max(Function(x) x.GeometricExtents.MaxPoint.Y)}
+            If v Is Nothing AndAlso ents.Count = 0 Then v = {0, 0, 100, 100}
+            If v Is Nothing Then v = {ents.Min(Function(x) x.GeometricExtents.MinPoint.X), ents.Min(Function(x) x.GeometricExtents.MinPoint.Y),
+                                      ents.Max(Function(x) x.GeometricExtents.MaxPoint.X), ents.Max(Function(x) x.GeometricExtents.MaxPoint.Y)}
+            Dim a As System.Drawing.Rectangle = AcadStandIn.Host.Form.AreaOf(Me), m As Double = If(View Is Nothing, 1 / 0.9, 1)
+            Dim w As Double = (v(2) - v(0)) * m, h As Double = (v(3) - v(1)) * m, k As Double = Math.Max(a.Width, 1) / Math.Max(a.Height, 1)
+            If w < h * k Then w = h * k Else h = w / k
+            Dim cx As Double = (v(0) + v(2)) / 2, cy As Double = (v(1) + v(3)) / 2
+            Return {cx - w / 2, cy - h / 2, cx + w / 2, cy + h / 2}
         End Function
 
         Friend Sub OnImpliedSelectionChanged()

@@ -679,9 +679,15 @@ Namespace AcadStandIn
                                                                                                    New Rectangle(0, i * ch \ n, cw, ch \ n)))).ToList()
         End Function
 
+        ''' <summary>A drawing's window: its tile, or the whole drawing area (each drawing window is maximised).</summary>
+        Friend Function AreaOf(ByVal d As Document) As Rectangle
+            Dim t As Tuple(Of Document, Rectangle) = Tiles().FirstOrDefault(Function(a) a.Item1 Is d)
+            Return If(t Is Nothing, Canvas.ClientRectangle, t.Item2)
+        End Function
+
         ''' <summary>Drawing units to pixels for a view shown in an area.</summary>
         Private Shared Function Scale(ByVal v As Double(), ByVal r As Rectangle) As Double
-            Return 0.9 * Math.Min(r.Width / Math.Max(v(2) - v(0), 1.0E-09), r.Height / Math.Max(v(3) - v(1), 1.0E-09))
+            Return Math.Min(r.Width / Math.Max(v(2) - v(0), 1.0E-09), r.Height / Math.Max(v(3) - v(1), 1.0E-09))
         End Function
 
         Private Sub Canvas_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)

@@ -17,8 +17,10 @@ Public Class MainMenuTests
         Return Application.DocumentManager.Cast(Of Document)().Select(Function(d) IO.Path.GetFileName(d.Name)).ToArray()
     End Function
 
+    ''' <summary>The centre of the drawing's view, rounded (views are fitted to the window in floating point).</summary>
     Private Shared Function CenterOf(ByVal name As String) As Point2d
-        Return Doc(name).Editor.GetCurrentView().CenterPoint
+        Dim c As Point2d = Doc(name).Editor.GetCurrentView().CenterPoint
+        Return New Point2d(Math.Round(c.X, 9), Math.Round(c.Y, 9))
     End Function
 
     <Fact>
@@ -87,14 +89,18 @@ Public Class MainMenuTests
                 Start({"frames.dwg", "plain.dwg"})
                 TP.SynViewButton.PerformClick()
                 Assert.True(TP.PareToStyle.Available AndAlso TP.SetSynPoint.Available)
+                Pump(300)
                 Host.Queue("10,20")
                 TP.CustomSynPoint.PerformClick()
-                Pump()
+                Pump(300)
                 Assert.Equal(New Point3d(10, 20, 0), TP.SynDocs(Doc("plain.dwg")))
+                ' Realigned at once on the new base point.
+                Assert.Equal(New Point2d(CenterOf("plain.dwg").X - 10, CenterOf("plain.dwg").Y - 20), CenterOf("frames.dwg"))
                 Application.AcadApplication.ZoomWindow(New Double() {0, 0, 0}, New Double() {40, 30, 0})
                 Pump(300)
                 Assert.Equal(New Point2d(20 - 10, 15 - 20), CenterOf("frames.dwg"))
-                Assert.Equal(30.0, Doc("frames.dwg").Editor.GetCurrentView().Height)
+                ' Zoomed alike: the same view height (the windows have the same size).
+                Assert.Equal(CDbl(Application.GetSystemVariable("VIEWSIZE")), Doc("frames.dwg").Editor.GetCurrentView().Height, 9)
                 TP.PareToV.PerformClick()
                 Pump()
                 Assert.Contains("Arrange icons]: _V", Host.History)
@@ -161,12 +167,6 @@ Public Class MainMenuTests
                 TP.CoPlotButton.PerformClick()
                 Assert.Same(plot, CoplotClass.PlotForm)
                 Assert.True(plot.Visible)
-                MouseMenuMod.MMS = Nothing
-                TP.MouseMenu.PerformClick()
-                Dim mm As MouseMenuSettting = MouseMenuMod.MMS
-                TP.MouseMenu.PerformClick()
-                Assert.Same(mm, MouseMenuMod.MMS)
-                Assert.True(mm.Visible)
                 TP.Settings.PerformClick()
                 TP.AboutTab.PerformClick()
                 TP.MouseGesture.PerformClick()

@@ -34,9 +34,8 @@ Public Class MouseMenuTests
                 Start({"plain.dwg"})
                 ' A type picked earlier (picking calls SetForegroundWindow, user32).
                 AppKey().CreateSubKey("MouseMenu\Line").Close()
-                ' As the main menu's item does (the designer leaves that item disabled).
-                MMS = New MouseMenuSettting
-                Acad.ShowModelessDialog(MMS)
+                MMS = Nothing
+                Com.TP.MouseMenu.PerformClick()
                 Pump()
                 Assert.Equal(3, MMS.SySEntityList.Items.Count)
                 Assert.True(MMS.Pos2.Checked)

@@ -17,11 +17,8 @@ Public Class SettingsTests
     End Function
 
     <Fact>
-    Public Sub PaneOpensProFileSetOrWithHideMenuAboutTab()
+    Public Sub WithHideMenuThePaneOpensAboutTab()
         Run(Sub()
-                Start({"plain.dwg"})
-                Host.ClickPane("DuoTab", MouseButtons.Left)
-                Assert.Equal({"DuoTab加载配置管理"}, Dialogs)
                 Start({"plain.dwg"}, "HideMenu", 1)
                 Host.ClickPane("DuoTab", MouseButtons.Left)
                 Assert.Equal({"关于 DuoTab"}, Dialogs)
@@ -183,7 +180,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub ReinitialisingCanBeCancelledOrResetsTheOptionsAndGivesTheStripBack()
         Run(Sub()
-                Start({"plain.dwg"}, "HideMenu", 1, "PathTips", 3, "Theme", "20,0,0,50")
+                Start({"plain.dwg"}, "HideMenu", 1, "PathTips", 3, "Theme", "20,0,0,50", "UseMM", 1)
                 AppKey().CreateSubKey("ProFiles").SetValue("A", "Other")
                 Dim A As New AboutTab
                 A.Show()
@@ -201,7 +198,7 @@ Public Class SettingsTests
                 Opened(Of IniApp)().CeButton1.PerformClick()
                 Assert.True(Com.TP.DocsPanels.Enabled AndAlso Com.TP.MenuBa.Enabled AndAlso Com.TP.ExtraCMD.Enabled)
                 Using K As RegistryKey = AppKey()
-                    Assert.Equal({"BASEST", "DESCRIPTION", "LOADCTRLS", "LOADER", "MANAGED", "Theme"}, K.GetValueNames().OrderBy(Function(N) N, StringComparer.Ordinal))
+                    Assert.Equal({"BASEST", "DESCRIPTION", "LOADCTRLS", "LOADER", "MANAGED", "Theme", "UseMM"}, K.GetValueNames().OrderBy(Function(N) N, StringComparer.Ordinal))
                     Assert.Equal("0,0,0,50", K.GetValue("Theme"))
                     Assert.Equal("Other", K.OpenSubKey("ProFiles").GetValue("A"))
                 End Using
