@@ -5,10 +5,6 @@ Imports AutoCAD_DuoTab
 
 ''' <summary>J5: the main menu, the favourites, the files of an abnormal exit and synchronised views.</summary>
 Public Class MainMenuTests
-    Private Shared Function TP() As DocumentsTabPanel
-        Return Com.TP
-    End Function
-
     Private Shared Function Doc(ByVal name As String) As Document
         Return Application.DocumentManager.Cast(Of Document)().First(Function(d) IO.Path.GetFileName(d.Name) = name)
     End Function
@@ -28,17 +24,17 @@ Public Class MainMenuTests
         Run(Sub()
                 Dim files As String() = {"frames.dwg", "plain.dwg", "polyframes.dwg"}
                 Start(files)
-                Assert.Same(TP.MainMenuS, TP.MainMenu.DropDown)
+                Assert.Same(Com.TP.MainMenuS, Com.TP.MainMenu.DropDown)
                 For Each f As String In files
                     IO.File.Delete(Sample(f))
                 Next
-                TP.SaveAll.PerformClick()
+                Com.TP.SaveAll.PerformClick()
                 Assert.True(files.All(Function(f) IO.File.Exists(Sample(f))))
-                TP.DocsPanels.Items.OfType(Of ToolstripButtonWithCloseButton)().First(Function(t) t.Tag.doc Is Doc("plain.dwg")).Locked = True
-                TP.CloseNotSave.PerformClick()
+                Com.TP.DocsPanels.Items.OfType(Of ToolstripButtonWithCloseButton)().First(Function(t) t.Tag.doc Is Doc("plain.dwg")).Locked = True
+                Com.TP.CloseNotSave.PerformClick()
                 Pump()
                 Assert.Equal({"plain.dwg"}, OpenNames())
-                Assert.Equal(1, TP.DocsPanels.Items.Count)
+                Assert.Equal(1, Com.TP.DocsPanels.Items.Count)
             End Sub)
     End Sub
 
@@ -48,11 +44,11 @@ Public Class MainMenuTests
                 Start({"plain.dwg"})
                 Application.DocumentManager.Add("")
                 Pump()
-                TP.SaveAllThenExit.PerformClick()
+                Com.TP.SaveAllThenExit.PerformClick()
                 Assert.Equal(2, Application.DocumentManager.Count)
-                TP.SaveAndCloseAll.PerformClick()
+                Com.TP.SaveAndCloseAll.PerformClick()
                 Assert.Equal({"Drawing1.dwg"}, OpenNames())
-                TP.NoSaveThenExit.PerformClick()
+                Com.TP.NoSaveThenExit.PerformClick()
                 Assert.Equal(0, Application.DocumentManager.Count)
                 Assert.True(Host.MainForm.IsDisposed)
             End Sub)
@@ -66,20 +62,20 @@ Public Class MainMenuTests
                 ' The stand-in is started again without quitting, as after a crash.
                 Host.Start({"/ld", AddInPath(), Sample("polyframes.dwg")})
                 Pump()
-                TP.MainMenu.ShowDropDown()
+                Com.TP.MainMenu.ShowDropDown()
                 Pump()
-                Assert.True(TP.Crashdeal.Enabled)
+                Assert.True(Com.TP.Crashdeal.Enabled)
                 ' Mono's registry lists values in no fixed order.
-                Assert.Equal({Sample("frames.dwg"), Sample("plain.dwg")}, TP.CrashFiles.Items.Cast(Of ToolStripItem)().Skip(2).Select(Function(i) i.Text).OrderBy(Function(t) t))
-                TP.CrashFiles.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = Sample("frames.dwg")).PerformClick()
+                Assert.Equal({Sample("frames.dwg"), Sample("plain.dwg")}, Com.TP.CrashFiles.Items.Cast(Of ToolStripItem)().Skip(2).Select(Function(i) i.Text).OrderBy(Function(t) t))
+                Com.TP.CrashFiles.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = Sample("frames.dwg")).PerformClick()
                 Assert.Equal({"polyframes.dwg", "frames.dwg"}, OpenNames())
-                TP.OpenAllCrashfiles.PerformClick()
+                Com.TP.OpenAllCrashfiles.PerformClick()
                 Assert.Equal({"polyframes.dwg", "frames.dwg", "plain.dwg"}, OpenNames())
-                TP.MainMenu.HideDropDown()
-                TP.MainMenu.ShowDropDown()
+                Com.TP.MainMenu.HideDropDown()
+                Com.TP.MainMenu.ShowDropDown()
                 Pump()
-                Assert.False(TP.Crashdeal.Enabled)
-                TP.MainMenu.HideDropDown()
+                Assert.False(Com.TP.Crashdeal.Enabled)
+                Com.TP.MainMenu.HideDropDown()
             End Sub)
     End Sub
 
@@ -87,13 +83,13 @@ Public Class MainMenuTests
     Public Sub OtherDrawingsFollowTheActiveViewEachOffsetByItsBasePoint()
         Run(Sub()
                 Start({"frames.dwg", "plain.dwg"})
-                TP.SynViewButton.PerformClick()
-                Assert.True(TP.PareToStyle.Available AndAlso TP.SetSynPoint.Available)
+                Com.TP.SynViewButton.PerformClick()
+                Assert.True(Com.TP.PareToStyle.Available AndAlso Com.TP.SetSynPoint.Available)
                 Pump(300)
                 Host.Queue("10,20")
-                TP.CustomSynPoint.PerformClick()
+                Com.TP.CustomSynPoint.PerformClick()
                 Pump(300)
-                Assert.Equal(New Point3d(10, 20, 0), TP.SynDocs(Doc("plain.dwg")))
+                Assert.Equal(New Point3d(10, 20, 0), Com.TP.SynDocs(Doc("plain.dwg")))
                 ' Realigned at once on the new base point.
                 Assert.Equal(New Point2d(CenterOf("plain.dwg").X - 10, CenterOf("plain.dwg").Y - 20), CenterOf("frames.dwg"))
                 Application.AcadApplication.ZoomWindow(New Double() {0, 0, 0}, New Double() {40, 30, 0})
@@ -101,10 +97,10 @@ Public Class MainMenuTests
                 Assert.Equal(New Point2d(20 - 10, 15 - 20), CenterOf("frames.dwg"))
                 ' Zoomed alike: the same view height (the windows have the same size).
                 Assert.Equal(CDbl(Application.GetSystemVariable("VIEWSIZE")), Doc("frames.dwg").Editor.GetCurrentView().Height, 9)
-                TP.PareToV.PerformClick()
+                Com.TP.PareToV.PerformClick()
                 Pump()
                 Assert.Contains("Arrange icons]: _V", Host.History)
-                TP.SynViewButton.PerformClick()
+                Com.TP.SynViewButton.PerformClick()
             End Sub)
     End Sub
 
@@ -112,7 +108,7 @@ Public Class MainMenuTests
     Public Sub TheDrawingSwitchedToLeadsAndTheOriginBaseRealignsAtOnce()
         Run(Sub()
                 Start({"frames.dwg", "plain.dwg"})
-                TP.SynViewButton.PerformClick()
+                Com.TP.SynViewButton.PerformClick()
                 Host.Queue("10,20")
                 Host.Command("setsynpoint")
                 Dim before As Point2d = CenterOf("plain.dwg")
@@ -122,10 +118,10 @@ Public Class MainMenuTests
                 Application.AcadApplication.ZoomWindow(New Double() {100, 100, 0}, New Double() {140, 130, 0})
                 Pump(300)
                 Assert.Equal(New Point2d(130, 135), CenterOf("plain.dwg"))
-                TP.SameSynPoint.PerformClick()
+                Com.TP.SameSynPoint.PerformClick()
                 Pump(300)
                 Assert.Equal(New Point2d(120, 115), CenterOf("plain.dwg"))
-                TP.SynViewButton.PerformClick()
+                Com.TP.SynViewButton.PerformClick()
                 Application.AcadApplication.ZoomExtents()
                 Pump(300)
                 Assert.Equal(New Point2d(120, 115), CenterOf("plain.dwg"))
@@ -142,12 +138,12 @@ Public Class MainMenuTests
                     Com.WGS.Add(f)
                 Next
                 Assert.Equal(files, New FavGroup().Files)
-                TP.WorkGroup.PerformClick()
-                TP.FavMenu.Items(0).PerformClick()
+                Com.TP.WorkGroup.PerformClick()
+                Com.TP.FavMenu.Items(0).PerformClick()
                 Pump()
                 Assert.Equal(Sample("frames.dwg"), Application.DocumentManager.MdiActiveDocument.Name)
-                CType(TP.FavMenu.Items.Cast(Of ToolStripItem)().Last(), ToolStripMenuItem).DropDownItems(0).PerformClick()
-                TP.FavMenu.Close()
+                CType(Com.TP.FavMenu.Items.Cast(Of ToolStripItem)().Last(), ToolStripMenuItem).DropDownItems(0).PerformClick()
+                Com.TP.FavMenu.Close()
                 Assert.Equal(files.Skip(1), New FavGroup().Files)
             End Sub)
     End Sub
@@ -157,20 +153,20 @@ Public Class MainMenuTests
         Run(Sub()
                 Start({"plain.dwg"})
                 CommonUse.ClipBoardPanel = Nothing
-                TP.ClipB.PerformClick()
+                Com.TP.ClipB.PerformClick()
                 Pump()
                 Assert.NotNull(CommonUse.ClipBoardPanel)
                 Dialogs.Clear() ' the palette's clipboard listener is user32 (Windows only)
                 CoplotClass.PlotForm = Nothing
-                TP.CoPlotButton.PerformClick()
+                Com.TP.CoPlotButton.PerformClick()
                 Dim plot As CoPlotForm = CoplotClass.PlotForm
-                TP.CoPlotButton.PerformClick()
+                Com.TP.CoPlotButton.PerformClick()
                 Assert.Same(plot, CoplotClass.PlotForm)
                 Assert.True(plot.Visible)
-                TP.Settings.PerformClick()
-                TP.AboutTab.PerformClick()
-                TP.MouseGesture.PerformClick()
-                TP.LocalMsg.PerformClick()
+                Com.TP.Settings.PerformClick()
+                Com.TP.AboutTab.PerformClick()
+                Com.TP.MouseGesture.PerformClick()
+                Com.TP.LocalMsg.PerformClick()
                 Assert.Equal({"关于 DuoTab", "关于 DuoTab", "鼠标手势", "工作组通信设置"}, Dialogs)
             End Sub)
     End Sub
