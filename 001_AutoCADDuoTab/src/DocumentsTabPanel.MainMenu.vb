@@ -22,11 +22,12 @@ Partial Public Class DocumentsTabPanel
         Return Tabs().Where(Function(T) Not (SkipLocked AndAlso T.Locked)).Select(Function(T) CType(T.Tag.doc, Document)).ToArray()
     End Function
 
-    ''' <summary>保存图纸；未命名的先询问文件名，取消时返回 False。</summary>
-    Private Function SaveDwg(ByVal Doc As Document) As Boolean
+    ''' <summary>保存图纸；未命名的（或另存为 AskName 时）先询问文件名，取消时返回 False。</summary>
+    Private Function SaveDwg(ByVal Doc As Document, Optional ByVal AskName As Boolean = False) As Boolean
         Dim Path As String = Doc.GetAcadDocument.FullName
-        If Path = "" Then
+        If Path = "" OrElse AskName Then
             Using D As New SaveFileDialog With {.FileName = IO.Path.GetFileName(Doc.Name), .Filter = "AutoCAD 图形 (*.dwg)|*.dwg"}
+                If IO.File.Exists(Doc.Name) Then D.InitialDirectory = IO.Path.GetDirectoryName(Doc.Name)
                 If D.ShowDialog() <> DialogResult.OK Then Return False
                 Path = D.FileName
             End Using

@@ -609,14 +609,7 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>另存为：图纸改用新文件名（保存完成后标签显示新名称）。</summary>
     Private Sub SaveMeAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveMeAs.Click
-        Dim Doc As Document = Tab().Tag.doc
-        Using D As New SaveFileDialog With {.Filter = "AutoCAD 图形 (*.dwg)|*.dwg", .FileName = IO.Path.GetFileName(Doc.Name)}
-            If IO.File.Exists(Doc.Name) Then D.InitialDirectory = IO.Path.GetDirectoryName(Doc.Name)
-            If D.ShowDialog() <> DialogResult.OK Then Exit Sub
-            Using Doc.LockDocument()
-                Doc.Database.SaveAs(D.FileName, DwgVersion.Current)
-            End Using
-        End Using
+        SaveDwg(Tab().Tag.doc, True)
     End Sub
 
     Private Sub CloseMeExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseMeExit.Click

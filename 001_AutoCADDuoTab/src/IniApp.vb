@@ -44,7 +44,7 @@ Public Class IniApp : Inherits CeDialog
 End Class
 
 ''' <summary>
-''' DuoTab 的小对话框（ProFileSet、IniApp）：固定边框、居中，左上是提示，右下是"确定"（CeButton1）和"取消"（CeButton2）。
+''' DuoTab 的小对话框（ProFileSet、IniApp、GetName、LocalWorkSet）：固定边框、居中，左上是提示，右下是"确定"（CeButton1）和"取消"（CeButton2）。
 ''' </summary>
 Public Class CeDialog : Inherits Form
     Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Size = New Size(75, 26)}

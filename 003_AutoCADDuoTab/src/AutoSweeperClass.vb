@@ -1,4 +1,3 @@
-Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
 ''' AutoSweeper：打开图纸前清理其文件夹中与模式相符的文件（如随图纸传播的病毒文件）。
 ''' 模式支持 * 与 ?，@me 代表所打开文件的文件名（不含扩展名）。
@@ -11,7 +10,7 @@ Public Class AutoSweeperClass
     End Enum
 
     Private Shared Function AppKey() As Microsoft.Win32.RegistryKey
-        Return My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD DuoTab.dll")
+        Return My.Computer.Registry.CurrentUser.OpenSubKey(DocumentsTabPanel.AppKeyName)
     End Function
 
     ''' <summary>

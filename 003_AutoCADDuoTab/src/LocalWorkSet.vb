@@ -2,26 +2,17 @@
 ''' 局域网消息设置：本机的工作名和端口（存于本插件的注册表项），以及回答了 @LIST 的在线工作站。
 ''' CeButton3 向局域网查询在线工作站。
 ''' </summary>
-Public Class LocalWorkSet : Inherits Form
+Public Class LocalWorkSet : Inherits CeDialog
     Friend WithEvents CeButton3 As New CeButton With {.Text = "查询在线", .Location = New Point(12, 206), .Size = New Size(80, 26)}
-    Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Location = New Point(104, 206), .Size = New Size(75, 26)}
-    Friend WithEvents CeButton2 As New CeButton With {.Text = "取消", .Location = New Point(185, 206), .Size = New Size(75, 26), .DialogResult = Windows.Forms.DialogResult.Cancel}
     Friend NameBox As New CeTextbox With {.Location = New Point(100, 12), .Size = New Size(160, 21)}
     Friend PortBox As New CeNumericUpDown With {.Location = New Point(100, 42), .Size = New Size(80, 21), .Minimum = 1024, .Maximum = 65535}
     Friend OnlineList As New CeListBox With {.Location = New Point(12, 96), .Size = New Size(248, 100)}
 
     Public Sub New()
-        Me.Text = "工作组通信设置"
-        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.ClientSize = New Size(272, 244)
-        Me.AcceptButton = CeButton1
-        Me.CancelButton = CeButton2
-        Me.Controls.AddRange(New Control() {New Label With {.Text = "本机工作名：", .Location = New Point(12, 15), .AutoSize = True}, NameBox,
-            New Label With {.Text = "端口：", .Location = New Point(12, 45), .AutoSize = True}, PortBox,
-            New Label With {.Text = "在线工作站：", .Location = New Point(12, 76), .AutoSize = True}, OnlineList, CeButton3, CeButton1, CeButton2})
+        MyBase.New("工作组通信设置", New Size(272, 244), "本机工作名：")
+        Me.Controls.AddRange(New Control() {NameBox,
+            New Label With {.Text = "端口：", .Location = New Point(10, 45), .AutoSize = True}, PortBox,
+            New Label With {.Text = "在线工作站：", .Location = New Point(10, 76), .AutoSize = True}, OnlineList, CeButton3})
         UDP.LoadSet()
         NameBox.Text = UDP.WorkName
         PortBox.Value = UDP.UsePort

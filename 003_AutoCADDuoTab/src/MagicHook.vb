@@ -13,7 +13,7 @@ Module MagicHookMod
     ''' </summary>
     Public Function CheckMagicHook(ByVal Modifiers As Keys, ByVal wParam As Integer, ByRef S As MagicHookStr) As Boolean
         Try
-            Dim Reg As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(Autodesk.AutoCAD.DatabaseServices.HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD Duotab.dll\MagicHook")
+            Dim Reg As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(DocumentsTabPanel.AppKeyName & "\MagicHook")
             If Reg Is Nothing Then Return False
             Dim K As Keys = Modifiers Or CType(wParam, Keys)
             Dim Cmd As String = Reg.GetValue(CInt(K).ToString, "")

@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Net.Sockets
-Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
 ''' 局域网消息：本机工作名和端口（注册表 WORKNAME、UDPPORT），发送，以及在 UsePort 上收听。
 ''' </summary>
@@ -14,7 +13,7 @@ Module UDP
     Dim UI As Control
 
     Friend Function AppKey() As Microsoft.Win32.RegistryKey
-        Return My.Computer.Registry.CurrentUser.CreateSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD DuoTab.dll")
+        Return My.Computer.Registry.CurrentUser.CreateSubKey(DocumentsTabPanel.AppKeyName)
     End Function
 
     Public Function EggOn() As Boolean
