@@ -729,10 +729,16 @@ Partial Public Class DocumentsTabPanel
         DocsPanels.Invalidate()
     End Sub
 
-    ''' <summary>备注名（空为取消）；保存备注名时按文件记在注册表 Remarks 下，再次打开该文件时显示。</summary>
+    ''' <summary>备注名（留空为清除，取消则不变）；保存备注名时按文件记在注册表 Remarks 下，再次打开该文件时显示。</summary>
     Private Sub SetRemark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetRemark.Click
         Dim Tb As ToolstripButtonWithCloseButton = Tab()
-        Tb.Remark = InputBox("备注名（留空则显示文件名）：", "设置备注名", Tb.Remark).Trim
+        Using AskRemark As New CeDialog("设置备注名", New Size(300, 110), "备注名（留空则显示文件名）：")
+            Dim RemarkBox As New TextBox With {.Text = Tb.Remark, .Location = New Point(12, 36), .Width = 276}
+            AskRemark.Controls.Add(RemarkBox)
+            AskRemark.CeButton1.DialogResult = Windows.Forms.DialogResult.OK
+            If AskRemark.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            Tb.Remark = RemarkBox.Text.Trim
+        End Using
         If SaveRemarkName AndAlso IO.Path.IsPathRooted(Tb.FileName) Then
             Using K As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\Remarks")
                 If Tb.Remark = "" Then K.DeleteValue(Tb.FileName, False) Else K.SetValue(Tb.FileName, Tb.Remark)

@@ -309,11 +309,11 @@ Partial Public Class DuoTab
 
         Dim m As Integer
         For m = 0 To profiles.Length - 1
-            profiles(m) = MyProfile.GetValue(profiles(m))
+            profiles(m) = UCase(MyProfile.GetValue(profiles(m)))
         Next
         MyProfile.Close()
 
-        If Array.IndexOf(profiles, s) >= 0 Then Return False
+        If Array.IndexOf(profiles, UCase(s)) >= 0 Then Return False
 
         Return True
 

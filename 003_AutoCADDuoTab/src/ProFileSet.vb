@@ -1,7 +1,7 @@
 Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
 ''' 选择不加载 DuoTab 的 AutoCAD 配置。列出 AutoCAD 的配置（产品注册表项下 Profiles 的子项），
-''' 勾选的配置存为本插件 ProFiles 子项下的值（值名与数据都是配置名；DuoTab.CheckLoad 比较其数据与 CPROFILE），
+''' 勾选的配置存为本插件 ProFiles 子项下的值（值名与数据都是配置名；DuoTab.CheckLoad 不分大小写比较其数据与 CPROFILE），
 ''' 以后在这些配置中启动 AutoCAD 时 DuoTab 不加载。
 ''' </summary>
 Public Class ProFileSet : Inherits CeDialog
@@ -14,7 +14,7 @@ Public Class ProFileSet : Inherits CeDialog
         Dim NotLoad As New List(Of String)
         Using K As Microsoft.Win32.RegistryKey = ProFilesKey()
             For Each N As String In K.GetValueNames()
-                NotLoad.Add(CStr(K.GetValue(N)))
+                NotLoad.Add(UCase(K.GetValue(N)))
             Next
         End Using
         Using K As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Profiles")
@@ -23,7 +23,7 @@ Public Class ProFileSet : Inherits CeDialog
                 Dim Cur As String = CStr(K.GetValue(""))
                 For Each N As String In K.GetSubKeyNames()
                     If String.Equals(N, Cur, StringComparison.OrdinalIgnoreCase) Then N = Cur
-                    ProList.Items.Add(N, NotLoad.Contains(N))
+                    ProList.Items.Add(N, NotLoad.Contains(UCase(N)))
                 Next
             End If
         End Using

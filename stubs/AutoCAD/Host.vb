@@ -537,8 +537,10 @@ Namespace AcadStandIn
                 ps.Float.ClientSize = ps.Size
                 ps.Float.Visible = ps.Visible
             End If
+            ' An empty area is hidden rather than left at height 0: under Mono a window of height 0 is not shown again.
             For Each area As Panel In {Form.TopDock, Form.BottomDock}
-                area.Height = area.Controls.Cast(Of Control)().Where(Function(c) c.Visible).Sum(Function(c) c.Height)
+                area.Height = Palettes.Where(Function(p) p.Box.Parent Is area AndAlso p.Visible).Sum(Function(p) p.Box.Height)
+                area.Visible = area.Height > 0
             Next
         End Sub
 

@@ -57,6 +57,17 @@ Public Class SettingsTests
 
                 Restart("/p", "Work")
                 Assert.NotNull(Com.TP)
+                ' Seen from another profile (listed in Mono's lower case): still ticked, and 确定 keeps it inert.
+                Answer(Function(F As Form)
+                           Dim P As ProFileSet = F
+                           Marked = P.ProList.GetItemChecked(P.ProList.Items.IndexOf("<<unnamed profile>>"))
+                           P.CeButton1.PerformClick()
+                           Return True
+                       End Function)
+                Host.ClickPane("DuoTab", MouseButtons.Left)
+                Assert.True(Marked)
+                Restart()
+                Assert.Null(Com.TP)
             End Sub)
     End Sub
 

@@ -235,6 +235,19 @@ Public Class StripTests
                 Assert.False(Com.DTP.Visible)
                 Dim d As Document = Open(Sample("frames.dwg"))
                 Assert.True(Com.DTP.Visible)
+                ' Shown on the screen, not only set visible: the captured strip is more than one blank colour.
+                Pump(300)
+                Dim r As Rectangle = TP.RectangleToScreen(TP.ClientRectangle)
+                Dim colours As New HashSet(Of Integer)
+                Using shot As New Bitmap(r.Width, r.Height)
+                    Using g As Graphics = Graphics.FromImage(shot)
+                        g.CopyFromScreen(r.Location, Point.Empty, r.Size)
+                    End Using
+                    For x As Integer = 0 To r.Width - 1 Step 4
+                        colours.Add(shot.GetPixel(x, r.Height \ 2).ToArgb())
+                    Next
+                End Using
+                Assert.True(colours.Count > 1)
                 d.CloseAndDiscard()
                 Assert.False(Com.DTP.Visible)
             End Sub)

@@ -116,7 +116,7 @@ Public Class TabMenuTests
                 Start({"frames.dwg", "plain.dwg"}, "SaveRemark", 1)
                 Answer(Function(f)
                            AllControls(f).OfType(Of TextBox)().First().Text = "总平面图"
-                           AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                           AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "确定").PerformClick()
                            Return True
                        End Function)
                 Menu("plain.dwg", TP.SetRemark)
@@ -128,6 +128,21 @@ Public Class TabMenuTests
                 Pump()
                 Assert.Equal("总平面图", Tab("plain.dwg").Text)
                 Assert.Equal("frames.dwg", Tab("frames.dwg").Text)
+                ' Cancel keeps the remark; an emptied one is cleared.
+                Answer(Function(f) False)
+                Menu("plain.dwg", TP.SetRemark)
+                Pump(300)
+                Assert.Equal("总平面图", Tab("plain.dwg").Text)
+                Assert.Equal("总平面图", AppKey().OpenSubKey("Remarks").GetValue(Sample("plain.dwg")))
+                Answer(Function(f)
+                           AllControls(f).OfType(Of TextBox)().First().Text = ""
+                           AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "确定").PerformClick()
+                           Return True
+                       End Function)
+                Menu("plain.dwg", TP.SetRemark)
+                Pump(300)
+                Assert.Equal("plain.dwg", Tab("plain.dwg").Text)
+                Assert.Null(AppKey().OpenSubKey("Remarks").GetValue(Sample("plain.dwg")))
             End Sub)
     End Sub
 
