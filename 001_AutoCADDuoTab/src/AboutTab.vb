@@ -678,7 +678,6 @@ Partial Public Class AboutTab
         If Not Loaded Then Exit Sub
         SetOption("MaxLabLength", CInt(MaxLabelLength.Value))
         TP.MaxLabLength = MaxLabelLength.Value
-        TP.RefreshTabs()
     End Sub
 
     ''' <summary>
@@ -688,14 +687,12 @@ Partial Public Class AboutTab
         If Not Loaded Then Exit Sub
         C_R = RValue.Value : C_G = GValue.Value : C_B = BValue.Value : C_W = WValue.Value
         SetOption("Theme", C_R & "," & C_G & "," & C_B & "," & C_W)
-        TP.RefreshTabs()
     End Sub
 
     Private Sub CurTheme_Chosen(ByVal sender As Object, ByVal e As System.EventArgs) Handles CurTheme.SelectedValueChanged
         If Not Loaded Then Exit Sub
         SetOption("themeico", CurTheme.SelectedItem)
         IniThemeICO(CurTheme.SelectedItem)
-        TP.RefreshTabs()
     End Sub
 
     ''' <summary>

@@ -25,7 +25,6 @@ Public Class CoplotClass
             Dim Obj As DBObject = Tr.GetObject(ID, OpenMode.ForRead)
             If TypeOf Obj Is BlockReference OrElse TypeOf Obj Is Line OrElse TypeOf Obj Is Polyline OrElse TypeOf Obj Is Viewport Then Kept.Add(ID)
         Next
-        Ed.WriteMessage(vbLf & "分析图框：" & IDs.Length & " 个对象中有 " & Kept.Count & " 个可能构成图框")
         Return Kept.ToArray()
     End Function
 

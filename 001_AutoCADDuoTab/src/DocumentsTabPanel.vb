@@ -134,7 +134,7 @@ Partial Public Class DocumentsTabPanel
     ''' </summary>
     Friend Pare, ActiveTbn1 As ToolstripButtonWithCloseButton
     Dim Docs As Document(), CurDoc As Document
-    Dim WhosParent As ToolStripButton, PreCheck As Boolean
+    Dim WhosParent As ToolstripButtonWithCloseButton, PreCheck As Boolean
     ''' <summary>
     ''' All five flags are Boolean through the shared As clause, and all start False.
     ''' </summary>
@@ -219,8 +219,6 @@ Partial Public Class DocumentsTabPanel
     ''' 着色后的主题图片：0–2 为标签的左、中、右，3–5 为当前图纸标签的（RefreshTabs 按 Com.C_R… 给 Com.LL… 着色）。
     ''' </summary>
     Friend ThemeBm As Bitmap()
-    ''' <summary>拖放标签时鼠标下的标签，以及放下后是放在它之后（向右拖）还是之前。</summary>
-    Friend DropTarget As ToolstripButtonWithCloseButton, DropAfter As Boolean
     ''' <summary>上次 RefreshTabs 时的设置（CheckTime 比较它，设置一变标签栏就按新设置显示）。</summary>
     Dim LookSig As String
     Dim ThumTip As String
@@ -240,12 +238,7 @@ Partial Public Class DocumentsTabPanel
             Dim Th() As String = CStr(Reg.GetValue("Theme", "0,0,0,50")).Split(",")
             Com.C_R = Th(0) : Com.C_G = Th(1) : Com.C_B = Th(2) : Com.C_W = Th(3)
             Dim Ico As String = Reg.GetValue("themeico", "")
-            If Ico <> "" AndAlso Ico <> "预设" Then
-                Try
-                    ThemeClass.SetTheme(Ico)
-                Catch ex As Exception
-                End Try
-            End If
+            If Ico <> "" AndAlso Ico <> "预设" Then ThemeClass.SetTheme(Ico)
         End Using
     End Sub
 
@@ -408,17 +401,13 @@ Partial Public Class DocumentsTabPanel
     Private Sub DocsPanels_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DocsPanels.MouseMove
         Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
         If TbnisMouseDown AndAlso Not IsDropping AndAlso Math.Abs(e.X - PO.X) > 5 Then IsDropping = True
-        If IsDropping Then
-            If DropTarget IsNot Nothing Then DropTarget.Invalidate()
-            DropTarget = If(Tb Is DragTbn, Nothing, Tb)
-            DropAfter = Tb IsNot Nothing AndAlso DocsPanels.Items.IndexOf(Tb) > DocsPanels.Items.IndexOf(DragTbn)
-        End If
+        If IsDropping Then DragTargetTbn = If(Tb Is DragTbn, Nothing, Tb)
         ' 关闭按钮随鼠标变化
         If Tb IsNot Nothing Then Tb.Invalidate()
     End Sub
 
     ''' <summary>
-    ''' 左键：拖放时把标签移到放下处的标签的位置；否则点在关闭按钮上关闭图纸，点在标签上切换到它的图纸（并取消选择）。
+    ''' 左键：拖放时把标签移到拖到的标签的位置（向右拖放在它之后，向左拖放在它之前）；否则点在关闭按钮上关闭图纸，点在标签上切换到它的图纸（并取消选择）。
     ''' 中键：MidClose 时关闭按下与松开都在其上的未锁定标签。右键：标签菜单。
     ''' </summary>
     Private Sub DocsPanels_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DocsPanels.MouseUp
@@ -427,12 +416,12 @@ Partial Public Class DocumentsTabPanel
             TbnisMouseDown = False
             If IsDropping Then
                 IsDropping = False
-                If DropTarget IsNot Nothing Then DropTarget.Invalidate()
-                DropTarget = Nothing
-                If Tb IsNot Nothing AndAlso Tb IsNot DragTbn Then
-                    Dim I As Integer = DocsPanels.Items.IndexOf(Tb)
+                If DragTargetTbn IsNot Nothing Then
+                    ' 先移走拖动的标签：向右拖时目标的序号减一，拖动的标签就落在它之后
+                    Dim I As Integer = DocsPanels.Items.IndexOf(DragTargetTbn)
                     DocsPanels.Items.Remove(DragTbn)
                     DocsPanels.Items.Insert(I, DragTbn)
+                    DragTargetTbn = Nothing
                     RefreshTabs()
                 End If
             ElseIf Tb IsNot Nothing AndAlso Tb Is DragTbn Then
@@ -542,29 +531,25 @@ Partial Public Class DocumentsTabPanel
     Private Shared Function SHObjectProperties(ByVal hwnd As IntPtr, ByVal shopObjectType As Integer, ByVal pszObjectName As String, ByVal pszPropertyPage As String) As Boolean
     End Function
 
-    Private Function Tab() As ToolstripButtonWithCloseButton
-        Return WhosParent
-    End Function
-
     ''' <summary>菜单所作用的标签：右击的标签已被选中时为所有选中的标签，否则只是它。</summary>
     Private Function Targets() As ToolstripButtonWithCloseButton()
-        If Tab().Chosen Then Return Tabs().Where(Function(T) T.Chosen).ToArray()
-        Return New ToolstripButtonWithCloseButton() {Tab()}
+        If WhosParent.Chosen Then Return Tabs().Where(Function(T) T.Chosen).ToArray()
+        Return New ToolstripButtonWithCloseButton() {WhosParent}
     End Function
 
     ''' <summary>
     ''' 按右击的标签准备菜单：要有文件才能用的项、锁定/图标显示的勾、备注名、已安装的 AutoCAD、同目录的图纸、可移动磁盘。
     ''' </summary>
     Private Sub Rmenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Rmenu.Opening
-        If Tab() Is Nothing OrElse Tab().IsDisposed Then e.Cancel = True : Exit Sub
-        Dim FileName As String = Tab().FileName
+        If WhosParent Is Nothing OrElse WhosParent.IsDisposed Then e.Cancel = True : Exit Sub
+        Dim FileName As String = WhosParent.FileName
         Dim HasFile As Boolean = IO.File.Exists(FileName)
         For Each It As ToolStripItem In New ToolStripItem() {ShowInDirs, CopyToSys, MakeABak, PasteToSTicks, SendMeTo, ShowSysPro}
             It.Enabled = HasFile
         Next
-        LockMe.Checked = Tab().Locked
-        OnlyICON.Checked = Tab().OnlyIcon
-        SetRemark.Text = If(Tab().Remark = "", "设置备注名", Tab().Remark)
+        LockMe.Checked = WhosParent.Locked
+        OnlyICON.Checked = WhosParent.OnlyIcon
+        SetRemark.Text = If(WhosParent.Remark = "", "设置备注名", WhosParent.Remark)
 
         If CADsList Is Nothing Then CADsList = FindCADs()
         OpenInNewProcess.DropDownItems.Clear()
@@ -595,7 +580,7 @@ Partial Public Class DocumentsTabPanel
     ''' <summary>在资源管理器中打开图纸所在的文件夹并选中它。</summary>
     Private Sub ShowInDirs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowInDirs.Click
         Try
-            Shell("Explorer /select,""" & Tab().FileName & """")
+            Shell("Explorer /select,""" & WhosParent.FileName & """")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -609,7 +594,7 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>另存为：图纸改用新文件名（保存完成后标签显示新名称）。</summary>
     Private Sub SaveMeAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveMeAs.Click
-        SaveDwg(Tab().Tag.doc, True)
+        SaveDwg(WhosParent.Tag.doc, True)
     End Sub
 
     Private Sub CloseMeExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseMeExit.Click
@@ -682,7 +667,7 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>在另一个 AutoCAD 进程中打开图纸；设置了"在新进程打开前保存"时先保存。</summary>
     Private Sub OpenInCAD(ByVal C As CADs)
-        Dim Tb As ToolstripButtonWithCloseButton = Tab()
+        Dim Tb As ToolstripButtonWithCloseButton = WhosParent
         Using Reg As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(AppKeyName)
             If Reg.GetValue("SaveOrNotInNewProcess", 0) = 1 Then SaveDwg(Tb.Tag.doc)
         End Using
@@ -722,7 +707,7 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>全选，或选中与右击的图纸同一目录的标签。点击标签取消选择。</summary>
     Private Sub Choose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ChooseAll.Click, ChooseChain.Click
-        Dim Dir As String = IO.Path.GetDirectoryName(Tab().FileName)
+        Dim Dir As String = IO.Path.GetDirectoryName(WhosParent.FileName)
         For Each T As ToolstripButtonWithCloseButton In Tabs()
             T.Chosen = sender Is ChooseAll OrElse String.Equals(IO.Path.GetDirectoryName(T.FileName), Dir, StringComparison.OrdinalIgnoreCase)
         Next
@@ -731,7 +716,7 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>备注名（留空为清除，取消则不变）；保存备注名时按文件记在注册表 Remarks 下，再次打开该文件时显示。</summary>
     Private Sub SetRemark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetRemark.Click
-        Dim Tb As ToolstripButtonWithCloseButton = Tab()
+        Dim Tb As ToolstripButtonWithCloseButton = WhosParent
         Using AskRemark As New CeDialog("设置备注名", New Size(300, 110), "备注名（留空则显示文件名）：")
             Dim RemarkBox As New TextBox With {.Text = Tb.Remark, .Location = New Point(12, 36), .Width = 276}
             AskRemark.Controls.Add(RemarkBox)
@@ -776,7 +761,7 @@ Partial Public Class DocumentsTabPanel
     Private Sub ShowSysPro_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowSysPro.Click
         Try
             ' SHOP_FILEPATH
-            SHObjectProperties(Handle, 2, Tab().FileName, Nothing)
+            SHObjectProperties(Handle, 2, WhosParent.FileName, Nothing)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -1,8 +1,8 @@
 Imports System.IO.Packaging
 ''' <summary>
 ''' 主题：插件目录下 "AutoCAD DuoTab Themes" 中的 *.dtheme 文件。它是一个 zip 包（System.IO.Packaging），
-''' 内含标签图片 L.png、M.png、R.png（左、中、右）与当前图纸的 L2.png、M2.png、R2.png，可选的关闭按钮
-''' Close0.png、Close1.png、Close2.png（平时、悬停、按下），以及说明文字 Theme.txt（UTF-8，"/n" 为换行）。
+''' 内含标签图片 L.png、M.png、R.png（左、中、右）与当前图纸的 L2.png、M2.png、R2.png，
+''' 以及说明文字 Theme.txt（UTF-8，"/n" 为换行）。
 ''' M.png 兼作 AboutTab 的预览图。主题名不分大小写（AboutTab 列出的是大写名）。
 ''' </summary>
 Public Class ThemeClass
@@ -21,19 +21,15 @@ Public Class ThemeClass
         If T Is Nothing OrElse Not TabParts.All(Function(P) T.ContainsKey(P)) Then Return False
         Com.LL = T("L") : Com.ML = T("M") : Com.RL = T("R")
         Com.LL2 = T("L2") : Com.ML2 = T("M2") : Com.RL2 = T("R2")
-        For i As Integer = 0 To 2
-            If T.ContainsKey("Close" & i) Then Com.CloseB(i) = T("Close" & i)
-        Next
         Return True
     End Function
 
     ''' <summary>
-    ''' 恢复内置（My.Resources）的标签与关闭按钮图片。
+    ''' 恢复内置（My.Resources）的标签图片。
     ''' </summary>
     Public Shared Sub ResetTheme()
         Com.LL = My.Resources.L : Com.ML = My.Resources.M : Com.RL = My.Resources.R
         Com.LL2 = My.Resources.L2 : Com.ML2 = My.Resources.M2 : Com.RL2 = My.Resources.R2
-        Com.CloseB = New Bitmap() {My.Resources.Close0, My.Resources.Close1, My.Resources.Close2}
     End Sub
 
     ''' <summary>

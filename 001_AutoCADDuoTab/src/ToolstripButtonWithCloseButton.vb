@@ -147,9 +147,6 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
                 G.DrawLine(Pn, 1, 1, W - 2, 1)
             End Using
         End If
-        ' 拖放的目标：插入位置画一条竖线
-        If P.DropTarget Is Me Then G.FillRectangle(SystemBrushes.Highlight, If(P.DropAfter, W - 2, 0), 0, 2, H)
-
         If IconKey <> "" AndAlso P.FileIcon.Images.ContainsKey(IconKey) Then G.DrawImage(P.FileIcon.Images(IconKey), 6, (H - 16) \ 2, 16, 16)
         Dim Fc As Color = If(P.IsWhite, Color.White, Color.Black)
         Dim Tf As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix

@@ -108,7 +108,6 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         Public Event DocumentCreateStarted As DocumentCollectionEventHandler
         Public Event DocumentCreated As DocumentCollectionEventHandler
         Public Event DocumentActivated As DocumentCollectionEventHandler
-        Public Event DocumentToBeDestroyed As DocumentCollectionEventHandler
         Public Event DocumentDestroyed As DocumentDestroyedEventHandler
 
         Public ReadOnly Property Count As Integer
@@ -136,10 +135,6 @@ Namespace Autodesk.AutoCAD.ApplicationServices
             List.CopyTo(array, index)
         End Sub
 
-        Public Function Open(ByVal fileName As String) As Document
-            Return Open(fileName, False)
-        End Function
-
         Public Function Open(ByVal fileName As String, ByVal forReadOnly As Boolean) As Document
             Return AcadStandIn.Host.OpenDocument(fileName)
         End Function
@@ -154,10 +149,6 @@ Namespace Autodesk.AutoCAD.ApplicationServices
 
         Friend Sub OnActivated(ByVal d As Document)
             AcadStandIn.Host.Raise(DocumentActivatedEvent, Me, New DocumentCollectionEventArgs(d))
-        End Sub
-
-        Friend Sub OnToBeDestroyed(ByVal d As Document)
-            AcadStandIn.Host.Raise(DocumentToBeDestroyedEvent, Me, New DocumentCollectionEventArgs(d))
         End Sub
 
         Friend Sub OnDestroyed(ByVal fileName As String)
@@ -178,11 +169,6 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         End Function
 
         <Extension()> Public Sub CloseAndDiscard(ByVal doc As Document)
-            AcadStandIn.Host.CloseDocument(doc)
-        End Sub
-
-        <Extension()> Public Sub CloseAndSave(ByVal doc As Document, ByVal fileName As String)
-            doc.Database.SaveAs(fileName, DwgVersion.Current)
             AcadStandIn.Host.CloseDocument(doc)
         End Sub
     End Module
@@ -323,12 +309,6 @@ Namespace AcadStandIn
         Public ReadOnly Property FullName As String
             Get
                 Return Doc.Database.Filename
-            End Get
-        End Property
-
-        Public ReadOnly Property Name As String
-            Get
-                Return IO.Path.GetFileName(Doc.Name)
             End Get
         End Property
 

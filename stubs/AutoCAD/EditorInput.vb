@@ -85,14 +85,6 @@ Namespace Autodesk.AutoCAD.EditorInput
         End Sub
     End Class
 
-    Public Class PromptPointOptions
-        Friend ReadOnly Message As String
-
-        Public Sub New(ByVal message As String)
-            Me.Message = message
-        End Sub
-    End Class
-
     Public Class PromptEntityOptions
         Friend ReadOnly Message As String
         Friend RejectMessage As String = "Invalid selection."
@@ -192,14 +184,10 @@ Namespace Autodesk.AutoCAD.EditorInput
             AcadStandIn.Host.Form.Canvas.Invalidate()
         End Sub
 
-        Public Function GetPoint(ByVal message As String) As PromptPointResult
-            Return GetPoint(New PromptPointOptions(message))
-        End Function
-
         ''' <summary>Takes "x,y[,z]" or "x y [z]".</summary>
-        Public Function GetPoint(ByVal options As PromptPointOptions) As PromptPointResult
+        Public Function GetPoint(ByVal message As String) As PromptPointResult
             Do
-                Dim s As String = AcadStandIn.Host.Prompt(options.Message)
+                Dim s As String = AcadStandIn.Host.Prompt(message)
                 If String.IsNullOrEmpty(s) Then Return New PromptPointResult(PromptStatus.Cancel, New Point3d)
                 Dim v As New List(Of Double)
                 For Each w As String In s.Split({","c, " "c}, StringSplitOptions.RemoveEmptyEntries)

@@ -407,11 +407,10 @@ Namespace AcadStandIn
             Docs.OnActivated(doc)
         End Sub
 
-        ''' <summary>Closes without saving: DocumentToBeDestroyed, DocumentDestroyed (the drawing still counted),
+        ''' <summary>Closes without saving: DocumentDestroyed (the drawing still counted),
         ''' then the most recently active other drawing is activated.</summary>
         Friend Sub CloseDocument(ByVal doc As Document)
             If Not Docs.List.Contains(doc) Then Return
-            Docs.OnToBeDestroyed(doc)
             Docs.OnDestroyed(doc.Name)
             Docs.List.Remove(doc)
             Recent.Remove(doc)

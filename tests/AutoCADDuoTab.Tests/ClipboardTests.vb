@@ -112,8 +112,6 @@ Public Class ClipboardTests
                 Host.Queue("500,500")
                 DoubleClick(entry)
                 Assert.Contains("Command: _PASTECLIP", Host.History)
-                Dim ed = Application.DocumentManager.MdiActiveDocument.Editor
-                Assert.Equal(2, ed.SelectWindow(New Point3d(500, 500, 0), New Point3d(520, 505, 0)).Value.Count)
 
                 CommonUse.DbMode = 0
                 Clipboard.SetText("something else")

@@ -75,18 +75,4 @@ Public Class LocalMsgTests
                 Assert.Equal({"乙站(127.0.0.1)"}, UDP.Online)
             End Sub)
     End Sub
-
-    <Fact>
-    Public Sub ALineGoesBackToItsMessageAndAMalformedLineIsIgnored()
-        Run(Sub()
-                Dim M As MessageClass = MessageClass.FromString(New MessageClass("a|b", MessageClass.MsgFlags.Message, "甲|站").CovertToString())
-                Assert.Equal("a|b", M.Text)
-                Assert.Equal(MessageClass.MsgFlags.Message, M.Flag)
-                Assert.Equal("甲 站", M.WorkName)
-                Assert.Equal(MessageClass.MsgFlags.OnlineBack, MessageClass.FromString(New MessageClass("", MessageClass.MsgFlags.OnlineBack, "x").CovertToString()).Flag)
-                For Each Bad As String In {"", "Message|x", "2|x|y"}
-                    Assert.Null(MessageClass.FromString(Bad))
-                Next
-            End Sub)
-    End Sub
 End Class

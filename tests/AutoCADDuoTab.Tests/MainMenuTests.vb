@@ -58,7 +58,7 @@ Public Class MainMenuTests
     Public Sub TheDrawingsLeftOpenByAnAbnormalExitAreListedAndReopened()
         Run(Sub()
                 Start({"plain.dwg"})
-                Application.DocumentManager.Open(Sample("frames.dwg"))
+                Application.DocumentManager.Open(Sample("frames.dwg"), False)
                 ' The stand-in is started again without quitting, as after a crash.
                 Host.Start({"/ld", AddInPath(), Sample("polyframes.dwg")})
                 Pump()
@@ -164,10 +164,9 @@ Public Class MainMenuTests
                 Assert.Same(plot, CoplotClass.PlotForm)
                 Assert.True(plot.Visible)
                 Com.TP.Settings.PerformClick()
-                Com.TP.AboutTab.PerformClick()
                 Com.TP.MouseGesture.PerformClick()
                 Com.TP.LocalMsg.PerformClick()
-                Assert.Equal({"关于 DuoTab", "关于 DuoTab", "鼠标手势", "工作组通信设置"}, Dialogs)
+                Assert.Equal({"关于 DuoTab", "鼠标手势", "工作组通信设置"}, Dialogs)
             End Sub)
     End Sub
 End Class

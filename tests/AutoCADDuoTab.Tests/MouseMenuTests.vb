@@ -108,7 +108,7 @@ Public Class MouseMenuTests
                 Host.Select("25")
                 Assert.Same(Other, CurrentMM)
                 ' A drawing opened later is joined too: a block reference and a line.
-                Acad.DocumentManager.Open(Sample("frames.dwg"))
+                Acad.DocumentManager.Open(Sample("frames.dwg"), False)
                 Host.Select("22", "24")
                 Assert.Same(MMWindow("SoMany"), CurrentMM)
                 Assert.False(Other.Visible)

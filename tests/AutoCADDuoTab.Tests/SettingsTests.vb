@@ -130,10 +130,10 @@ Public Class SettingsTests
             End Sub)
     End Sub
 
-    ''' <summary>A theme package: the tab and close-button pictures in one colour, and its text.</summary>
+    ''' <summary>A theme package: the tab pictures in one colour, and its text.</summary>
     Private Sub MakeTheme(ByVal Path As String, ByVal C As Color, ByVal Text As String)
         Using Pk As Package = Package.Open(Path, IO.FileMode.Create)
-            For Each N As String In {"L", "M", "R", "L2", "M2", "R2", "Close0", "Close1", "Close2"}
+            For Each N As String In {"L", "M", "R", "L2", "M2", "R2"}
                 Using B As New Bitmap(8, 20), G As Graphics = Graphics.FromImage(B), S As IO.Stream = Pk.CreatePart(PackUriHelper.CreatePartUri(New Uri(N & ".png", UriKind.Relative)), "image/png").GetStream()
                     G.Clear(C)
                     B.Save(S, Imaging.ImageFormat.Png)
@@ -161,7 +161,6 @@ Public Class SettingsTests
                     Assert.Equal("蓝色/n作者", A.FindTHeme.Tag)
                     Assert.Equal(Color.Blue.ToArgb(), CType(A.Theme.BackgroundImage, Bitmap).GetPixel(2, 2).ToArgb())
                     Assert.Equal(Color.Blue.ToArgb(), Com.ML.GetPixel(2, 2).ToArgb())
-                    Assert.Equal(Color.Blue.ToArgb(), Com.CloseB(2).GetPixel(2, 2).ToArgb())
                     A.Close()
 
                     ThemeClass.ResetTheme()
@@ -176,7 +175,6 @@ Public Class SettingsTests
                     A.CurTheme.SelectedItem = "BLUE"
                     A.CurTheme.SelectedItem = "预设"
                     Assert.Equal(AutoCAD_DuoTab.My.Resources.Resources.M.GetPixel(2, 2), Com.ML.GetPixel(2, 2))
-                    Assert.Equal(AutoCAD_DuoTab.My.Resources.Resources.Close2.GetPixel(2, 2), Com.CloseB(2).GetPixel(2, 2))
                     A.Close()
                     Using K As RegistryKey = AppKey()
                         Assert.Equal("预设", K.GetValue("themeico"))

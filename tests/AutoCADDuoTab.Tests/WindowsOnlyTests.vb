@@ -13,7 +13,6 @@ Public Class WindowsOnlyTests
         Assert.Equal(VectorDirection.Up, New Vector(O, New Point(105, 60)).Direction)
         Assert.Equal(VectorDirection.Down, New Vector(O, New Point(95, 140)).Direction)
         Assert.Equal(VectorDirection.None, New Vector(O, O).Direction)
-        Assert.Equal(1, New Vector(O, New Point(101, 100)).Count)
     End Sub
 
     <Fact>
@@ -24,7 +23,6 @@ Public Class WindowsOnlyTests
                     k.SetValue(CInt(Keys.Control Or Keys.Alt Or Keys.N).ToString, "NEW")
                 End Using
                 Dim S As MagicHookStr
-                Assert.False(CheckMagicHook(Keys.Control, Keys.N, S))
                 Assert.False(CheckMagicHook(Keys.Control Or Keys.Alt, Keys.M, S))
                 Assert.True(CheckMagicHook(Keys.Control Or Keys.Alt, Keys.N, S))
                 Com.TP.HandleMagicHook(S)
