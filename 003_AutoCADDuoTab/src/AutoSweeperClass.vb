@@ -19,19 +19,19 @@ Public Class AutoSweeperClass
     Public Shared Function GetASFile() As String()
         Dim Reg As Microsoft.Win32.RegistryKey = AppKey()
         If Reg Is Nothing Then Return New String() {}
-        Dim S As String() = TryCast(Reg.GetValue("AutoSweeper"), String())
+        Dim ASList As String() = TryCast(Reg.GetValue("AutoSweeper"), String())
         Reg.Close()
-        If S Is Nothing Then Return New String() {}
-        Return S
+        If ASList Is Nothing Then Return New String() {}
+        Return ASList
     End Function
 
     Public Shared Function GetASStyle() As ASHandleStyle
         Dim Reg As Microsoft.Win32.RegistryKey = AppKey()
         If Reg Is Nothing Then Return ASHandleStyle.Clear
-        Dim S As Object = Reg.GetValue("AutoSweeperHandle", 0)
+        Dim HandleStyle As Object = Reg.GetValue("AutoSweeperHandle", 0)
         Reg.Close()
-        If S = 1 Then Return ASHandleStyle.RecycleBin
-        If S = 2 Then Return ASHandleStyle.Rename
+        If HandleStyle = 1 Then Return ASHandleStyle.RecycleBin
+        If HandleStyle = 2 Then Return ASHandleStyle.Rename
         Return ASHandleStyle.Clear
     End Function
 
@@ -47,27 +47,27 @@ Public Class AutoSweeperClass
             Me1 = IO.Path.GetFileNameWithoutExtension(Path)
         End If
         If Folder = "" OrElse Not IO.Directory.Exists(Folder) Then Return New String() {"", ""}
-        For Each P As String In Patterns
-            If P.Contains("@me") Then
+        For Each Pattern As String In Patterns
+            If Pattern.Contains("@me") Then
                 If Me1 Is Nothing Then Continue For
-                P = P.Replace("@me", Me1)
+                Pattern = Pattern.Replace("@me", Me1)
             End If
-            Dim Rx As New System.Text.RegularExpressions.Regex("^" & System.Text.RegularExpressions.Regex.Escape(P).Replace("\*", ".*").Replace("\?", ".") & "$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            For Each F As String In IO.Directory.GetFiles(Folder)
-                If Not Rx.IsMatch(IO.Path.GetFileName(F)) Then Continue For
+            Dim Rx As New System.Text.RegularExpressions.Regex("^" & System.Text.RegularExpressions.Regex.Escape(Pattern).Replace("\*", ".*").Replace("\?", ".") & "$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            For Each FileName As String In IO.Directory.GetFiles(Folder)
+                If Not Rx.IsMatch(IO.Path.GetFileName(FileName)) Then Continue For
                 Try
-                    IO.File.SetAttributes(F, IO.FileAttributes.Normal)
+                    IO.File.SetAttributes(FileName, IO.FileAttributes.Normal)
                     Select Case Com.ASHStyle
                         Case ASHandleStyle.RecycleBin
-                            FileIO.FileSystem.DeleteFile(F, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                            FileIO.FileSystem.DeleteFile(FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Case ASHandleStyle.Rename
-                            IO.File.Move(F, F & "!")
+                            IO.File.Move(FileName, FileName & "!")
                         Case Else
-                            IO.File.Delete(F)
+                            IO.File.Delete(FileName)
                     End Select
-                    Done &= F & vbLf
+                    Done &= FileName & vbLf
                 Catch ex As Exception
-                    Failed &= F & vbLf
+                    Failed &= FileName & vbLf
                 End Try
             Next
         Next

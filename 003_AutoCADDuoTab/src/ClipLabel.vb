@@ -29,9 +29,9 @@ Public Class ClipLabel : Inherits Button
             Data = Nothing
             If value Is Nothing Then Exit Property
             Data = New DataObject
-            For Each F As String In value.GetFormats(False)
+            For Each FormatName As String In value.GetFormats(False)
                 Try
-                    Data.SetData(F, False, value.GetData(F, False))
+                    Data.SetData(FormatName, False, value.GetData(FormatName, False))
                 Catch ex As Exception
 
                 End Try

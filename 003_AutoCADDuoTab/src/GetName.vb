@@ -13,13 +13,13 @@ Public Class GetName : Inherits CeDialog
         Controls.Add(NameBox)
     End Sub
     Private Sub OK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click
-        Dim N As String = NameBox.Text.Trim
-        If N = "" Then
+        Dim NewName As String = NameBox.Text.Trim
+        If NewName = "" Then
             MsgBox("名称不能为空！", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "提示")
-        ElseIf Taken.Contains(N) Then
-            MsgBox("名称 " & N & " 已被使用，请换一个名称！", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "提示")
+        ElseIf Taken.Contains(NewName) Then
+            MsgBox("名称 " & NewName & " 已被使用，请换一个名称！", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "提示")
         Else
-            SName = N
+            SName = NewName
             DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub

@@ -3,9 +3,9 @@
 ''' </summary>
 Module GetSystemCode
     Public Function j() As String
-        Using M As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
-            Dim H() As Byte = M.ComputeHash(Text.Encoding.UTF8.GetBytes(Environment.MachineName & "\" & Environment.UserName))
-            Return BitConverter.ToString(H).Replace("-", "")
+        Using MyMD5 As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
+            Dim HashArr() As Byte = MyMD5.ComputeHash(Text.Encoding.UTF8.GetBytes(Environment.MachineName & "\" & Environment.UserName))
+            Return BitConverter.ToString(HashArr).Replace("-", "")
         End Using
     End Function
 End Module

@@ -25,9 +25,9 @@ Public Class LocalWorkSet : Inherits CeDialog
     End Sub
 
     Private Sub CeButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click
-        Using K As Microsoft.Win32.RegistryKey = UDP.AppKey()
-            K.SetValue("WORKNAME", NameBox.Text.Replace("|", " "))
-            K.SetValue("UDPPORT", CInt(PortBox.Value), Microsoft.Win32.RegistryValueKind.DWord)
+        Using RegKey As Microsoft.Win32.RegistryKey = UDP.AppKey()
+            RegKey.SetValue("WORKNAME", NameBox.Text.Replace("|", " "))
+            RegKey.SetValue("UDPPORT", CInt(PortBox.Value), Microsoft.Win32.RegistryValueKind.DWord)
         End Using
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub

@@ -9,17 +9,17 @@ Module MagicHookMod
     End Structure
 
     ''' <summary>
-    ''' 键盘钩子中调用：找到修饰键加按键 wParam 的快捷键时填写 S 并返回 True。
+    ''' 键盘钩子中调用：找到修饰键加按键 wParam 的快捷键时填写 MchookStr 并返回 True。
     ''' </summary>
-    Public Function CheckMagicHook(ByVal Modifiers As Keys, ByVal wParam As Integer, ByRef S As MagicHookStr) As Boolean
+    Public Function CheckMagicHook(ByVal Modifiers As Keys, ByVal wParam As Integer, ByRef MchookStr As MagicHookStr) As Boolean
         Try
             Dim Reg As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(DocumentsTabPanel.AppKeyName & "\MagicHook")
             If Reg Is Nothing Then Return False
-            Dim K As Keys = Modifiers Or CType(wParam, Keys)
-            Dim Cmd As String = Reg.GetValue(CInt(K).ToString, "")
+            Dim HotKey As Keys = Modifiers Or CType(wParam, Keys)
+            Dim Cmd As String = Reg.GetValue(CInt(HotKey).ToString, "")
             Reg.Close()
             If Cmd = "" Then Return False
-            S.Command = Cmd
+            MchookStr.Command = Cmd
             Return True
         Catch ex As Exception
             Return False

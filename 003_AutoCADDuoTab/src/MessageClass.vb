@@ -27,8 +27,8 @@ Public Class MessageClass
     ''' 由一行文字还原消息；不合格式的行返回 Nothing。
     ''' </summary>
     Public Shared Function FromString(ByVal Line As String) As MessageClass
-        Dim S() As String = Line.Split(New Char() {"|"c}, 3)
-        If S.Length < 3 OrElse Not [Enum].IsDefined(GetType(MsgFlags), S(0)) Then Return Nothing
-        Return New MessageClass(S(2), [Enum].Parse(GetType(MsgFlags), S(0)), S(1))
+        Dim Fields() As String = Line.Split(New Char() {"|"c}, 3)
+        If Fields.Length < 3 OrElse Not [Enum].IsDefined(GetType(MsgFlags), Fields(0)) Then Return Nothing
+        Return New MessageClass(Fields(2), [Enum].Parse(GetType(MsgFlags), Fields(0)), Fields(1))
     End Function
 End Class

@@ -37,19 +37,18 @@ Module MouseMenuMod
         MMWindow.Clear()
         MM_Keys.Clear()
         CurrentMM = Nothing
-        Dim P As Microsoft.Win32.RegistryKey = ThisApp.OpenSubKey("MouseMenu")
-        Dim V = Function(Name As String, D As Integer) If(P Is Nothing, D, P.GetValue(Name, D))
-        MMPos = V("Loction", 2)
-        MM_Max = V("RowCount", 9)
-        MM_CPos = V("CommonCommand", 1)
-        MM_Op = V("Opacity", 80)
-        MM_Dis = V("Offset", 50)
-        MM_Lost = V("AutoLost", 0) = 1
-        If P IsNot Nothing Then
-            For Each n As String In P.GetSubKeyNames
-                If Not n.EndsWith("对象") Then MM_Keys.Add(n)
+        Dim MMKey As Microsoft.Win32.RegistryKey = ThisApp.OpenSubKey("MouseMenu")
+        MMPos = MMValue(MMKey, "Loction", 2)
+        MM_Max = MMValue(MMKey, "RowCount", 9)
+        MM_CPos = MMValue(MMKey, "CommonCommand", 1)
+        MM_Op = MMValue(MMKey, "Opacity", 80)
+        MM_Dis = MMValue(MMKey, "Offset", 50)
+        MM_Lost = MMValue(MMKey, "AutoLost", 0) = 1
+        If MMKey IsNot Nothing Then
+            For Each KeyName As String In MMKey.GetSubKeyNames
+                If Not KeyName.EndsWith("对象") Then MM_Keys.Add(KeyName)
             Next
-            P.Close()
+            MMKey.Close()
         End If
         ThisApp.Close()
         If UseMM Then
@@ -59,10 +58,22 @@ Module MouseMenuMod
             Catch ex As Exception
             End Try
         End If
-        For Each D As Document In Acad.DocumentManager
-            AddHandler D.ImpliedSelectionChanged, AddressOf SelectChange
+        For Each acDoc As Document In Acad.DocumentManager
+            AddHandler acDoc.ImpliedSelectionChanged, AddressOf SelectChange
         Next
-        AddHandler Acad.DocumentManager.DocumentCreated, Sub(s As Object, e As DocumentCollectionEventArgs) AddHandler e.Document.ImpliedSelectionChanged, AddressOf SelectChange
+        AddHandler Acad.DocumentManager.DocumentCreated, AddressOf MMDocumentCreated
+    End Sub
+
+    ''' <summary>
+    ''' MouseMenu 下的值 Name；没有 MouseMenu 键时为 DefaultValue。
+    ''' </summary>
+    Private Function MMValue(ByVal MMKey As Microsoft.Win32.RegistryKey, ByVal Name As String, ByVal DefaultValue As Integer) As Object
+        If MMKey Is Nothing Then Return DefaultValue
+        Return MMKey.GetValue(Name, DefaultValue)
+    End Function
+
+    Private Sub MMDocumentCreated(ByVal sender As Object, ByVal e As DocumentCollectionEventArgs)
+        AddHandler e.Document.ImpliedSelectionChanged, AddressOf SelectChange
     End Sub
 
     ''' <summary>
@@ -81,17 +92,22 @@ Module MouseMenuMod
         Dim Types As New List(Of String)
         Using Tr As Transaction = Doc.TransactionManager.StartTransaction()
             For Each Id As ObjectId In Res.Value.GetObjectIds()
-                Dim T As String = Tr.GetObject(Id, OpenMode.ForRead).GetType().Name
-                If Not Types.Contains(T) Then Types.Add(T)
+                Dim ObjType As String = Tr.GetObject(Id, OpenMode.ForRead).GetType().Name
+                If Not Types.Contains(ObjType) Then Types.Add(ObjType)
             Next
             Tr.Commit()
         End Using
         Dim Key As String = "Other"
         If Types.Count > 1 Then
             Key = "SoMany"
-        ElseIf MM_Keys.Exists(Function(k) String.Equals(k, Types(0), StringComparison.OrdinalIgnoreCase)) Then
-            ' 注册表键名不分大小写（Mono 的注册表列出的子键名为小写）
-            Key = Types(0)
+        Else
+            For Each KeyName As String In MM_Keys
+                If String.Equals(KeyName, Types(0), StringComparison.OrdinalIgnoreCase) Then
+                    ' 注册表键名不分大小写（Mono 的注册表列出的子键名为小写）
+                    Key = Types(0)
+                    Exit For
+                End If
+            Next
         End If
         If CurrentMM IsNot Nothing AndAlso CurrentMM.Key <> Key Then CurrentMM.Hide()
         ' 未设置过菜单（缺少“其他对象”等子键）时建不成，不显示；显示时把焦点交回主窗口（SetForegroundWindow，user32）

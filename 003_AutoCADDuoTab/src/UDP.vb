@@ -17,24 +17,24 @@ Module UDP
     End Function
 
     Public Function EggOn() As Boolean
-        Using K As Microsoft.Win32.RegistryKey = AppKey()
-            Return K.GetValue("EGG", "") = GetSystemCode.j
+        Using RegKey As Microsoft.Win32.RegistryKey = AppKey()
+            Return RegKey.GetValue("EGG", "") = GetSystemCode.j
         End Using
     End Function
 
     Public Sub LoadSet()
-        Using K As Microsoft.Win32.RegistryKey = AppKey()
-            WorkName = K.GetValue("WORKNAME", My.Computer.Name)
-            UsePort = K.GetValue("UDPPORT", 8700)
+        Using RegKey As Microsoft.Win32.RegistryKey = AppKey()
+            WorkName = RegKey.GetValue("WORKNAME", My.Computer.Name)
+            UsePort = RegKey.GetValue("UDPPORT", 8700)
         End Using
     End Sub
 
     Public Function Send(ByVal EP As IPEndPoint, ByVal Text As String) As Boolean
         Try
-            Using C As New UdpClient
-                C.EnableBroadcast = True
-                Dim B() As Byte = System.Text.Encoding.UTF8.GetBytes(Text)
-                Return C.Send(B, B.Length, EP) = B.Length
+            Using Client As New UdpClient
+                Client.EnableBroadcast = True
+                Dim BtArr() As Byte = System.Text.Encoding.UTF8.GetBytes(Text)
+                Return Client.Send(BtArr, BtArr.Length, EP) = BtArr.Length
             End Using
         Catch ex As Exception
             Return False
@@ -46,41 +46,45 @@ Module UDP
     ''' </summary>
     Public Sub Listen()
         LoadSet()
-        If UI Is Nothing Then UI = New Control : UI.CreateControl()
+        If UI Is Nothing Then
+            UI = New Control
+            UI.CreateControl()
+        End If
         Dim Old As UdpClient = Listener
         Listener = Nothing
         If Old IsNot Nothing Then Old.Close()
         Try
-            Dim C As New UdpClient(New IPEndPoint(IPAddress.Any, UsePort))
-            Listener = C
-            Dim T As New Threading.Thread(Sub() Receive(C))
-            T.IsBackground = True
-            T.Start()
+            Dim Client As New UdpClient(New IPEndPoint(IPAddress.Any, UsePort))
+            Listener = Client
+            Dim ReceiveThread As New Threading.Thread(AddressOf Receive)
+            ReceiveThread.IsBackground = True
+            ReceiveThread.Start(Client)
         Catch ex As Exception
             Say("工作组通信：端口 " & UsePort & " 无法使用（" & ex.Message & "）")
         End Try
     End Sub
 
-    Private Sub Receive(ByVal C As UdpClient)
+    Private Sub Receive(ByVal ClientObj As Object)
+        Dim Client As UdpClient = ClientObj
         Do
             Dim From As New IPEndPoint(IPAddress.Any, 0)
-            Dim M As MessageClass
+            Dim Msg As MessageClass
             Try
-                M = MessageClass.FromString(System.Text.Encoding.UTF8.GetString(C.Receive(From)))
+                Msg = MessageClass.FromString(System.Text.Encoding.UTF8.GetString(Client.Receive(From)))
             Catch ex As Exception
                 ' 关闭（换端口）后结束，其它错误继续收听
-                If Listener IsNot C Then Exit Sub
+                If Listener IsNot Client Then Exit Sub
                 Continue Do
             End Try
-            If M IsNot Nothing Then UI.BeginInvoke(New MethodInvoker(Sub() Handle(M, From)))
+            If Msg IsNot Nothing Then UI.BeginInvoke(New Action(Of MessageClass, IPEndPoint)(AddressOf Handle), Msg, From)
         Loop
     End Sub
 
-    Private Sub Handle(ByVal M As MessageClass, ByVal From As IPEndPoint)
-        Dim Who As String = M.WorkName & "(" & From.Address.ToString() & ")"
-        Select Case M.Flag
+    Private Sub Handle(ByVal Msg As MessageClass, ByVal From As IPEndPoint)
+        Dim Who As String = Msg.WorkName & "(" & From.Address.ToString() & ")"
+        Select Case Msg.Flag
             Case MessageClass.MsgFlags.Message
-                Say(Who & "：" & M.Text)
+                Say(Who & "：" & Msg.Text)
             Case MessageClass.MsgFlags.Online
                 Send(New IPEndPoint(From.Address, UsePort), New MessageClass("", MessageClass.MsgFlags.OnlineBack, WorkName).CovertToString())
             Case MessageClass.MsgFlags.OnlineBack
@@ -91,8 +95,8 @@ Module UDP
     End Sub
 
     ''' <summary>写到当前图纸的命令行。</summary>
-    Private Sub Say(ByVal S As String)
-        Dim D As Autodesk.AutoCAD.ApplicationServices.Document = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
-        If D IsNot Nothing Then D.Editor.WriteMessage(vbLf & S & vbLf)
+    Private Sub Say(ByVal Message As String)
+        Dim acDoc As Autodesk.AutoCAD.ApplicationServices.Document = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
+        If acDoc IsNot Nothing Then acDoc.Editor.WriteMessage(vbLf & Message & vbLf)
     End Sub
 End Module
