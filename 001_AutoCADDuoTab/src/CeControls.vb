@@ -1,27 +1,33 @@
 ''' <summary>
 ''' 界面所用的"Ce"主题控件：灰色(196,196,196)细边框的平面风格。
 ''' </summary>
-Public Class CeButton : Inherits Button
+Public Class CeButton
+    Inherits Button
     Public Sub New()
         Me.FlatStyle = Windows.Forms.FlatStyle.Flat
         Me.FlatAppearance.BorderColor = Color.FromArgb(196, 196, 196)
     End Sub
 End Class
 
-Public Class CeCheckBox : Inherits CheckBox
+Public Class CeCheckBox
+    Inherits CheckBox
 End Class
 
-Public Class CeRadioButton : Inherits RadioButton
+Public Class CeRadioButton
+    Inherits RadioButton
 End Class
 
-Public Class CeNumericUpDown : Inherits NumericUpDown
+Public Class CeNumericUpDown
+    Inherits NumericUpDown
 End Class
 
 ''' <summary>
 ''' 设计器在 BeginInit 与 EndInit 之间设置的 Value 到 EndInit 才生效，像 .NET 的 TrackBar 那样（Mono 的 TrackBar
 ''' 当场按默认的 0..10 范围检查，AboutTab 的 Wtext 设为 50 时就出错）。
 ''' </summary>
-Public Class CeTrackBar : Inherits TrackBar : Implements System.ComponentModel.ISupportInitialize
+Public Class CeTrackBar
+    Inherits TrackBar
+    Implements System.ComponentModel.ISupportInitialize
     Dim Initializing As Boolean, Pending As Integer?
     Public Shadows Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         Initializing = True
@@ -35,13 +41,14 @@ Public Class CeTrackBar : Inherits TrackBar : Implements System.ComponentModel.I
         Get
             Return If(Pending, MyBase.Value)
         End Get
-        Set(ByVal v As Integer)
-            If Initializing Then Pending = v Else MyBase.Value = v
+        Set(ByVal value As Integer)
+            If Initializing Then Pending = value Else MyBase.Value = value
         End Set
     End Property
 End Class
 
-Public Class CeComboBox : Inherits ComboBox
+Public Class CeComboBox
+    Inherits ComboBox
     Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
         e.DrawBackground()
         If e.Index >= 0 Then
@@ -52,11 +59,12 @@ Public Class CeComboBox : Inherits ComboBox
     End Sub
 End Class
 
-Public Class CeTabControl : Inherits TabControl
+Public Class CeTabControl
+    Inherits TabControl
     Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
         Dim Bc As Color = If(e.Index = Me.SelectedIndex, Color.White, Color.FromArgb(240, 240, 240))
-        Using B As New SolidBrush(Bc)
-            e.Graphics.FillRectangle(B, e.Bounds)
+        Using Brush As New SolidBrush(Bc)
+            e.Graphics.FillRectangle(Brush, e.Bounds)
         End Using
         e.Graphics.DrawRectangle(New Pen(Color.FromArgb(196, 196, 196)), e.Bounds)
         TextRenderer.DrawText(e.Graphics, Me.TabPages(e.Index).Text, Me.Font, e.Bounds, Color.Black, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
@@ -64,7 +72,8 @@ Public Class CeTabControl : Inherits TabControl
     End Sub
 End Class
 
-Public Class CeTextbox : Inherits TextBox
+Public Class CeTextbox
+    Inherits TextBox
     Public Property BorderColor As Color = Color.FromArgb(196, 196, 196)
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         MyBase.WndProc(m)
@@ -80,10 +89,12 @@ End Class
 ''' <summary>
 ''' AutoSweeper 的一个文件模式标签。
 ''' </summary>
-Public Class ASTextbox : Inherits CeTextbox
+Public Class ASTextbox
+    Inherits CeTextbox
 End Class
 
-Public Class CePanel : Inherits Panel
+Public Class CePanel
+    Inherits Panel
     Public Property OutColor As Color = Color.FromArgb(196, 196, 196)
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
@@ -91,7 +102,8 @@ Public Class CePanel : Inherits Panel
     End Sub
 End Class
 
-Public Class CeGroupBox : Inherits GroupBox
+Public Class CeGroupBox
+    Inherits GroupBox
     Public Property Fcolor As Color = Color.FromArgb(196, 196, 196)
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim Ts As Size = TextRenderer.MeasureText(Me.Text, Me.Font)
@@ -99,8 +111,8 @@ Public Class CeGroupBox : Inherits GroupBox
         e.Graphics.Clear(Me.BackColor)
         e.Graphics.DrawRectangle(New Pen(Fcolor), 0, Top, Me.Width - 1, Me.Height - Top - 1)
         If Me.Text <> "" Then
-            Using B As New SolidBrush(Me.BackColor)
-                e.Graphics.FillRectangle(B, 6, 0, Ts.Width, Ts.Height)
+            Using Brush As New SolidBrush(Me.BackColor)
+                e.Graphics.FillRectangle(Brush, 6, 0, Ts.Width, Ts.Height)
             End Using
             TextRenderer.DrawText(e.Graphics, Me.Text, Me.Font, New Point(6, 0), Me.ForeColor)
         End If
@@ -110,7 +122,8 @@ End Class
 ''' <summary>
 ''' 图片按钮：平时显示 ImgNomal，按下时显示 ImgDown。
 ''' </summary>
-Public Class RecButton : Inherits Button
+Public Class RecButton
+    Inherits Button
     Public Property ImgNomal As Image
     Public Property ImgDown As Image
     Public Sub New()
@@ -130,7 +143,8 @@ End Class
 ''' <summary>
 ''' 自绘列表：Force 为真的列表是当前起作用的列表，其选中项以高亮色绘制，否则以浅色绘制。
 ''' </summary>
-Public Class CeListBox : Inherits ListBox
+Public Class CeListBox
+    Inherits ListBox
     Public Property Force As Boolean
     Public Sub DrawSelect()
         Me.Invalidate()
@@ -140,14 +154,15 @@ Public Class CeListBox : Inherits ListBox
         Dim Sel As Boolean = (e.State And DrawItemState.Selected) = DrawItemState.Selected
         Dim Bc As Color = Me.BackColor
         If Sel Then Bc = If(Force, SystemColors.Highlight, Color.FromArgb(220, 220, 220))
-        Using B As New SolidBrush(Bc)
-            e.Graphics.FillRectangle(B, e.Bounds)
+        Using Brush As New SolidBrush(Bc)
+            e.Graphics.FillRectangle(Brush, e.Bounds)
         End Using
         TextRenderer.DrawText(e.Graphics, Me.GetItemText(Me.Items(e.Index)), Me.Font, e.Bounds, If(Sel AndAlso Force, SystemColors.HighlightText, Me.ForeColor), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
     End Sub
 End Class
 
-Public Class CeListView : Inherits ListView
+Public Class CeListView
+    Inherits ListView
     Public CheckRunlist As Object
     Public hasFileIcon As Boolean
     Protected Overrides Sub OnDrawColumnHeader(ByVal e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs)
@@ -167,7 +182,8 @@ End Class
 ''' <summary>
 ''' 白底灰边的菜单/工具条绘制器。IsMenu 为真时用于下拉菜单（绘制图像边栏），为假时用于工具条。
 ''' </summary>
-Public Class CeMenuStripRenderer : Inherits ToolStripRenderer
+Public Class CeMenuStripRenderer
+    Inherits ToolStripRenderer
     Dim IsMenu As Boolean
     Public Sub New(ByVal IsMenu As Boolean)
         Me.IsMenu = IsMenu
@@ -180,8 +196,8 @@ Public Class CeMenuStripRenderer : Inherits ToolStripRenderer
     End Sub
     Protected Overrides Sub OnRenderImageMargin(ByVal e As System.Windows.Forms.ToolStripRenderEventArgs)
         If IsMenu Then
-            Using B As New SolidBrush(Color.FromArgb(245, 245, 245))
-                e.Graphics.FillRectangle(B, e.AffectedBounds)
+            Using Brush As New SolidBrush(Color.FromArgb(245, 245, 245))
+                e.Graphics.FillRectangle(Brush, e.AffectedBounds)
             End Using
         End If
     End Sub
@@ -193,15 +209,15 @@ Public Class CeMenuStripRenderer : Inherits ToolStripRenderer
     End Sub
     Private Sub FillSelected(ByVal e As System.Windows.Forms.ToolStripItemRenderEventArgs)
         If e.Item.Selected OrElse e.Item.Pressed Then
-            Dim R As New Rectangle(1, 1, e.Item.Width - 3, e.Item.Height - 3)
-            Using B As New SolidBrush(Color.FromArgb(229, 243, 255))
-                e.Graphics.FillRectangle(B, R)
+            Dim Rect As New Rectangle(1, 1, e.Item.Width - 3, e.Item.Height - 3)
+            Using Brush As New SolidBrush(Color.FromArgb(229, 243, 255))
+                e.Graphics.FillRectangle(Brush, Rect)
             End Using
-            e.Graphics.DrawRectangle(New Pen(Color.FromArgb(196, 196, 196)), R)
+            e.Graphics.DrawRectangle(New Pen(Color.FromArgb(196, 196, 196)), Rect)
         End If
     End Sub
     Protected Overrides Sub OnRenderSeparator(ByVal e As System.Windows.Forms.ToolStripSeparatorRenderEventArgs)
-        Dim Y As Integer = e.Item.Height \ 2
-        e.Graphics.DrawLine(New Pen(Color.FromArgb(196, 196, 196)), 2, Y, e.Item.Width - 2, Y)
+        Dim MidY As Integer = e.Item.Height \ 2
+        e.Graphics.DrawLine(New Pen(Color.FromArgb(196, 196, 196)), 2, MidY, e.Item.Width - 2, MidY)
     End Sub
 End Class

@@ -93,7 +93,14 @@ Partial Public Class CoPlotForm
 
         '加载纸张大小
         Try
-            PaperList.SelectedItem = PaperList.Items.Cast(Of Paper)().FirstOrDefault(Function(P) P.Name = RegKeys.GetValue("Paper"))
+            Dim RegPaper As Paper = Nothing
+            For Each MyPaper As Paper In PaperList.Items
+                If MyPaper.Name = RegKeys.GetValue("Paper") Then
+                    RegPaper = MyPaper
+                    Exit For
+                End If
+            Next
+            PaperList.SelectedItem = RegPaper
             If PaperList.SelectedItem Is Nothing Then
                 PaperList.SelectedIndex = 0
             End If

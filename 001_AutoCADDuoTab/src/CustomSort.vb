@@ -6,20 +6,21 @@ Imports Autodesk.AutoCAD.DatabaseServices
 ''' 横向按行排（行内比较左右，行间比较上下），竖向按列排（列内比较上下，列间比较左右）。
 ''' 一个图框的中心落在另一个图框的高度（竖向为宽度）内，两者就在同一行（列）。
 ''' </summary>
-Public Class CustomSort : Implements IComparer(Of Extents3d)
+Public Class CustomSort
+    Implements IComparer(Of Extents3d)
     Dim Style As Byte
     Public Sub New(ByVal Style As Byte)
         Me.Style = Style
     End Sub
-    Public Function Compare(ByVal x As Extents3d, ByVal y As Extents3d) As Integer Implements IComparer(Of Extents3d).Compare
+    Public Function Compare(ByVal TK1 As Extents3d, ByVal TK2 As Extents3d) As Integer Implements IComparer(Of Extents3d).Compare
         Dim LeftFirst As Boolean = (Style = 0 Or Style = 2 Or Style = 4 Or Style = 5)
         Dim TopFirst As Boolean = (Style = 0 Or Style = 1 Or Style = 4 Or Style = 6)
-        Dim ByX As Integer = If(LeftFirst, 1, -1) * (x.MinPoint.X + x.MaxPoint.X).CompareTo(y.MinPoint.X + y.MaxPoint.X)
-        Dim ByY As Integer = If(TopFirst, -1, 1) * (x.MinPoint.Y + x.MaxPoint.Y).CompareTo(y.MinPoint.Y + y.MaxPoint.Y)
+        Dim ByX As Integer = If(LeftFirst, 1, -1) * (TK1.MinPoint.X + TK1.MaxPoint.X).CompareTo(TK2.MinPoint.X + TK2.MaxPoint.X)
+        Dim ByY As Integer = If(TopFirst, -1, 1) * (TK1.MinPoint.Y + TK1.MaxPoint.Y).CompareTo(TK2.MinPoint.Y + TK2.MaxPoint.Y)
         If Style < 4 Then
-            Return If(SameBand(x.MinPoint.Y, x.MaxPoint.Y, y.MinPoint.Y, y.MaxPoint.Y), ByX, ByY)
+            Return If(SameBand(TK1.MinPoint.Y, TK1.MaxPoint.Y, TK2.MinPoint.Y, TK2.MaxPoint.Y), ByX, ByY)
         Else
-            Return If(SameBand(x.MinPoint.X, x.MaxPoint.X, y.MinPoint.X, y.MaxPoint.X), ByY, ByX)
+            Return If(SameBand(TK1.MinPoint.X, TK1.MaxPoint.X, TK2.MinPoint.X, TK2.MaxPoint.X), ByY, ByX)
         End If
     End Function
 

@@ -19,17 +19,21 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>各标签的图纸，按标签顺序；SkipLocked 时略过锁定的标签。</summary>
     Private Function TabDocs(ByVal SkipLocked As Boolean) As Document()
-        Return Tabs().Where(Function(T) Not (SkipLocked AndAlso T.Locked)).Select(Function(T) CType(T.Tag.doc, Document)).ToArray()
+        Dim DocList As New List(Of Document)
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            If Not (SkipLocked AndAlso Tb.Locked) Then DocList.Add(CType(Tb.Tag.doc, Document))
+        Next
+        Return DocList.ToArray()
     End Function
 
     ''' <summary>保存图纸；未命名的（或另存为 AskName 时）先询问文件名，取消时返回 False。</summary>
     Private Function SaveDwg(ByVal Doc As Document, Optional ByVal AskName As Boolean = False) As Boolean
         Dim Path As String = Doc.GetAcadDocument.FullName
         If Path = "" OrElse AskName Then
-            Using D As New SaveFileDialog With {.FileName = IO.Path.GetFileName(Doc.Name), .Filter = "AutoCAD 图形 (*.dwg)|*.dwg"}
-                If IO.File.Exists(Doc.Name) Then D.InitialDirectory = IO.Path.GetDirectoryName(Doc.Name)
-                If D.ShowDialog() <> DialogResult.OK Then Return False
-                Path = D.FileName
+            Using SaveDialog As New SaveFileDialog With {.FileName = IO.Path.GetFileName(Doc.Name), .Filter = "AutoCAD 图形 (*.dwg)|*.dwg"}
+                If IO.File.Exists(Doc.Name) Then SaveDialog.InitialDirectory = IO.Path.GetDirectoryName(Doc.Name)
+                If SaveDialog.ShowDialog() <> DialogResult.OK Then Return False
+                Path = SaveDialog.FileName
             End Using
         End If
         Using Doc.LockDocument()
@@ -40,8 +44,8 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>打开图纸；已打开的切换过去。</summary>
     Friend Sub OpenDwgFile(ByVal FileName As String)
-        For Each D As Document In Acad.DocumentManager
-            If String.Equals(D.Name, FileName, StringComparison.OrdinalIgnoreCase) Then Acad.DocumentManager.MdiActiveDocument = D : Exit Sub
+        For Each acDoc As Document In Acad.DocumentManager
+            If String.Equals(acDoc.Name, FileName, StringComparison.OrdinalIgnoreCase) Then Acad.DocumentManager.MdiActiveDocument = acDoc : Exit Sub
         Next
         Try
             Acad.DocumentManager.Open(FileName, False)
@@ -51,24 +55,28 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     Private Sub SaveAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAll.Click
-        For Each D As Document In TabDocs(False)
-            SaveDwg(D)
+        For Each acDoc As Document In TabDocs(False)
+            SaveDwg(acDoc)
         Next
     End Sub
 
     ''' <summary>保存并关闭、不保存关闭：锁定的标签保留。</summary>
     Private Sub CloseAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAndCloseAll.Click, CloseNotSave.Click
-        For Each D As Document In TabDocs(True)
-            If sender Is CloseNotSave OrElse SaveDwg(D) Then D.CloseAndDiscard()
+        For Each acDoc As Document In TabDocs(True)
+            If sender Is CloseNotSave OrElse SaveDwg(acDoc) Then acDoc.CloseAndDiscard()
         Next
     End Sub
 
     ''' <summary>（全部保存后）关闭所有图纸并退出 AutoCAD；有图纸未能保存则不退出。</summary>
     Private Sub Exit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAllThenExit.Click, NoSaveThenExit.Click
         Dim Ds As Document() = TabDocs(False)
-        If sender Is SaveAllThenExit AndAlso Not Ds.All(AddressOf SaveDwg) Then Exit Sub
-        For Each D As Document In Ds
-            D.CloseAndDiscard()
+        If sender Is SaveAllThenExit Then
+            For Each acDoc As Document In Ds
+                If Not SaveDwg(acDoc) Then Exit Sub
+            Next
+        End If
+        For Each acDoc As Document In Ds
+            acDoc.CloseAndDiscard()
         Next
         Acad.Quit()
     End Sub
@@ -86,31 +94,39 @@ Partial Public Class DocumentsTabPanel
             CrashFiles.Items(2).Dispose()
         Loop
         If CrashFileList IsNot Nothing Then
-            For Each F As String In CrashFileList
-                CrashFiles.Items.Add(F, Nothing, Sub() OpenCrashFile(F))
+            For Each CrashFile As String In CrashFileList
+                CrashFiles.Items.Add(CrashFile, Nothing, AddressOf CrashFileItem_Click).Tag = CrashFile
             Next
         End If
         Crashdeal.Enabled = CrashFiles.Items.Count > 2
     End Sub
 
     Private Sub OpenAllCrashfiles_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenAllCrashfiles.Click
-        For Each F As String In CrashFileList.ToArray()
-            OpenCrashFile(F)
+        For Each CrashFile As String In CrashFileList.ToArray()
+            OpenCrashFile(CrashFile)
         Next
     End Sub
 
-    Private Sub OpenCrashFile(ByVal F As String)
-        CrashFileList.Remove(F)
-        OpenDwgFile(F)
+    Private Sub CrashFileItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenCrashFile(CType(sender, ToolStripItem).Tag)
+    End Sub
+
+    Private Sub OpenCrashFile(ByVal FileName As String)
+        CrashFileList.Remove(FileName)
+        OpenDwgFile(FileName)
     End Sub
 
     ''' <summary>收藏夹：点击打开，"移除"中点击移除。</summary>
     Private Sub WorkGroup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WorkGroup.Click
         FavMenu.Items.Clear()
         Dim Rm As New ToolStripMenuItem("移除")
-        For Each F As String In Com.WGS.Files
-            FavMenu.Items.Add(IO.Path.GetFileName(F), Nothing, Sub() OpenDwgFile(F)).ToolTipText = F
-            Rm.DropDownItems.Add(IO.Path.GetFileName(F), Nothing, Sub() Com.WGS.Remove(F)).ToolTipText = F
+        For Each FavFile As String In Com.WGS.Files
+            Dim FavItem As ToolStripItem = FavMenu.Items.Add(IO.Path.GetFileName(FavFile), Nothing, AddressOf FavItem_Click)
+            FavItem.ToolTipText = FavFile
+            FavItem.Tag = FavFile
+            Dim RmItem As ToolStripItem = Rm.DropDownItems.Add(IO.Path.GetFileName(FavFile), Nothing, AddressOf RmItem_Click)
+            RmItem.ToolTipText = FavFile
+            RmItem.Tag = FavFile
         Next
         If FavMenu.Items.Count = 0 Then
             FavMenu.Items.Add("收藏夹中没有文件").Enabled = False
@@ -121,16 +137,29 @@ Partial Public Class DocumentsTabPanel
         FavMenu.Show(MenuBa, WorkGroup.Bounds.Left, WorkGroup.Bounds.Bottom)
     End Sub
 
+    Private Sub FavItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenDwgFile(CType(sender, ToolStripItem).Tag)
+    End Sub
+
+    Private Sub RmItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Com.WGS.Remove(CType(sender, ToolStripItem).Tag)
+    End Sub
+
     ''' <summary>添加收藏时收藏夹按钮的动画（Com.WG）。</summary>
     Friend Sub FlashWorkGroup()
-        Dim N As Integer = 0
-        Dim T As New Timer With {.Interval = 60}
-        AddHandler T.Tick, Sub()
-                               WorkGroup.Image = Com.WG({1, 2, 3, 2, 1, 0}(N))
-                               N += 1
-                               If N = 6 Then T.Dispose()
-                           End Sub
-        T.Start()
+        ' 动画走到第几帧记在计时器的 Tag 中
+        Dim FlashTimer As New Timer With {.Interval = 60, .Tag = 0}
+        AddHandler FlashTimer.Tick, AddressOf FlashTimer_Tick
+        FlashTimer.Start()
+    End Sub
+
+    Private Sub FlashTimer_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim FlashTimer As Timer = sender
+        Dim FlashStep As Integer = FlashTimer.Tag
+        WorkGroup.Image = Com.WG({1, 2, 3, 2, 1, 0}(FlashStep))
+        FlashStep += 1
+        FlashTimer.Tag = FlashStep
+        If FlashStep = 6 Then FlashTimer.Dispose()
     End Sub
 
     ''' <summary>同步滚动开关；开启时显示平铺和校准基准点。</summary>
@@ -172,10 +201,10 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>多图打印、悬浮菜单设置：同时只开一个，已开着的激活它。</summary>
-    Private Shared Sub ShowOne(Of T As {Form, New})(ByRef F As T)
-        If F IsNot Nothing Then F.Activate() : Exit Sub
-        F = New T
-        Acad.ShowModelessDialog(F)
+    Private Shared Sub ShowOne(Of TForm As {Form, New})(ByRef OneForm As TForm)
+        If OneForm IsNot Nothing Then OneForm.Activate() : Exit Sub
+        OneForm = New TForm
+        Acad.ShowModelessDialog(OneForm)
     End Sub
 
     Private Sub CoPlotButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CoPlotButton.Click
@@ -187,14 +216,14 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     Private Sub MouseGesture_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MouseGesture.Click
-        Using G As New GestureForm
-            G.ShowDialog()
+        Using MyGesture As New GestureForm
+            MyGesture.ShowDialog()
         End Using
     End Sub
 
     Private Sub AboutTab_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Settings.Click, AboutTab.Click
-        Using A As New Global.AutoCAD_DuoTab.AboutTab
-            A.ShowDialog()
+        Using MyAbout As New Global.AutoCAD_DuoTab.AboutTab
+            MyAbout.ShowDialog()
         End Using
     End Sub
 

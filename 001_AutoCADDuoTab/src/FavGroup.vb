@@ -9,9 +9,18 @@ Imports Acad = Autodesk.AutoCAD.ApplicationServices.Application
 Public Class FavGroup
     Public Files As New List(Of String)
     Public Sub New()
-        Using K As Microsoft.Win32.RegistryKey = Key()
-            For Each N As String In K.GetValueNames().OrderBy(Function(S) Val(S))
-                Files.Add(K.GetValue(N))
+        Using RegKey As Microsoft.Win32.RegistryKey = Key()
+            ' 按序号排列，序号相同的保持原来的先后
+            Dim ValueNames As New List(Of String)
+            For Each ValueName As String In RegKey.GetValueNames()
+                Dim Index As Integer = ValueNames.Count
+                Do While Index > 0 AndAlso Val(ValueNames(Index - 1)) > Val(ValueName)
+                    Index -= 1
+                Loop
+                ValueNames.Insert(Index, ValueName)
+            Next
+            For Each ValueName As String In ValueNames
+                Files.Add(RegKey.GetValue(ValueName))
             Next
         End Using
     End Sub
@@ -19,22 +28,26 @@ Public Class FavGroup
     ''' 已收藏的不再添加；添加后收藏夹按钮闪一下。
     ''' </summary>
     Public Sub Add(ByVal FileName As String)
-        If Files.Contains(FileName, StringComparer.OrdinalIgnoreCase) Then Exit Sub
+        For Each FavFile As String In Files
+            If String.Equals(FavFile, FileName, StringComparison.OrdinalIgnoreCase) Then Exit Sub
+        Next
         Files.Add(FileName)
         Save()
         If Com.TP IsNot Nothing Then Com.TP.FlashWorkGroup()
     End Sub
     Public Sub Remove(ByVal FileName As String)
-        Files.RemoveAll(Function(F) String.Equals(F, FileName, StringComparison.OrdinalIgnoreCase))
+        For i As Integer = Files.Count - 1 To 0 Step -1
+            If String.Equals(Files(i), FileName, StringComparison.OrdinalIgnoreCase) Then Files.RemoveAt(i)
+        Next
         Save()
     End Sub
     Private Sub Save()
-        Using K As Microsoft.Win32.RegistryKey = Key()
-            For Each N As String In K.GetValueNames()
-                K.DeleteValue(N)
+        Using RegKey As Microsoft.Win32.RegistryKey = Key()
+            For Each ValueName As String In RegKey.GetValueNames()
+                RegKey.DeleteValue(ValueName)
             Next
             For I As Integer = 0 To Files.Count - 1
-                K.SetValue(I.ToString(), Files(I))
+                RegKey.SetValue(I.ToString(), Files(I))
             Next
         End Using
     End Sub
@@ -55,9 +68,9 @@ Public Class SynDocs
     Friend Last As Document, LastCenter As Point3d, LastSize As Double
 
     Public Function BasePoint(ByVal Doc As Document) As Point3d
-        Dim P As Point3d
-        TryGetValue(Doc, P)
-        Return P
+        Dim DocPoint As Point3d
+        TryGetValue(Doc, DocPoint)
+        Return DocPoint
     End Function
 
     ''' <summary>
@@ -66,22 +79,24 @@ Public Class SynDocs
     Public Sub Follow()
         Dim Doc As Document = Acad.DocumentManager.MdiActiveDocument
         If Doc Is Nothing Then Exit Sub
-        Dim C As Point3d = Acad.GetSystemVariable("VIEWCTR")
-        Dim S As Double = Acad.GetSystemVariable("VIEWSIZE")
-        If Doc Is Last AndAlso C.X = LastCenter.X AndAlso C.Y = LastCenter.Y AndAlso S = LastSize Then Exit Sub
+        Dim ViewCenter As Point3d = Acad.GetSystemVariable("VIEWCTR")
+        Dim ViewSize As Double = Acad.GetSystemVariable("VIEWSIZE")
+        If Doc Is Last AndAlso ViewCenter.X = LastCenter.X AndAlso ViewCenter.Y = LastCenter.Y AndAlso ViewSize = LastSize Then Exit Sub
         Dim Moved As Boolean = Doc Is Last
-        Last = Doc : LastCenter = C : LastSize = S
+        Last = Doc
+        LastCenter = ViewCenter
+        LastSize = ViewSize
         If Not Moved Then Exit Sub
-        Dim P As Point3d = BasePoint(Doc)
-        For Each D As Document In Acad.DocumentManager
-            If D Is Doc Then Continue For
-            Dim Q As Point3d = BasePoint(D)
-            Using V As ViewTableRecord = D.Editor.GetCurrentView()
+        Dim MyBasePoint As Point3d = BasePoint(Doc)
+        For Each acDoc As Document In Acad.DocumentManager
+            If acDoc Is Doc Then Continue For
+            Dim DocPoint As Point3d = BasePoint(acDoc)
+            Using acView As ViewTableRecord = acDoc.Editor.GetCurrentView()
                 ' 保持该图纸窗口的宽高比
-                V.Width = S * V.Width / V.Height
-                V.Height = S
-                V.CenterPoint = New Point2d(C.X - P.X + Q.X, C.Y - P.Y + Q.Y)
-                D.Editor.SetCurrentView(V)
+                acView.Width = ViewSize * acView.Width / acView.Height
+                acView.Height = ViewSize
+                acView.CenterPoint = New Point2d(ViewCenter.X - MyBasePoint.X + DocPoint.X, ViewCenter.Y - MyBasePoint.Y + DocPoint.Y)
+                acDoc.Editor.SetCurrentView(acView)
             End Using
         Next
     End Sub

@@ -4,7 +4,8 @@
 ''' 主题回到预设；子项（加载配置、收藏、批量打印、浮动菜单等）不动。也可以取消。
 ''' AboutTab.ReIniApp_Click 先禁用了标签栏，关闭时（确定或取消）把它交还。
 ''' </summary>
-Public Class IniApp : Inherits CeDialog
+Public Class IniApp
+    Inherits CeDialog
     Shared ReadOnly Kept As String() = {"LOADER", "MANAGED", "LOADCTRLS", "DESCRIPTION", "BASEST", "UseMM"}
 
     Public Sub New()
@@ -14,8 +15,8 @@ Public Class IniApp : Inherits CeDialog
 
     Private Sub CeButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click
         Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(DocumentsTabPanel.AppKeyName, True)
-        For Each N As String In RegKey.GetValueNames()
-            If Not Kept.Contains(N, StringComparer.OrdinalIgnoreCase) Then RegKey.DeleteValue(N)
+        For Each ValueName As String In RegKey.GetValueNames()
+            If Not IsKept(ValueName) Then RegKey.DeleteValue(ValueName)
         Next
         RegKey.SetValue("Theme", "0,0,0,50")
         RegKey.Close()
@@ -25,6 +26,13 @@ Public Class IniApp : Inherits CeDialog
         Com.TP.ReadSettings()
         Me.Close()
     End Sub
+
+    Private Shared Function IsKept(ByVal ValueName As String) As Boolean
+        For Each KeptName As String In Kept
+            If String.Equals(KeptName, ValueName, StringComparison.OrdinalIgnoreCase) Then Return True
+        Next
+        Return False
+    End Function
 
     Private Sub CeButton2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton2.Click
         Me.Close()
@@ -37,8 +45,8 @@ Public Class IniApp : Inherits CeDialog
         Com.TP.ExtraCMD.Enabled = True
         Com.TP.RefreshTabs()
         ' Mono 在模态的 AboutTab 被 Dispose（ReIniApp_Click）后不再启用它所禁用的窗口（.NET 会启用）
-        For Each F As Form In Application.OpenForms
-            F.Enabled = True
+        For Each OpenForm As Form In Application.OpenForms
+            OpenForm.Enabled = True
         Next
     End Sub
 End Class
@@ -46,7 +54,8 @@ End Class
 ''' <summary>
 ''' DuoTab 的小对话框（ProFileSet、IniApp、GetName、LocalWorkSet）：固定边框、居中，左上是提示，右下是"确定"（CeButton1）和"取消"（CeButton2）。
 ''' </summary>
-Public Class CeDialog : Inherits Form
+Public Class CeDialog
+    Inherits Form
     Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Size = New Size(75, 26)}
     Friend WithEvents CeButton2 As New CeButton With {.Text = "取消", .Size = New Size(75, 26), .DialogResult = Windows.Forms.DialogResult.Cancel}
 

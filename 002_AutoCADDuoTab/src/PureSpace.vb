@@ -63,17 +63,17 @@ Namespace PureSpace
         End Function
 
         Private Sub PlacePureN()
-            Dim R As New stucts.RECT
-            GetWindowRect(Code_Client, R)
-            Dim P As New Point(R.Left, R.Top)
-            ScreenToClient(Frame, P)
-            Dim W As Integer = R.Right - R.Left, H As Integer = R.Bottom - R.Top, PH As Integer = Com.PureN.Height
+            Dim ClientRect As New stucts.RECT
+            GetWindowRect(Code_Client, ClientRect)
+            Dim ClientPoint As New Point(ClientRect.Left, ClientRect.Top)
+            ScreenToClient(Frame, ClientPoint)
+            Dim ClientWidth As Integer = ClientRect.Right - ClientRect.Left, ClientHeight As Integer = ClientRect.Bottom - ClientRect.Top, PH As Integer = Com.PureN.Height
             If Com.IsBaseLoc = 0 Then
-                MoveWindow(Code_Client, P.X, P.Y + PH, W, H - PH, True)
-                Com.PureN.SetBounds(P.X, P.Y, W, PH)
+                MoveWindow(Code_Client, ClientPoint.X, ClientPoint.Y + PH, ClientWidth, ClientHeight - PH, True)
+                Com.PureN.SetBounds(ClientPoint.X, ClientPoint.Y, ClientWidth, PH)
             Else
-                MoveWindow(Code_Client, P.X, P.Y, W, H - PH, True)
-                Com.PureN.SetBounds(P.X, P.Y + H - PH, W, PH)
+                MoveWindow(Code_Client, ClientPoint.X, ClientPoint.Y, ClientWidth, ClientHeight - PH, True)
+                Com.PureN.SetBounds(ClientPoint.X, ClientPoint.Y + ClientHeight - PH, ClientWidth, PH)
             End If
         End Sub
     End Module
