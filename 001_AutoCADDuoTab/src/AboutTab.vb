@@ -685,7 +685,10 @@ Partial Public Class AboutTab
     ''' </summary>
     Private Sub Colour_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RValue.ValueChanged, GValue.ValueChanged, BValue.ValueChanged, WValue.ValueChanged
         If Not Loaded Then Exit Sub
-        C_R = RValue.Value : C_G = GValue.Value : C_B = BValue.Value : C_W = WValue.Value
+        C_R = RValue.Value
+        C_G = GValue.Value
+        C_B = BValue.Value
+        C_W = WValue.Value
         SetOption("Theme", C_R & "," & C_G & "," & C_B & "," & C_W)
     End Sub
 
@@ -701,7 +704,11 @@ Partial Public Class AboutTab
     ''' </summary>
     Private Sub AboutTab_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Not Loaded Then Exit Sub
-        ASFiles = SweeperPanel.Controls.OfType(Of ASTextbox)().Select(Function(A) A.Text).Where(Function(S) S <> "").ToArray()
+        Dim Patterns As New List(Of String)
+        For Each Ctrl As Control In SweeperPanel.Controls
+            If TypeOf Ctrl Is ASTextbox AndAlso Ctrl.Text <> "" Then Patterns.Add(Ctrl.Text)
+        Next
+        ASFiles = Patterns.ToArray()
         SetOption("AutoSweeper", ASFiles)
     End Sub
 

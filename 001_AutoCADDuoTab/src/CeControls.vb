@@ -1,33 +1,27 @@
 ''' <summary>
 ''' 界面所用的"Ce"主题控件：灰色(196,196,196)细边框的平面风格。
 ''' </summary>
-Public Class CeButton
-    Inherits Button
+Public Class CeButton : Inherits Button
     Public Sub New()
         Me.FlatStyle = Windows.Forms.FlatStyle.Flat
         Me.FlatAppearance.BorderColor = Color.FromArgb(196, 196, 196)
     End Sub
 End Class
 
-Public Class CeCheckBox
-    Inherits CheckBox
+Public Class CeCheckBox : Inherits CheckBox
 End Class
 
-Public Class CeRadioButton
-    Inherits RadioButton
+Public Class CeRadioButton : Inherits RadioButton
 End Class
 
-Public Class CeNumericUpDown
-    Inherits NumericUpDown
+Public Class CeNumericUpDown : Inherits NumericUpDown
 End Class
 
 ''' <summary>
 ''' 设计器在 BeginInit 与 EndInit 之间设置的 Value 到 EndInit 才生效，像 .NET 的 TrackBar 那样（Mono 的 TrackBar
 ''' 当场按默认的 0..10 范围检查，AboutTab 的 Wtext 设为 50 时就出错）。
 ''' </summary>
-Public Class CeTrackBar
-    Inherits TrackBar
-    Implements System.ComponentModel.ISupportInitialize
+Public Class CeTrackBar : Inherits TrackBar : Implements System.ComponentModel.ISupportInitialize
     Dim Initializing As Boolean, Pending As Integer?
     Public Shadows Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         Initializing = True
@@ -47,8 +41,7 @@ Public Class CeTrackBar
     End Property
 End Class
 
-Public Class CeComboBox
-    Inherits ComboBox
+Public Class CeComboBox : Inherits ComboBox
     Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
         e.DrawBackground()
         If e.Index >= 0 Then
@@ -59,8 +52,7 @@ Public Class CeComboBox
     End Sub
 End Class
 
-Public Class CeTabControl
-    Inherits TabControl
+Public Class CeTabControl : Inherits TabControl
     Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
         Dim Bc As Color = If(e.Index = Me.SelectedIndex, Color.White, Color.FromArgb(240, 240, 240))
         Using Brush As New SolidBrush(Bc)
@@ -72,8 +64,7 @@ Public Class CeTabControl
     End Sub
 End Class
 
-Public Class CeTextbox
-    Inherits TextBox
+Public Class CeTextbox : Inherits TextBox
     Public Property BorderColor As Color = Color.FromArgb(196, 196, 196)
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         MyBase.WndProc(m)
@@ -89,12 +80,10 @@ End Class
 ''' <summary>
 ''' AutoSweeper 的一个文件模式标签。
 ''' </summary>
-Public Class ASTextbox
-    Inherits CeTextbox
+Public Class ASTextbox : Inherits CeTextbox
 End Class
 
-Public Class CePanel
-    Inherits Panel
+Public Class CePanel : Inherits Panel
     Public Property OutColor As Color = Color.FromArgb(196, 196, 196)
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
@@ -102,8 +91,7 @@ Public Class CePanel
     End Sub
 End Class
 
-Public Class CeGroupBox
-    Inherits GroupBox
+Public Class CeGroupBox : Inherits GroupBox
     Public Property Fcolor As Color = Color.FromArgb(196, 196, 196)
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim Ts As Size = TextRenderer.MeasureText(Me.Text, Me.Font)
@@ -122,8 +110,7 @@ End Class
 ''' <summary>
 ''' 图片按钮：平时显示 ImgNomal，按下时显示 ImgDown。
 ''' </summary>
-Public Class RecButton
-    Inherits Button
+Public Class RecButton : Inherits Button
     Public Property ImgNomal As Image
     Public Property ImgDown As Image
     Public Sub New()
@@ -143,8 +130,7 @@ End Class
 ''' <summary>
 ''' 自绘列表：Force 为真的列表是当前起作用的列表，其选中项以高亮色绘制，否则以浅色绘制。
 ''' </summary>
-Public Class CeListBox
-    Inherits ListBox
+Public Class CeListBox : Inherits ListBox
     Public Property Force As Boolean
     Public Sub DrawSelect()
         Me.Invalidate()
@@ -161,8 +147,7 @@ Public Class CeListBox
     End Sub
 End Class
 
-Public Class CeListView
-    Inherits ListView
+Public Class CeListView : Inherits ListView
     Public CheckRunlist As Object
     Public hasFileIcon As Boolean
     Protected Overrides Sub OnDrawColumnHeader(ByVal e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs)
@@ -182,8 +167,7 @@ End Class
 ''' <summary>
 ''' 白底灰边的菜单/工具条绘制器。IsMenu 为真时用于下拉菜单（绘制图像边栏），为假时用于工具条。
 ''' </summary>
-Public Class CeMenuStripRenderer
-    Inherits ToolStripRenderer
+Public Class CeMenuStripRenderer : Inherits ToolStripRenderer
     Dim IsMenu As Boolean
     Public Sub New(ByVal IsMenu As Boolean)
         Me.IsMenu = IsMenu

@@ -47,9 +47,9 @@ Public Class CoplotClass
             ElseIf TypeOf Ent Is Line Then
                 ' 直线的范围即其端点：高为零是水平线，宽为零是竖直线
                 If Ext.MinPoint.Y = Ext.MaxPoint.Y AndAlso Ext.MinPoint.X < Ext.MaxPoint.X Then
-                    Dim K As String = Key(Ext.MinPoint.X, Ext.MaxPoint.X)
-                    If Not HLines.ContainsKey(K) Then HLines(K) = New List(Of Extents3d)
-                    HLines(K).Add(Ext)
+                    Dim LineKey As String = Key(Ext.MinPoint.X, Ext.MaxPoint.X)
+                    If Not HLines.ContainsKey(LineKey) Then HLines(LineKey) = New List(Of Extents3d)
+                    HLines(LineKey).Add(Ext)
                 ElseIf Ext.MinPoint.X = Ext.MaxPoint.X AndAlso Ext.MinPoint.Y < Ext.MaxPoint.Y Then
                     VLines.Add(Key(Ext.MinPoint.X, Ext.MinPoint.Y, Ext.MaxPoint.Y))
                 End If
@@ -93,10 +93,10 @@ Public Class CoplotClass
         If Pts.Count <> 4 Then Return False
         Dim Corners As New HashSet(Of String)
         For i As Integer = 0 To 3
-            Dim P As Point2d = Pts(i), N As Point2d = Pts((i + 1) Mod 4)
-            If (P.X <> Ext.MinPoint.X AndAlso P.X <> Ext.MaxPoint.X) OrElse (P.Y <> Ext.MinPoint.Y AndAlso P.Y <> Ext.MaxPoint.Y) Then Return False
-            If P.X <> N.X AndAlso P.Y <> N.Y Then Return False
-            Corners.Add(Key(P.X, P.Y))
+            Dim Pt As Point2d = Pts(i), NextPt As Point2d = Pts((i + 1) Mod 4)
+            If (Pt.X <> Ext.MinPoint.X AndAlso Pt.X <> Ext.MaxPoint.X) OrElse (Pt.Y <> Ext.MinPoint.Y AndAlso Pt.Y <> Ext.MaxPoint.Y) Then Return False
+            If Pt.X <> NextPt.X AndAlso Pt.Y <> NextPt.Y Then Return False
+            Corners.Add(Key(Pt.X, Pt.Y))
         Next
         Return Corners.Count = 4
     End Function
@@ -106,6 +106,10 @@ Public Class CoplotClass
     End Function
 
     Private Shared Function Key(ByVal ParamArray Values() As Double) As String
-        Return String.Join(",", Values.Select(Function(v) Math.Round(v, 6).ToString(Globalization.CultureInfo.InvariantCulture)))
+        Dim Parts(Values.Length - 1) As String
+        For i As Integer = 0 To Values.Length - 1
+            Parts(i) = Math.Round(Values(i), 6).ToString(Globalization.CultureInfo.InvariantCulture)
+        Next
+        Return String.Join(",", Parts)
     End Function
 End Class

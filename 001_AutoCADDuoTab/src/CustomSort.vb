@@ -6,8 +6,7 @@ Imports Autodesk.AutoCAD.DatabaseServices
 ''' 横向按行排（行内比较左右，行间比较上下），竖向按列排（列内比较上下，列间比较左右）。
 ''' 一个图框的中心落在另一个图框的高度（竖向为宽度）内，两者就在同一行（列）。
 ''' </summary>
-Public Class CustomSort
-    Implements IComparer(Of Extents3d)
+Public Class CustomSort : Implements IComparer(Of Extents3d)
     Dim Style As Byte
     Public Sub New(ByVal Style As Byte)
         Me.Style = Style

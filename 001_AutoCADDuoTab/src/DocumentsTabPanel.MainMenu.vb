@@ -121,7 +121,7 @@ Partial Public Class DocumentsTabPanel
         FavMenu.Items.Clear()
         Dim Rm As New ToolStripMenuItem("移除")
         For Each FavFile As String In Com.WGS.Files
-            Dim FavItem As ToolStripItem = FavMenu.Items.Add(IO.Path.GetFileName(FavFile), Nothing, AddressOf FavItem_Click)
+            Dim FavItem As ToolStripItem = FavMenu.Items.Add(IO.Path.GetFileName(FavFile), Nothing, AddressOf FileItem_Click)
             FavItem.ToolTipText = FavFile
             FavItem.Tag = FavFile
             Dim RmItem As ToolStripItem = Rm.DropDownItems.Add(IO.Path.GetFileName(FavFile), Nothing, AddressOf RmItem_Click)
@@ -137,7 +137,7 @@ Partial Public Class DocumentsTabPanel
         FavMenu.Show(MenuBa, WorkGroup.Bounds.Left, WorkGroup.Bounds.Bottom)
     End Sub
 
-    Private Sub FavItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FileItem_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenDwgFile(CType(sender, ToolStripItem).Tag)
     End Sub
 

@@ -228,15 +228,28 @@ Partial Public Class DocumentsTabPanel
     ''' </summary>
     Friend Sub ReadSettings()
         Using Reg As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName)
-            Dim F As Func(Of String, Boolean) = Function(N) Reg.GetValue(N, 0) = 1
-            IsShowThum = F("SHOWTHUM") : IsShowFileIcon = F("SHOWICON") : ShowVer = F("SHOWVER") : IsWhite = F("WHITE")
-            ShowMenuAni = F("MenuAni") : ShortLab = F("ShortLab") : ShortLabLength = F("ShortLabLength") : SaveBak = F("SaveBak")
-            OneHide = F("ONEHIDE") : MidClose = F("MidClose") : HideExtension = F("HideExtension") : HideMenu = F("HideMenu")
-            SaveRemarkName = F("SaveRemark") : ShowDataChange = F("ShowDataChange") : ShowCloseButton = F("ShowCloseButton")
+            IsShowThum = Reg.GetValue("SHOWTHUM", 0) = 1
+            IsShowFileIcon = Reg.GetValue("SHOWICON", 0) = 1
+            ShowVer = Reg.GetValue("SHOWVER", 0) = 1
+            IsWhite = Reg.GetValue("WHITE", 0) = 1
+            ShowMenuAni = Reg.GetValue("MenuAni", 0) = 1
+            ShortLab = Reg.GetValue("ShortLab", 0) = 1
+            ShortLabLength = Reg.GetValue("ShortLabLength", 0) = 1
+            SaveBak = Reg.GetValue("SaveBak", 0) = 1
+            OneHide = Reg.GetValue("ONEHIDE", 0) = 1
+            MidClose = Reg.GetValue("MidClose", 0) = 1
+            HideExtension = Reg.GetValue("HideExtension", 0) = 1
+            HideMenu = Reg.GetValue("HideMenu", 0) = 1
+            SaveRemarkName = Reg.GetValue("SaveRemark", 0) = 1
+            ShowDataChange = Reg.GetValue("ShowDataChange", 0) = 1
+            ShowCloseButton = Reg.GetValue("ShowCloseButton", 0) = 1
             MaxLabLength = Reg.GetValue("MaxLabLength", 500)
             PathTips = Reg.GetValue("PathTips", 0)
             Dim Th() As String = CStr(Reg.GetValue("Theme", "0,0,0,50")).Split(",")
-            Com.C_R = Th(0) : Com.C_G = Th(1) : Com.C_B = Th(2) : Com.C_W = Th(3)
+            Com.C_R = Th(0)
+            Com.C_G = Th(1)
+            Com.C_B = Th(2)
+            Com.C_W = Th(3)
             Dim Ico As String = Reg.GetValue("themeico", "")
             If Ico <> "" AndAlso Ico <> "预设" Then ThemeClass.SetTheme(Ico)
         End Using
@@ -244,7 +257,11 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>所有标签，按显示顺序。</summary>
     Friend Function Tabs() As ToolstripButtonWithCloseButton()
-        Return DocsPanels.Items.OfType(Of ToolstripButtonWithCloseButton)().ToArray()
+        Dim TabList As New List(Of ToolstripButtonWithCloseButton)
+        For Each Item As ToolStripItem In DocsPanels.Items
+            If TypeOf Item Is ToolstripButtonWithCloseButton Then TabList.Add(Item)
+        Next
+        Return TabList.ToArray()
     End Function
 
     ''' <summary>
@@ -254,16 +271,25 @@ Partial Public Class DocumentsTabPanel
         MenuBa.Visible = Not HideMenu
         ExtraCMD.Visible = Not HideMenu
         DocsPanels.ShowItemToolTips = Not IsShowThum
-        ThemeBm = New Bitmap() {Com.LL, Com.ML, Com.RL, Com.LL2, Com.ML2, Com.RL2}.Select(Function(B) Com.ColorChange(B, Com.C_R / 100, Com.C_G / 100, Com.C_B / 100, Com.C_W / 50)).ToArray()
+        Dim ThemeImgs() As Bitmap = {Com.LL, Com.ML, Com.RL, Com.LL2, Com.ML2, Com.RL2}
+        Dim NewThemeBm(5) As Bitmap
+        For i As Integer = 0 To 5
+            NewThemeBm(i) = Com.ColorChange(ThemeImgs(i), Com.C_R / 100, Com.C_G / 100, Com.C_B / 100, Com.C_W / 50)
+        Next
+        ThemeBm = NewThemeBm
         Dim Tbs() As ToolstripButtonWithCloseButton = Tabs()
         ' 未设置最大标签宽度时，长标签截到让所有标签放得下的平均宽度
-        Averagewidth = Math.Max(40, (Panel1.Width - DocsPanels.Padding.Horizontal) \ Math.Max(1, Tbs.Count(Function(T) T.Available)) - 40)
-        Dim W As Integer = DocsPanels.Padding.Horizontal
+        Dim ShownCount As Integer = 0
+        For Each Tb As ToolstripButtonWithCloseButton In Tbs
+            If Tb.Available Then ShownCount += 1
+        Next
+        Averagewidth = Math.Max(40, (Panel1.Width - DocsPanels.Padding.Horizontal) \ Math.Max(1, ShownCount) - 40)
+        Dim TabsWidth As Integer = DocsPanels.Padding.Horizontal
         For Each Tb As ToolstripButtonWithCloseButton In Tbs
             Tb.Refit()
-            If Tb.Available Then W += Tb.Width + Tb.Margin.Horizontal
+            If Tb.Available Then TabsWidth += Tb.Width + Tb.Margin.Horizontal
         Next
-        Panel2.Width = W
+        Panel2.Width = TabsWidth
         DocsPanels.PerformLayout()
         Panel2Left = Math.Min(0, Math.Max(Panel1.Width - Panel2.Width, Panel2Left))
         Panel2.Left = Panel2Left
@@ -294,13 +320,13 @@ Partial Public Class DocumentsTabPanel
         ClosedFile = New List(Of String)
         Com.WGS = New FavGroup
         crashs = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\CrashDeal")
-        For Each N As String In crashs.GetValueNames()
-            CrashFileList.Add(crashs.GetValue(N))
-            crashs.DeleteValue(N)
+        For Each ValueName As String In crashs.GetValueNames()
+            CrashFileList.Add(crashs.GetValue(ValueName))
+            crashs.DeleteValue(ValueName)
         Next
         Panel2Left = 0
-        For Each D As Document In Docs
-            AddDocs(D)
+        For Each acDoc As Document In Docs
+            AddDocs(acDoc)
         Next
         ChangeDocs(Active)
         CheckTime.Start()
@@ -315,8 +341,8 @@ Partial Public Class DocumentsTabPanel
         Dim At As Integer = DocsPanels.Items.Count
         If ShowDataChange Then
             Dim Dir As String = IO.Path.GetDirectoryName(Tb.FileName)
-            For I As Integer = DocsPanels.Items.Count - 1 To 0 Step -1
-                If String.Equals(IO.Path.GetDirectoryName(CType(DocsPanels.Items(I), ToolstripButtonWithCloseButton).FileName), Dir, StringComparison.OrdinalIgnoreCase) Then At = I + 1 : Exit For
+            For i As Integer = DocsPanels.Items.Count - 1 To 0 Step -1
+                If String.Equals(IO.Path.GetDirectoryName(CType(DocsPanels.Items(i), ToolstripButtonWithCloseButton).FileName), Dir, StringComparison.OrdinalIgnoreCase) Then At = i + 1 : Exit For
             Next
         End If
         If SaveRemarkName Then Tb.Remark = StoredRemark(Tb.FileName)
@@ -369,7 +395,11 @@ Partial Public Class DocumentsTabPanel
             If String.Equals(Tb.FileName, FileName, StringComparison.OrdinalIgnoreCase) Then
                 DocsPanels.Items.Remove(Tb)
                 If Tb Is ActiveTbn1 Then ActiveTbn1 = Nothing
-                If Tb Is DragTbn Then DragTbn = Nothing : TbnisMouseDown = False : IsDropping = False
+                If Tb Is DragTbn Then
+                    DragTbn = Nothing
+                    TbnisMouseDown = False
+                    IsDropping = False
+                End If
                 Tb.Dispose()
                 Exit For
             End If
@@ -381,7 +411,7 @@ Partial Public Class DocumentsTabPanel
     ''' <summary>像 AutoCAD 关闭图纸那样关闭标签的图纸（在当前事件处理完之后）。</summary>
     Friend Sub CloseTab(ByVal Tb As ToolstripButtonWithCloseButton)
         Dim Doc As Document = Tb.Tag.doc
-        BeginInvoke(New MethodInvoker(Sub() Doc.Window.Close()))
+        BeginInvoke(New MethodInvoker(AddressOf Doc.Window.Close))
     End Sub
 
     ''' <summary>
@@ -391,9 +421,12 @@ Partial Public Class DocumentsTabPanel
         Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
         If Tb Is Nothing Then Exit Sub
         If e.Button = MouseButtons.Left Then
-            DragTbn = Tb : PO = e.Location : TbnisMouseDown = True
+            DragTbn = Tb
+            PO = e.Location
+            TbnisMouseDown = True
         ElseIf e.Button = MouseButtons.Middle Then
-            MouseMiddleTbn = Tb : MouseMiddlePoint = e.Location
+            MouseMiddleTbn = Tb
+            MouseMiddlePoint = e.Location
         End If
         Tb.Invalidate()
     End Sub
@@ -418,9 +451,9 @@ Partial Public Class DocumentsTabPanel
                 IsDropping = False
                 If DragTargetTbn IsNot Nothing Then
                     ' 先移走拖动的标签：向右拖时目标的序号减一，拖动的标签就落在它之后
-                    Dim I As Integer = DocsPanels.Items.IndexOf(DragTargetTbn)
+                    Dim TargetIndex As Integer = DocsPanels.Items.IndexOf(DragTargetTbn)
                     DocsPanels.Items.Remove(DragTbn)
-                    DocsPanels.Items.Insert(I, DragTbn)
+                    DocsPanels.Items.Insert(TargetIndex, DragTbn)
                     DragTargetTbn = Nothing
                     RefreshTabs()
                 End If
@@ -428,8 +461,11 @@ Partial Public Class DocumentsTabPanel
                 If Tb.ShowClose AndAlso Tb.CloseRect.Contains(e.Location - New Size(Tb.Bounds.Location)) Then
                     CloseTab(Tb)
                 Else
-                    For Each T As ToolstripButtonWithCloseButton In Tabs()
-                        If T.Chosen Then T.Chosen = False : T.Invalidate()
+                    For Each ChosenTb As ToolstripButtonWithCloseButton In Tabs()
+                        If ChosenTb.Chosen Then
+                            ChosenTb.Chosen = False
+                            ChosenTb.Invalidate()
+                        End If
                     Next
                     If Not Tb.ActiveDoc Then Core.Application.DocumentManager.MdiActiveDocument = Tb.Tag.doc
                 End If
@@ -464,25 +500,28 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     Private Sub ImgToolTips1_Popup(ByVal sender As Object, ByVal e As PopupEventArgs) Handles ImgToolTips1.Popup
-        Dim T As Size = If(ThumTip = "", Size.Empty, TextRenderer.MeasureText(ThumTip, Font))
-        Dim B As Size = If(HBitmap Is Nothing, Size.Empty, HBitmap.Size)
-        e.ToolTipSize = New Size(Math.Max(B.Width, T.Width) + 8, B.Height + T.Height + 8)
+        Dim TipSize As Size = If(ThumTip = "", Size.Empty, TextRenderer.MeasureText(ThumTip, Font))
+        Dim ThumSize As Size = If(HBitmap Is Nothing, Size.Empty, HBitmap.Size)
+        e.ToolTipSize = New Size(Math.Max(ThumSize.Width, TipSize.Width) + 8, ThumSize.Height + TipSize.Height + 8)
     End Sub
 
     Private Sub ImgToolTips1_Draw(ByVal sender As Object, ByVal e As DrawToolTipEventArgs) Handles ImgToolTips1.Draw
         e.DrawBackground()
         e.DrawBorder()
-        Dim Y As Integer = 4
-        If HBitmap IsNot Nothing Then e.Graphics.DrawImage(HBitmap, 4, 4, HBitmap.Width, HBitmap.Height) : Y += HBitmap.Height
-        If ThumTip <> "" Then TextRenderer.DrawText(e.Graphics, ThumTip, Font, New Point(4, Y), Color.Black)
+        Dim TipTop As Integer = 4
+        If HBitmap IsNot Nothing Then
+            e.Graphics.DrawImage(HBitmap, 4, 4, HBitmap.Width, HBitmap.Height)
+            TipTop += HBitmap.Height
+        End If
+        If ThumTip <> "" Then TextRenderer.DrawText(e.Graphics, ThumTip, Font, New Point(4, TipTop), Color.Black)
     End Sub
     ''' <summary>
     ''' 运行 MagicHook 快捷键：把它的命令发送到当前图纸的命令行（末尾没有空格或换行时补一个回车）。
     ''' </summary>
-    Friend Sub HandleMagicHook(ByVal S As MagicHookStr)
+    Friend Sub HandleMagicHook(ByVal MchookStr As MagicHookStr)
         Dim Doc As Document = Core.Application.DocumentManager.MdiActiveDocument
         If Doc Is Nothing Then Exit Sub
-        Dim Cmd As String = S.Command
+        Dim Cmd As String = MchookStr.Command
         If Not (Cmd.EndsWith(" ") OrElse Cmd.EndsWith(vbLf) OrElse Cmd.EndsWith(vbCr)) Then Cmd &= vbLf
         Doc.SendStringToExecute(Cmd, True, False, True)
     End Sub
@@ -499,12 +538,12 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     Private Sub Panel2Scroll_Tick(ByVal sender As Object, ByVal e As EventArgs)
-        Dim D As Integer = Panel2Left - Panel2.Left
-        If Math.Abs(D) < 4 Then
+        Dim Distance As Integer = Panel2Left - Panel2.Left
+        If Math.Abs(Distance) < 4 Then
             Panel2.Left = Panel2Left
             Panel2Scroll.Stop()
         Else
-            Panel2.Left += D \ 3
+            Panel2.Left += Distance \ 3
         End If
     End Sub
 
@@ -517,11 +556,11 @@ Partial Public Class DocumentsTabPanel
     ''' <summary>当前图纸的标签不在可见范围内时滚动到刚好看得见它。</summary>
     Friend Sub Panel2Scroll2Cur()
         If ActiveTbn1 Is Nothing OrElse Not ActiveTbn1.Available Then Exit Sub
-        Dim B As Rectangle = ActiveTbn1.Bounds
-        If B.Left + Panel2Left < 0 Then
-            ScrollTo(-B.Left)
-        ElseIf B.Right + Panel2Left > Panel1.Width Then
-            ScrollTo(Panel1.Width - B.Right)
+        Dim CurBounds As Rectangle = ActiveTbn1.Bounds
+        If CurBounds.Left + Panel2Left < 0 Then
+            ScrollTo(-CurBounds.Left)
+        ElseIf CurBounds.Right + Panel2Left > Panel1.Width Then
+            ScrollTo(Panel1.Width - CurBounds.Right)
         End If
     End Sub
 
@@ -533,8 +572,12 @@ Partial Public Class DocumentsTabPanel
 
     ''' <summary>菜单所作用的标签：右击的标签已被选中时为所有选中的标签，否则只是它。</summary>
     Private Function Targets() As ToolstripButtonWithCloseButton()
-        If WhosParent.Chosen Then Return Tabs().Where(Function(T) T.Chosen).ToArray()
-        Return New ToolstripButtonWithCloseButton() {WhosParent}
+        If Not WhosParent.Chosen Then Return New ToolstripButtonWithCloseButton() {WhosParent}
+        Dim ChosenTabs As New List(Of ToolstripButtonWithCloseButton)
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            If Tb.Chosen Then ChosenTabs.Add(Tb)
+        Next
+        Return ChosenTabs.ToArray()
     End Function
 
     ''' <summary>
@@ -554,16 +597,18 @@ Partial Public Class DocumentsTabPanel
         If CADsList Is Nothing Then CADsList = FindCADs()
         OpenInNewProcess.DropDownItems.Clear()
         If CADsList.Count > 1 Then
-            For Each C As CADs In CADsList
-                OpenInNewProcess.DropDownItems.Add(C.Name, Nothing, Sub() OpenInCAD(C)).ToolTipText = C.Exe
+            For Each Cad As CADs In CADsList
+                Dim CadItem As ToolStripItem = OpenInNewProcess.DropDownItems.Add(Cad.Name, Nothing, AddressOf CadItem_Click)
+                CadItem.ToolTipText = Cad.Exe
+                CadItem.Tag = Cad
             Next
         End If
         OpenInNewProcess.Enabled = HasFile AndAlso CADsList.Count > 0
 
         MoreDwgs.DropDownItems.Clear()
         If HasFile Then
-            For Each F As String In IO.Directory.GetFiles(IO.Path.GetDirectoryName(FileName), "*.dwg")
-                If Not String.Equals(F, FileName, StringComparison.OrdinalIgnoreCase) Then MoreDwgs.DropDownItems.Add(IO.Path.GetFileName(F), Nothing, Sub() OpenDwgFile(F))
+            For Each DwgFile As String In IO.Directory.GetFiles(IO.Path.GetDirectoryName(FileName), "*.dwg")
+                If Not String.Equals(DwgFile, FileName, StringComparison.OrdinalIgnoreCase) Then MoreDwgs.DropDownItems.Add(IO.Path.GetFileName(DwgFile), Nothing, AddressOf FileItem_Click).Tag = DwgFile
             Next
         End If
         MoreDwgs.Enabled = MoreDwgs.DropDownItems.Count > 0
@@ -571,10 +616,18 @@ Partial Public Class DocumentsTabPanel
         Do While RemoteDisk.Items.Count > 1
             RemoteDisk.Items(1).Dispose()
         Loop
-        For Each D As IO.DriveInfo In IO.DriveInfo.GetDrives()
-            If D.DriveType = IO.DriveType.Removable AndAlso D.IsReady Then RemoteDisk.Items.Add(D.Name & " " & D.VolumeLabel, Nothing, Sub() SendTo(D.RootDirectory.FullName))
+        For Each Drive As IO.DriveInfo In IO.DriveInfo.GetDrives()
+            If Drive.DriveType = IO.DriveType.Removable AndAlso Drive.IsReady Then RemoteDisk.Items.Add(Drive.Name & " " & Drive.VolumeLabel, Nothing, AddressOf DiskItem_Click).Tag = Drive.RootDirectory.FullName
         Next
         Nothins.Visible = RemoteDisk.Items.Count = 1
+    End Sub
+
+    Private Sub CadItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenInCAD(CType(sender, ToolStripItem).Tag)
+    End Sub
+
+    Private Sub DiskItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        SendTo(CType(sender, ToolStripItem).Tag)
     End Sub
 
     ''' <summary>在资源管理器中打开图纸所在的文件夹并选中它。</summary>
@@ -587,8 +640,8 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     Private Sub SaveMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveMe.Click
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            SaveDwg(T.Tag.doc)
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            SaveDwg(Tb.Tag.doc)
         Next
     End Sub
 
@@ -598,15 +651,15 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     Private Sub CloseMeExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseMeExit.Click
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            Dim Doc As Document = T.Tag.doc
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            Dim Doc As Document = Tb.Tag.doc
             If SaveDwg(Doc) Then Doc.CloseAndDiscard()
         Next
     End Sub
 
     Private Sub DisCardMeExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DisCardMeExit.Click
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            CType(T.Tag.doc, Document).CloseAndDiscard()
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            CType(Tb.Tag.doc, Document).CloseAndDiscard()
         Next
     End Sub
 
@@ -615,24 +668,26 @@ Partial Public Class DocumentsTabPanel
     ''' </summary>
     Private Sub MakeBak(ByVal FileName As String)
         Dim Bak As String = IO.Path.Combine(IO.Path.GetDirectoryName(FileName), IO.Path.GetFileNameWithoutExtension(FileName) & "_" & Now.ToString("yyyyMMdd_HHmmss"))
-        Dim B As String = Bak & ".bak", N As Integer = 1
-        Do While IO.File.Exists(B)
-            N += 1
-            B = Bak & "_" & N & ".bak"
+        Dim BakFile As String = Bak & ".bak", BakNum As Integer = 1
+        Do While IO.File.Exists(BakFile)
+            BakNum += 1
+            BakFile = Bak & "_" & BakNum & ".bak"
         Loop
-        IO.File.Copy(FileName, B)
+        IO.File.Copy(FileName, BakFile)
     End Sub
 
     Private Sub MakeABak_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MakeABak.Click
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            If IO.File.Exists(T.FileName) Then MakeBak(T.FileName)
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            If IO.File.Exists(Tb.FileName) Then MakeBak(Tb.FileName)
         Next
     End Sub
 
     ''' <summary>把图纸文件作为文件复制到系统剪贴板（可在资源管理器中粘贴）。</summary>
     Private Sub CopyToSys_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToSys.Click
         Dim Fs As New System.Collections.Specialized.StringCollection
-        Fs.AddRange(Targets().Select(Function(T) T.FileName).Where(AddressOf IO.File.Exists).ToArray())
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            If IO.File.Exists(Tb.FileName) Then Fs.Add(Tb.FileName)
+        Next
         DropFile = New DataObject
         DropFile.SetFileDropList(Fs)
         Clipboard.SetDataObject(DropFile, True)
@@ -642,19 +697,23 @@ Partial Public Class DocumentsTabPanel
     ''' 已安装的 AutoCAD：注册表 Software\Autodesk\AutoCAD\R*\ACAD-* 中 AcadLocation 下有 acad.exe 的产品（先本机，后当前用户）。
     ''' </summary>
     Private Function FindCADs() As List(Of CADs)
-        Dim L As New List(Of CADs)
+        Dim FoundCADs As New List(Of CADs)
         For Each Root As RegistryKey In New RegistryKey() {Registry.LocalMachine, Registry.CurrentUser}
-            Using A As RegistryKey = Root.OpenSubKey("Software\Autodesk\AutoCAD")
-                If A Is Nothing Then Continue For
-                For Each R As String In A.GetSubKeyNames()
-                    Using RK As RegistryKey = A.OpenSubKey(R)
-                        For Each P As String In RK.GetSubKeyNames()
-                            Using PK As RegistryKey = RK.OpenSubKey(P)
+            Using AcadKey As RegistryKey = Root.OpenSubKey("Software\Autodesk\AutoCAD")
+                If AcadKey Is Nothing Then Continue For
+                For Each Release As String In AcadKey.GetSubKeyNames()
+                    Using RK As RegistryKey = AcadKey.OpenSubKey(Release)
+                        For Each Product As String In RK.GetSubKeyNames()
+                            Using PK As RegistryKey = RK.OpenSubKey(Product)
                                 Dim Loc As String = PK.GetValue("AcadLocation", "")
                                 If Loc = "" Then Continue For
                                 Dim Exe As String = IO.Path.Combine(Loc, "acad.exe")
-                                If IO.File.Exists(Exe) AndAlso Not L.Exists(Function(C) String.Equals(C.Exe, Exe, StringComparison.OrdinalIgnoreCase)) Then
-                                    L.Add(New CADs With {.Name = PK.GetValue("ProductName", "AutoCAD " & R), .Exe = Exe})
+                                Dim Found As Boolean = False
+                                For Each Cad As CADs In FoundCADs
+                                    If String.Equals(Cad.Exe, Exe, StringComparison.OrdinalIgnoreCase) Then Found = True
+                                Next
+                                If IO.File.Exists(Exe) AndAlso Not Found Then
+                                    FoundCADs.Add(New CADs With {.Name = PK.GetValue("ProductName", "AutoCAD " & Release), .Exe = Exe})
                                 End If
                             End Using
                         Next
@@ -662,17 +721,17 @@ Partial Public Class DocumentsTabPanel
                 Next
             End Using
         Next
-        Return L
+        Return FoundCADs
     End Function
 
     ''' <summary>在另一个 AutoCAD 进程中打开图纸；设置了"在新进程打开前保存"时先保存。</summary>
-    Private Sub OpenInCAD(ByVal C As CADs)
+    Private Sub OpenInCAD(ByVal Cad As CADs)
         Dim Tb As ToolstripButtonWithCloseButton = WhosParent
         Using Reg As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(AppKeyName)
             If Reg.GetValue("SaveOrNotInNewProcess", 0) = 1 Then SaveDwg(Tb.Tag.doc)
         End Using
         Try
-            Process.Start(C.Exe, """" & Tb.FileName & """")
+            Process.Start(Cad.Exe, """" & Tb.FileName & """")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -683,24 +742,24 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     Private Sub PasteToSTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PasteToSTicks.Click
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            If IO.File.Exists(T.FileName) Then Com.WGS.Add(T.FileName)
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            If IO.File.Exists(Tb.FileName) Then Com.WGS.Add(Tb.FileName)
         Next
     End Sub
 
     ''' <summary>锁定、图标显示（再点取消）：锁定的标签没有关闭按钮，不被全部关闭、关闭其它与中键关闭。</summary>
     Private Sub LockMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LockMe.Click, OnlyICON.Click
-        Dim O As Boolean = Not CType(sender, ToolStripMenuItem).Checked
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            If sender Is LockMe Then T.Locked = O Else T.OnlyIcon = O
+        Dim NewState As Boolean = Not CType(sender, ToolStripMenuItem).Checked
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            If sender Is LockMe Then Tb.Locked = NewState Else Tb.OnlyIcon = NewState
         Next
         RefreshTabs()
     End Sub
 
     ''' <summary>隐藏标签（主菜单"取消隐藏"重新显示）。</summary>
     Private Sub hideMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles hideMe.Click
-        For Each T As ToolstripButtonWithCloseButton In Targets()
-            T.Visible = False
+        For Each Tb As ToolstripButtonWithCloseButton In Targets()
+            Tb.Visible = False
         Next
         RefreshTabs()
     End Sub
@@ -708,8 +767,8 @@ Partial Public Class DocumentsTabPanel
     ''' <summary>全选，或选中与右击的图纸同一目录的标签。点击标签取消选择。</summary>
     Private Sub Choose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ChooseAll.Click, ChooseChain.Click
         Dim Dir As String = IO.Path.GetDirectoryName(WhosParent.FileName)
-        For Each T As ToolstripButtonWithCloseButton In Tabs()
-            T.Chosen = sender Is ChooseAll OrElse String.Equals(IO.Path.GetDirectoryName(T.FileName), Dir, StringComparison.OrdinalIgnoreCase)
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            Tb.Chosen = sender Is ChooseAll OrElse String.Equals(IO.Path.GetDirectoryName(Tb.FileName), Dir, StringComparison.OrdinalIgnoreCase)
         Next
         DocsPanels.Invalidate()
     End Sub
@@ -725,24 +784,24 @@ Partial Public Class DocumentsTabPanel
             Tb.Remark = RemarkBox.Text.Trim
         End Using
         If SaveRemarkName AndAlso IO.Path.IsPathRooted(Tb.FileName) Then
-            Using K As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\Remarks")
-                If Tb.Remark = "" Then K.DeleteValue(Tb.FileName, False) Else K.SetValue(Tb.FileName, Tb.Remark)
+            Using RegKey As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\Remarks")
+                If Tb.Remark = "" Then RegKey.DeleteValue(Tb.FileName, False) Else RegKey.SetValue(Tb.FileName, Tb.Remark)
             End Using
         End If
         RefreshTabs()
     End Sub
 
     Private Function StoredRemark(ByVal FileName As String) As String
-        Using K As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\Remarks")
-            Return K.GetValue(FileName, "")
+        Using RegKey As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName & "\Remarks")
+            Return RegKey.GetValue(FileName, "")
         End Using
     End Function
 
     ''' <summary>发送到可移动磁盘的根目录。</summary>
     Private Sub SendTo(ByVal Root As String)
         Try
-            For Each T As ToolstripButtonWithCloseButton In Targets()
-                IO.File.Copy(T.FileName, IO.Path.Combine(Root, IO.Path.GetFileName(T.FileName)), True)
+            For Each Tb As ToolstripButtonWithCloseButton In Targets()
+                IO.File.Copy(Tb.FileName, IO.Path.Combine(Root, IO.Path.GetFileName(Tb.FileName)), True)
             Next
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -752,8 +811,8 @@ Partial Public Class DocumentsTabPanel
     ''' <summary>关闭其它未锁定的图纸（像 AutoCAD 关闭图纸那样）。</summary>
     Private Sub CloseOthers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseOthers.Click
         Dim Keep() As ToolstripButtonWithCloseButton = Targets()
-        For Each T As ToolstripButtonWithCloseButton In Tabs()
-            If Not Keep.Contains(T) AndAlso Not T.Locked Then CloseTab(T)
+        For Each Tb As ToolstripButtonWithCloseButton In Tabs()
+            If Array.IndexOf(Keep, Tb) < 0 AndAlso Not Tb.Locked Then CloseTab(Tb)
         Next
     End Sub
 

@@ -4,8 +4,7 @@
 ''' 主题回到预设；子项（加载配置、收藏、批量打印、浮动菜单等）不动。也可以取消。
 ''' AboutTab.ReIniApp_Click 先禁用了标签栏，关闭时（确定或取消）把它交还。
 ''' </summary>
-Public Class IniApp
-    Inherits CeDialog
+Public Class IniApp : Inherits CeDialog
     Shared ReadOnly Kept As String() = {"LOADER", "MANAGED", "LOADCTRLS", "DESCRIPTION", "BASEST", "UseMM"}
 
     Public Sub New()
@@ -54,8 +53,7 @@ End Class
 ''' <summary>
 ''' DuoTab 的小对话框（ProFileSet、IniApp、GetName、LocalWorkSet）：固定边框、居中，左上是提示，右下是"确定"（CeButton1）和"取消"（CeButton2）。
 ''' </summary>
-Public Class CeDialog
-    Inherits Form
+Public Class CeDialog : Inherits Form
     Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Size = New Size(75, 26)}
     Friend WithEvents CeButton2 As New CeButton With {.Text = "取消", .Size = New Size(75, 26), .DialogResult = Windows.Forms.DialogResult.Cancel}
 

@@ -12,15 +12,22 @@ Public Class ThemeClass
     ''' 把主题的图片放到 Com 的标签图片上；主题不存在、读不出或缺少标签图片时返回 False，图片不变。
     ''' </summary>
     Public Shared Function SetTheme(ByVal Name As String) As Boolean
-        Dim T As Dictionary(Of String, Object)
+        Dim Theme As Dictionary(Of String, Object)
         Try
-            T = ReadTheme(Name)
+            Theme = ReadTheme(Name)
         Catch ex As Exception
             Return False
         End Try
-        If T Is Nothing OrElse Not TabParts.All(Function(P) T.ContainsKey(P)) Then Return False
-        Com.LL = T("L") : Com.ML = T("M") : Com.RL = T("R")
-        Com.LL2 = T("L2") : Com.ML2 = T("M2") : Com.RL2 = T("R2")
+        If Theme Is Nothing Then Return False
+        For Each Part As String In TabParts
+            If Not Theme.ContainsKey(Part) Then Return False
+        Next
+        Com.LL = Theme("L")
+        Com.ML = Theme("M")
+        Com.RL = Theme("R")
+        Com.LL2 = Theme("L2")
+        Com.ML2 = Theme("M2")
+        Com.RL2 = Theme("R2")
         Return True
     End Function
 
@@ -28,17 +35,21 @@ Public Class ThemeClass
     ''' 恢复内置（My.Resources）的标签图片。
     ''' </summary>
     Public Shared Sub ResetTheme()
-        Com.LL = My.Resources.L : Com.ML = My.Resources.M : Com.RL = My.Resources.R
-        Com.LL2 = My.Resources.L2 : Com.ML2 = My.Resources.M2 : Com.RL2 = My.Resources.R2
+        Com.LL = My.Resources.L
+        Com.ML = My.Resources.M
+        Com.RL = My.Resources.R
+        Com.LL2 = My.Resources.L2
+        Com.ML2 = My.Resources.M2
+        Com.RL2 = My.Resources.R2
     End Sub
 
     ''' <summary>
     ''' (0) 预览图（主题的 M.png），(1) 说明文字（没有时为空）。主题不存在或读不出时抛出异常。
     ''' </summary>
     Public Shared Function GetThum(ByVal Name As String) As Object()
-        Dim T As Dictionary(Of String, Object) = ReadTheme(Name)
-        If T Is Nothing Then Throw New IO.FileNotFoundException("没有主题 " & Name)
-        Return New Object() {T("M"), If(T.ContainsKey("Theme"), T("Theme"), "")}
+        Dim Theme As Dictionary(Of String, Object) = ReadTheme(Name)
+        If Theme Is Nothing Then Throw New IO.FileNotFoundException("没有主题 " & Name)
+        Return New Object() {Theme("M"), If(Theme.ContainsKey("Theme"), Theme("Theme"), "")}
     End Function
 
     ''' <summary>
@@ -47,21 +58,27 @@ Public Class ThemeClass
     Private Shared Function ReadTheme(ByVal Name As String) As Dictionary(Of String, Object)
         Dim Dir As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "AutoCAD DuoTab Themes")
         If Name = "" OrElse Not IO.Directory.Exists(Dir) Then Return Nothing
-        Dim F As String = IO.Directory.GetFiles(Dir, "*.dtheme").FirstOrDefault(Function(P) String.Equals(IO.Path.GetFileNameWithoutExtension(P), Name, StringComparison.OrdinalIgnoreCase))
-        If F Is Nothing Then Return Nothing
-        Dim T As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-        Com.ZipPackaging = Package.Open(F, IO.FileMode.Open, IO.FileAccess.Read)
+        Dim ThemeFile As String = Nothing
+        For Each FileName As String In IO.Directory.GetFiles(Dir, "*.dtheme")
+            If String.Equals(IO.Path.GetFileNameWithoutExtension(FileName), Name, StringComparison.OrdinalIgnoreCase) Then
+                ThemeFile = FileName
+                Exit For
+            End If
+        Next
+        If ThemeFile Is Nothing Then Return Nothing
+        Dim Theme As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        Com.ZipPackaging = Package.Open(ThemeFile, IO.FileMode.Open, IO.FileAccess.Read)
         Try
             For Each Part As PackagePart In Com.ZipPackaging.GetParts()
-                Dim N As String = IO.Path.GetFileName(Part.Uri.OriginalString)
-                Using S As IO.Stream = Part.GetStream()
-                    If N.EndsWith(".png", StringComparison.OrdinalIgnoreCase) Then
+                Dim PartName As String = IO.Path.GetFileName(Part.Uri.OriginalString)
+                Using PartStream As IO.Stream = Part.GetStream()
+                    If PartName.EndsWith(".png", StringComparison.OrdinalIgnoreCase) Then
                         ' 复制一份，图片不再依赖包中的流
-                        Using B As New Bitmap(S)
-                            T(IO.Path.GetFileNameWithoutExtension(N)) = New Bitmap(B)
+                        Using PartImg As New Bitmap(PartStream)
+                            Theme(IO.Path.GetFileNameWithoutExtension(PartName)) = New Bitmap(PartImg)
                         End Using
-                    ElseIf N.Equals("Theme.txt", StringComparison.OrdinalIgnoreCase) Then
-                        T("Theme") = New IO.StreamReader(S, System.Text.Encoding.UTF8).ReadToEnd()
+                    ElseIf PartName.Equals("Theme.txt", StringComparison.OrdinalIgnoreCase) Then
+                        Theme("Theme") = New IO.StreamReader(PartStream, System.Text.Encoding.UTF8).ReadToEnd()
                     End If
                 End Using
             Next
@@ -69,6 +86,6 @@ Public Class ThemeClass
             Com.ZipPackaging.Close()
             Com.ZipPackaging = Nothing
         End Try
-        Return T
+        Return Theme
     End Function
 End Class

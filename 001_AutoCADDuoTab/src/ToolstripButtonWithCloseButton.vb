@@ -16,14 +16,14 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     Friend FileName As String = ""
     ''' <summary>ShowVer 时文件的 DWG 版本（文件前六个字节经 Com.ConvertVersion），否则为空。</summary>
     Friend Ver As String = ""
-    Dim P As DocumentsTabPanel
+    Dim ParentPanel As DocumentsTabPanel
     Dim IconKey As String = ""
     Dim TextX, VerX As Integer
     Shared VerFont As New Font("Arial", 6.75!)
 
     Public Sub New(ByVal Doc As Document, ByVal Panel As DocumentsTabPanel)
         Tag = New DocTag With {.doc = Doc}
-        P = Panel
+        ParentPanel = Panel
         AutoSize = False
         AutoToolTip = False
         Margin = New Padding(0, 0, 1, 0)
@@ -39,7 +39,7 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     ''' <summary>显示关闭按钮：设置了总是显示，或鼠标在标签上；锁定的标签没有关闭按钮。</summary>
     Friend ReadOnly Property ShowClose As Boolean
         Get
-            Return Not Locked AndAlso (P.ShowCloseButton OrElse Hover)
+            Return Not Locked AndAlso (ParentPanel.ShowCloseButton OrElse Hover)
         End Get
     End Property
 
@@ -53,35 +53,35 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
         Catch ex As Exception
         End Try
         Ver = ""
-        If P.ShowVer Then
+        If ParentPanel.ShowVer Then
             Try
-                Dim B(5) As Byte
-                Using F As New IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-                    F.Read(B, 0, 6)
+                Dim VerBytes(5) As Byte
+                Using DwgStream As New IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+                    DwgStream.Read(VerBytes, 0, 6)
                 End Using
-                Ver = Com.ConvertVersion(System.Text.Encoding.ASCII.GetString(B))
+                Ver = Com.ConvertVersion(System.Text.Encoding.ASCII.GetString(VerBytes))
             Catch ex As Exception
             End Try
         End If
 
         IconKey = ""
-        If P.IsShowFileIcon OrElse OnlyIcon Then
+        If ParentPanel.IsShowFileIcon OrElse OnlyIcon Then
             IconKey = IO.Path.GetExtension(FileName).ToLower
-            If Not P.FileIcon.Images.ContainsKey(IconKey) Then Com.GetFileIcon(IconKey)
+            If Not ParentPanel.FileIcon.Images.ContainsKey(IconKey) Then Com.GetFileIcon(IconKey)
         End If
 
-        Dim X As Integer = 6
-        If IconKey <> "" Then X += 18
-        VerX = X
-        If Ver <> "" Then X += TextRenderer.MeasureText(Ver, VerFont).Width
-        TextX = X
+        Dim PosX As Integer = 6
+        If IconKey <> "" Then PosX += 18
+        VerX = PosX
+        If Ver <> "" Then PosX += TextRenderer.MeasureText(Ver, VerFont).Width
+        TextX = PosX
 
         Dim Lab As String = IO.Path.GetFileName(FileName)
-        If P.HideExtension Then Lab = IO.Path.GetFileNameWithoutExtension(FileName)
+        If ParentPanel.HideExtension Then Lab = IO.Path.GetFileNameWithoutExtension(FileName)
         If Remark <> "" Then Lab = Remark
         ' 长标签处理：截到最大标签宽度（像素），未设置宽度时截到平均宽度（除去图标与版本所占的宽度）
-        If P.ShortLab Then
-            Dim Max As Integer = If(P.ShortLabLength, P.MaxLabLength, Math.Max(40, P.Averagewidth + 6 - TextX))
+        If ParentPanel.ShortLab Then
+            Dim Max As Integer = If(ParentPanel.ShortLabLength, ParentPanel.MaxLabLength, Math.Max(40, ParentPanel.Averagewidth + 6 - TextX))
             If TextRenderer.MeasureText(Lab, Font).Width > Max Then
                 Do While Lab.Length > 1 AndAlso TextRenderer.MeasureText(Lab & "…", Font).Width > Max
                     Lab = Lab.Remove(Lab.Length - 1)
@@ -91,7 +91,7 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
         End If
         Text = Lab
 
-        Select Case P.PathTips
+        Select Case ParentPanel.PathTips
             Case PathTipsEnum.FullPath
                 ToolTipText = FileName
             Case PathTipsEnum.FileNameAlways
@@ -103,8 +103,8 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
                 ToolTipText = ""
         End Select
 
-        If Not OnlyIcon Then X += TextRenderer.MeasureText(Lab, Font).Width
-        Size = New Size(X + 22, 22)
+        If Not OnlyIcon Then PosX += TextRenderer.MeasureText(Lab, Font).Width
+        Size = New Size(PosX + 22, 22)
     End Sub
 
     ''' <summary>鼠标在标签上。</summary>
@@ -122,50 +122,50 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         Dim G As Graphics = e.Graphics
-        Dim W As Integer = Width, H As Integer = Height
+        Dim TabWidth As Integer = Width, TabHeight As Integer = Height
         ' 主题图片：左、中（拉伸）、右
-        Dim Bm() As Bitmap = P.ThemeBm
+        Dim Bm() As Bitmap = ParentPanel.ThemeBm
         If Bm IsNot Nothing Then
-            Dim I As Integer = If(ActiveDoc, 3, 0)
-            G.DrawImage(Bm(I), 0, 0, Bm(I).Width, H)
-            G.DrawImage(Bm(I + 1), Bm(I).Width, 0, W - Bm(I).Width - Bm(I + 2).Width, H)
-            G.DrawImage(Bm(I + 2), W - Bm(I + 2).Width, 0, Bm(I + 2).Width, H)
+            Dim BmIndex As Integer = If(ActiveDoc, 3, 0)
+            G.DrawImage(Bm(BmIndex), 0, 0, Bm(BmIndex).Width, TabHeight)
+            G.DrawImage(Bm(BmIndex + 1), Bm(BmIndex).Width, 0, TabWidth - Bm(BmIndex).Width - Bm(BmIndex + 2).Width, TabHeight)
+            G.DrawImage(Bm(BmIndex + 2), TabWidth - Bm(BmIndex + 2).Width, 0, Bm(BmIndex + 2).Width, TabHeight)
         End If
         If Chosen Then
-            Using B As New SolidBrush(Color.FromArgb(70, SystemColors.Highlight))
-                G.FillRectangle(B, 0, 0, W, H)
+            Using ChosenBrush As New SolidBrush(Color.FromArgb(70, SystemColors.Highlight))
+                G.FillRectangle(ChosenBrush, 0, 0, TabWidth, TabHeight)
             End Using
         End If
         Dim Frame As Color = If(ActiveDoc, Com.RecPen(0), If(Hover, Com.RecPen(3), Com.RecPen(1)))
         If Frame.A > 0 Then
             Using Pn As New Pen(Frame)
-                G.DrawRectangle(Pn, 0, 0, W - 1, H - 1)
+                G.DrawRectangle(Pn, 0, 0, TabWidth - 1, TabHeight - 1)
             End Using
         End If
         If ActiveDoc AndAlso Com.RecPen(2).A > 0 Then
             Using Pn As New Pen(Com.RecPen(2))
-                G.DrawLine(Pn, 1, 1, W - 2, 1)
+                G.DrawLine(Pn, 1, 1, TabWidth - 2, 1)
             End Using
         End If
-        If IconKey <> "" AndAlso P.FileIcon.Images.ContainsKey(IconKey) Then G.DrawImage(P.FileIcon.Images(IconKey), 6, (H - 16) \ 2, 16, 16)
-        Dim Fc As Color = If(P.IsWhite, Color.White, Color.Black)
+        If IconKey <> "" AndAlso ParentPanel.FileIcon.Images.ContainsKey(IconKey) Then G.DrawImage(ParentPanel.FileIcon.Images(IconKey), 6, (TabHeight - 16) \ 2, 16, 16)
+        Dim Fc As Color = If(ParentPanel.IsWhite, Color.White, Color.Black)
         Dim Tf As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix
-        If Ver <> "" Then TextRenderer.DrawText(G, Ver, VerFont, New Rectangle(VerX, 0, W, H), Fc, Tf)
-        If Not OnlyIcon Then TextRenderer.DrawText(G, Text, Font, New Rectangle(TextX, 0, W, H), Fc, Tf)
+        If Ver <> "" Then TextRenderer.DrawText(G, Ver, VerFont, New Rectangle(VerX, 0, TabWidth, TabHeight), Fc, Tf)
+        If Not OnlyIcon Then TextRenderer.DrawText(G, Text, Font, New Rectangle(TextX, 0, TabWidth, TabHeight), Fc, Tf)
 
-        Dim C As Rectangle = CloseRect
+        Dim CloseArea As Rectangle = CloseRect
         If Locked Then
             ' 锁：锁身与锁梁
             Using Pn As New Pen(Fc)
-                G.DrawArc(Pn, C.X + 5, C.Y + 2, 6, 8, 180, 180)
-                G.FillRectangle(New SolidBrush(Fc), C.X + 3, C.Y + 7, 10, 7)
+                G.DrawArc(Pn, CloseArea.X + 5, CloseArea.Y + 2, 6, 8, 180, 180)
+                G.FillRectangle(New SolidBrush(Fc), CloseArea.X + 3, CloseArea.Y + 7, 10, 7)
             End Using
         ElseIf ShowClose Then
             ' 关闭按钮：平时、鼠标在上、按下
-            Dim M As Point = Point.Empty
-            If Owner IsNot Nothing Then M = Owner.PointToClient(Control.MousePosition) - New Size(Bounds.Location)
-            Dim S As Integer = If(C.Contains(M), If(Control.MouseButtons = MouseButtons.Left, 2, 1), 0)
-            G.DrawImage(Com.CloseB(S), C)
+            Dim MousePt As Point = Point.Empty
+            If Owner IsNot Nothing Then MousePt = Owner.PointToClient(Control.MousePosition) - New Size(Bounds.Location)
+            Dim CloseState As Integer = If(CloseArea.Contains(MousePt), If(Control.MouseButtons = MouseButtons.Left, 2, 1), 0)
+            G.DrawImage(Com.CloseB(CloseState), CloseArea)
         End If
     End Sub
 End Class

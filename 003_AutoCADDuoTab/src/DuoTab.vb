@@ -99,7 +99,11 @@ Partial Public Class DuoTab
         '记录集合中的图纸
         Com.TP = New DocumentsTabPanel
         ' 彩蛋已发现（EGG）：显示工作组通信菜单并开始收听局域网消息
-        If Global.AutoCAD_DuoTab.UDP.EggOn() Then Com.TP.ToolStripSeparator6.Visible = True : Com.TP.LocalMsg.Visible = True : Global.AutoCAD_DuoTab.UDP.Listen()
+        If Global.AutoCAD_DuoTab.UDP.EggOn() Then
+            Com.TP.ToolStripSeparator6.Visible = True
+            Com.TP.LocalMsg.Visible = True
+            Global.AutoCAD_DuoTab.UDP.Listen()
+        End If
         Com.PM = New ProgressMeter
         Com.PM.SetLimit(100)
 
@@ -173,8 +177,8 @@ Partial Public Class DuoTab
             End Try
         End If
         Com.TP.UseGesture = HL.GetValue("UseGesture", 0) <> 0
-        For Each D As Document In doco
-            AddGestureTo(D)
+        For Each acDoc As Document In doco
+            AddGestureTo(acDoc)
         Next
 
         Com.TP.IniDocs(doco, MDoc)

@@ -12,18 +12,18 @@ Public Class ProFileSet : Inherits CeDialog
         Me.Controls.Add(ProList)
 
         Dim NotLoad As New List(Of String)
-        Using K As Microsoft.Win32.RegistryKey = ProFilesKey()
-            For Each N As String In K.GetValueNames()
-                NotLoad.Add(UCase(K.GetValue(N)))
+        Using RegKey As Microsoft.Win32.RegistryKey = ProFilesKey()
+            For Each ValueName As String In RegKey.GetValueNames()
+                NotLoad.Add(UCase(RegKey.GetValue(ValueName)))
             Next
         End Using
-        Using K As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Profiles")
-            If K IsNot Nothing Then
+        Using RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Profiles")
+            If RegKey IsNot Nothing Then
                 ' 默认值是当前配置名（CPROFILE 的写法）；Mono 的注册表把子项名存成小写，这里换回原来的写法
-                Dim Cur As String = CStr(K.GetValue(""))
-                For Each N As String In K.GetSubKeyNames()
-                    If String.Equals(N, Cur, StringComparison.OrdinalIgnoreCase) Then N = Cur
-                    ProList.Items.Add(N, NotLoad.Contains(UCase(N)))
+                Dim Cur As String = CStr(RegKey.GetValue(""))
+                For Each ProName As String In RegKey.GetSubKeyNames()
+                    If String.Equals(ProName, Cur, StringComparison.OrdinalIgnoreCase) Then ProName = Cur
+                    ProList.Items.Add(ProName, NotLoad.Contains(UCase(ProName)))
                 Next
             End If
         End Using
@@ -34,12 +34,12 @@ Public Class ProFileSet : Inherits CeDialog
     End Function
 
     Private Sub CeButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton1.Click
-        Using K As Microsoft.Win32.RegistryKey = ProFilesKey()
-            For Each N As String In K.GetValueNames()
-                K.DeleteValue(N)
+        Using RegKey As Microsoft.Win32.RegistryKey = ProFilesKey()
+            For Each ValueName As String In RegKey.GetValueNames()
+                RegKey.DeleteValue(ValueName)
             Next
-            For Each N As String In ProList.CheckedItems
-                K.SetValue(N, N)
+            For Each ProName As String In ProList.CheckedItems
+                RegKey.SetValue(ProName, ProName)
             Next
         End Using
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -14,13 +14,9 @@ Public Class SlecetionLabel : Inherits Button
             Dim Res As Autodesk.AutoCAD.EditorInput.PromptSelectionResult = Ed.SelectImplied
             If Res.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
                 ' 先是当前选择的对象，再是保存的对象，重复的只留一个
-                Dim IdSet As New HashSet(Of Autodesk.AutoCAD.DatabaseServices.ObjectId)
-                Dim IdList As New List(Of Autodesk.AutoCAD.DatabaseServices.ObjectId)
-                For Each Id As Autodesk.AutoCAD.DatabaseServices.ObjectId In Res.Value.GetObjectIds
-                    If IdSet.Add(Id) Then IdList.Add(Id)
-                Next
+                Dim IdList As New List(Of Autodesk.AutoCAD.DatabaseServices.ObjectId)(Res.Value.GetObjectIds)
                 For Each Id As Autodesk.AutoCAD.DatabaseServices.ObjectId In ClipData
-                    If IdSet.Add(Id) Then IdList.Add(Id)
+                    If Not IdList.Contains(Id) Then IdList.Add(Id)
                 Next
                 Ids = IdList.ToArray
             End If
