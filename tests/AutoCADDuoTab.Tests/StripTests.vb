@@ -236,8 +236,9 @@ Public Class StripTests
                 Dim d As Document = Open(Sample("frames.dwg"))
                 Assert.True(Com.DTP.Visible)
                 ' Shown on the screen, not only set visible: the captured strip is more than one blank colour.
+                Host.MainForm.Location = Point.Empty
                 Pump(300)
-                Dim r As Rectangle = TP.RectangleToScreen(TP.ClientRectangle)
+                Dim r As Rectangle = Rectangle.Intersect(TP.RectangleToScreen(TP.ClientRectangle), Screen.PrimaryScreen.Bounds)
                 Dim colours As New HashSet(Of Integer)
                 Using shot As New Bitmap(r.Width, r.Height)
                     Using g As Graphics = Graphics.FromImage(shot)
