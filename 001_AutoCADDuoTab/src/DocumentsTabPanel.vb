@@ -271,12 +271,10 @@ Partial Public Class DocumentsTabPanel
         MenuBa.Visible = Not HideMenu
         ExtraCMD.Visible = Not HideMenu
         DocsPanels.ShowItemToolTips = Not IsShowThum
-        Dim ThemeImgs() As Bitmap = {Com.LL, Com.ML, Com.RL, Com.LL2, Com.ML2, Com.RL2}
-        Dim NewThemeBm(5) As Bitmap
+        ThemeBm = New Bitmap() {Com.LL, Com.ML, Com.RL, Com.LL2, Com.ML2, Com.RL2}
         For i As Integer = 0 To 5
-            NewThemeBm(i) = Com.ColorChange(ThemeImgs(i), Com.C_R / 100, Com.C_G / 100, Com.C_B / 100, Com.C_W / 50)
+            ThemeBm(i) = Com.ColorChange(ThemeBm(i), Com.C_R / 100, Com.C_G / 100, Com.C_B / 100, Com.C_W / 50)
         Next
-        ThemeBm = NewThemeBm
         Dim Tbs() As ToolstripButtonWithCloseButton = Tabs()
         ' 未设置最大标签宽度时，长标签截到让所有标签放得下的平均宽度
         Dim ShownCount As Integer = 0

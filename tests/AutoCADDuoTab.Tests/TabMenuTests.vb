@@ -24,6 +24,16 @@ Public Class TabMenuTests
         Return TP.Tabs().Select(Function(t) IO.Path.GetFileName(t.FileName)).ToArray()
     End Function
 
+    ''' <summary>Sets a tab's remark through its menu item, answering the dialog with the text and 确定.</summary>
+    Private Shared Sub SetRemark(ByVal name As String, ByVal text As String)
+        Answer(Function(f)
+                   AllControls(f).OfType(Of TextBox)().First().Text = text
+                   AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "确定").PerformClick()
+                   Return True
+               End Function)
+        Menu(name, TP.SetRemark)
+    End Sub
+
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
@@ -114,12 +124,7 @@ Public Class TabMenuTests
     Public Sub ARemarkIsShownAndKeptPerFileWhenSaveRemarkIsOn()
         Run(Sub()
                 Start({"frames.dwg", "plain.dwg"}, "SaveRemark", 1)
-                Answer(Function(f)
-                           AllControls(f).OfType(Of TextBox)().First().Text = "总平面图"
-                           AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "确定").PerformClick()
-                           Return True
-                       End Function)
-                Menu("plain.dwg", TP.SetRemark)
+                SetRemark("plain.dwg", "总平面图")
                 Pump(300)
                 Assert.Equal({"frames.dwg", "总平面图"}, TP.Tabs().Select(Function(t) t.Text))
                 CType(Tab("plain.dwg").Tag.doc, Document).CloseAndDiscard()
@@ -134,12 +139,7 @@ Public Class TabMenuTests
                 Pump(300)
                 Assert.Equal("总平面图", Tab("plain.dwg").Text)
                 Assert.Equal("总平面图", AppKey().OpenSubKey("Remarks").GetValue(Sample("plain.dwg")))
-                Answer(Function(f)
-                           AllControls(f).OfType(Of TextBox)().First().Text = ""
-                           AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "确定").PerformClick()
-                           Return True
-                       End Function)
-                Menu("plain.dwg", TP.SetRemark)
+                SetRemark("plain.dwg", "")
                 Pump(300)
                 Assert.Equal("plain.dwg", Tab("plain.dwg").Text)
                 Assert.Null(AppKey().OpenSubKey("Remarks").GetValue(Sample("plain.dwg")))
