@@ -393,6 +393,7 @@ Partial Public Class DocumentsTabPanel
             If String.Equals(Tb.FileName, FileName, StringComparison.OrdinalIgnoreCase) Then
                 DocsPanels.Items.Remove(Tb)
                 If Tb Is ActiveTbn1 Then ActiveTbn1 = Nothing
+                If Tb Is DragTargetTbn Then DragTargetTbn = Nothing
                 If Tb Is DragTbn Then
                     DragTbn = Nothing
                     TbnisMouseDown = False

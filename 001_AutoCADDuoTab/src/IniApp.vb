@@ -74,4 +74,10 @@ Public Class CeDialog : Inherits Form
         Me.CancelButton = CeButton2
         Me.Controls.AddRange(New Control() {New Label With {.Text = Prompt, .Location = New Point(10, 12), .AutoSize = True}, CeButton1, CeButton2})
     End Sub
+
+    ''' <summary>The focus goes to the first control added after the buttons (the dialog's own box).</summary>
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        MyBase.OnLoad(e)
+        Me.SelectNextControl(CeButton2, True, True, True, True)
+    End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class ClipLabel : Inherits Button
     Dim Data As DataObject
     Public Sub New(ByVal SnapShot As Bitmap, ByVal Clips As ClipBoardContent.ClipStyle)
         Image0 = SnapShot
-        ClipS = Clips
+        Me.ClipS = Clips
         SetStyle(ControlStyles.StandardClick Or ControlStyles.StandardDoubleClick, True)
         If SnapShot Is Nothing Then
             TextAlign = ContentAlignment.TopLeft

@@ -62,9 +62,10 @@ Public Class ClipboardTests
                 Start({"plain.dwg"})
                 Dim c As ClipBoardContent = OpenPalette()
                 c.MoreClip.PerformClick()
-                c.ClipMode.PerformClick()
+                ' Paste mode (DbMode 1): a text entry is still only put back, and the same text twice is listed once.
                 For i As Integer = 1 To 25
                     Clipboard.SetText("第" & i & "段")
+                    ClipboardChanged(c)
                     ClipboardChanged(c)
                 Next
                 Dim entries = c.FlowLayoutPanel1.Controls.Cast(Of ClipLabel)().ToList()

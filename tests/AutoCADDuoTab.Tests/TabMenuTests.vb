@@ -24,14 +24,17 @@ Public Class TabMenuTests
         Return TP.Tabs().Select(Function(t) IO.Path.GetFileName(t.FileName)).ToArray()
     End Function
 
-    ''' <summary>Sets a tab's remark through its menu item, answering the dialog with the text and 确定.</summary>
+    ''' <summary>Sets a tab's remark through its menu item, answering the dialog with the text and 确定; the box must have the focus.</summary>
     Private Shared Sub SetRemark(ByVal name As String, ByVal text As String)
+        Dim focused As Control = Nothing
         Answer(Function(f)
+                   focused = f.ActiveControl
                    AllControls(f).OfType(Of TextBox)().First().Text = text
                    AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "确定").PerformClick()
                    Return True
                End Function)
         Menu(name, TP.SetRemark)
+        Assert.IsType(Of TextBox)(focused)
     End Sub
 
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
