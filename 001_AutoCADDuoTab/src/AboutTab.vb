@@ -643,8 +643,8 @@ Partial Public Class AboutTab
     End Sub
 
     ''' <summary>
-    ''' 下面新加的处理程序在 AboutTab_Load 填好控件之后才保存：Load 先把 Pathtips 设为 0、逐个设置滑块，
-    ''' 那时保存会盖掉还没读出的值。这个 Load 处理程序写在 AboutTab_Load 之后，也在它之后运行。
+    ''' The handlers added below save only after AboutTab_Load has filled in the controls: Load first sets Pathtips to 0 and sets the sliders one by one,
+    ''' and saving then would overwrite values not yet read. This Load handler is written after AboutTab_Load and also runs after it.
     ''' </summary>
     Dim Loaded As Boolean
     Private Sub AboutTab_Loaded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -664,7 +664,7 @@ Partial Public Class AboutTab
     End Sub
 
     Private Sub baseloc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles baseloc.SelectedIndexChanged
-        ' 停靠位置在重新启动 AutoCAD 后生效（见 BasePos 的提示）。
+        ' The docking position takes effect after AutoCAD is restarted (see BasePos's tip).
         If Loaded Then SetOption("BASESTLoc", baseloc.SelectedIndex)
     End Sub
 
@@ -681,7 +681,7 @@ Partial Public Class AboutTab
     End Sub
 
     ''' <summary>
-    ''' 颜色滑块的值存为 Theme 值 "R,G,B,W"，即 Com.C_R、C_G、C_B、C_W（标签栏按它们给标签图片着色）。
+    ''' The colour sliders' values are stored as the Theme value "R,G,B,W", i.e. Com.C_R, C_G, C_B, C_W (the strip tints the tab pictures with them).
     ''' </summary>
     Private Sub Colour_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RValue.ValueChanged, GValue.ValueChanged, BValue.ValueChanged, WValue.ValueChanged
         If Not Loaded Then Exit Sub
@@ -699,8 +699,8 @@ Partial Public Class AboutTab
     End Sub
 
     ''' <summary>
-    ''' SweeperPanel 中的模式（可在各自的框中修改）在关闭时存为多字符串值 AutoSweeper（AutoSweeperClass.GetASFile
-    ''' 读它）。
+    ''' The patterns in SweeperPanel (editable in their own boxes) are stored on closing as the multi-string value AutoSweeper (AutoSweeperClass.GetASFile
+    ''' reads it).
     ''' </summary>
     Private Sub AboutTab_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Not Loaded Then Exit Sub

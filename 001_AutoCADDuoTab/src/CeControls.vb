@@ -1,5 +1,5 @@
 ''' <summary>
-''' 界面所用的"Ce"主题控件：灰色(196,196,196)细边框的平面风格。
+''' The "Ce" themed controls the UI uses: a flat style with a thin grey (196,196,196) border.
 ''' </summary>
 Public Class CeButton : Inherits Button
     Public Sub New()
@@ -18,8 +18,8 @@ Public Class CeNumericUpDown : Inherits NumericUpDown
 End Class
 
 ''' <summary>
-''' 设计器在 BeginInit 与 EndInit 之间设置的 Value 到 EndInit 才生效，像 .NET 的 TrackBar 那样（Mono 的 TrackBar
-''' 当场按默认的 0..10 范围检查，AboutTab 的 Wtext 设为 50 时就出错）。
+''' A Value the designer sets between BeginInit and EndInit takes effect only at EndInit, as with .NET's TrackBar (Mono's TrackBar
+''' checks it at once against the default 0..10 range and fails when AboutTab's Wtext is set to 50).
 ''' </summary>
 Public Class CeTrackBar : Inherits TrackBar : Implements System.ComponentModel.ISupportInitialize
     Dim Initializing As Boolean, Pending As Integer?
@@ -68,7 +68,7 @@ Public Class CeTextbox : Inherits TextBox
     Public Property BorderColor As Color = Color.FromArgb(196, 196, 196)
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         MyBase.WndProc(m)
-        ' WM_PAINT：在控件画完后沿边缘描一圈边框色
+        ' WM_PAINT: after the control has painted, draw the border colour around its edge
         If m.Msg = &HF Then
             Using g As Graphics = Graphics.FromHwnd(Me.Handle)
                 g.DrawRectangle(New Pen(BorderColor), 0, 0, Me.Width - 1, Me.Height - 1)
@@ -78,7 +78,7 @@ Public Class CeTextbox : Inherits TextBox
 End Class
 
 ''' <summary>
-''' AutoSweeper 的一个文件模式标签。
+''' A label for one AutoSweeper file pattern.
 ''' </summary>
 Public Class ASTextbox : Inherits CeTextbox
 End Class
@@ -108,7 +108,7 @@ Public Class CeGroupBox : Inherits GroupBox
 End Class
 
 ''' <summary>
-''' 图片按钮：平时显示 ImgNomal，按下时显示 ImgDown。
+''' A picture button: shows ImgNomal normally and ImgDown while pressed.
 ''' </summary>
 Public Class RecButton : Inherits Button
     Public Property ImgNomal As Image
@@ -128,7 +128,7 @@ Public Class RecButton : Inherits Button
 End Class
 
 ''' <summary>
-''' 自绘列表：Force 为真的列表是当前起作用的列表，其选中项以高亮色绘制，否则以浅色绘制。
+''' An owner-drawn list: a list whose Force is true is the one in effect, and its selected item is drawn in the highlight colour, otherwise in a light colour.
 ''' </summary>
 Public Class CeListBox : Inherits ListBox
     Public Property Force As Boolean
@@ -165,7 +165,7 @@ Public Class CeListView : Inherits ListView
 End Class
 
 ''' <summary>
-''' 白底灰边的菜单/工具条绘制器。IsMenu 为真时用于下拉菜单（绘制图像边栏），为假时用于工具条。
+''' A white, grey-bordered renderer for menus/tool strips. With IsMenu true it is for drop-down menus (drawing the image margin), with it false for tool strips.
 ''' </summary>
 Public Class CeMenuStripRenderer : Inherits ToolStripRenderer
     Dim IsMenu As Boolean

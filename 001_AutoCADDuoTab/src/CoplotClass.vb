@@ -2,13 +2,13 @@ Imports Autodesk.AutoCAD.DatabaseServices
 Imports Autodesk.AutoCAD.EditorInput
 Imports Autodesk.AutoCAD.Geometry
 ''' <summary>
-''' 多图打印的图框分析。
+''' Frame analysis for batch plotting.
 ''' </summary>
 Public Class CoplotClass
-    ''' <summary>当前打开的多图打印窗口（窗口关闭时清空）。</summary>
+    ''' <summary>The batch plot window now open (cleared when the window closes).</summary>
     Public Shared PlotForm As CoPlotForm
 
-    ''' <summary>包含所有对象的范围。</summary>
+    ''' <summary>The extents that hold all the objects.</summary>
     Public Shared Function GetSelectExtent3d(ByVal Tr As Transaction, ByVal IDs As ObjectId()) As Extents3d
         Dim Ext As Extents3d
         For i As Integer = 0 To IDs.Length - 1
@@ -18,7 +18,7 @@ Public Class CoplotClass
         Return Ext
     End Function
 
-    ''' <summary>只保留可能构成图框的对象：块参照、直线、多段线、视口。</summary>
+    ''' <summary>Keeps only the objects that can make up a frame: block references, lines, polylines, viewports.</summary>
     Public Shared Function FiltrateIDs(ByVal Tr As Transaction, ByVal Ed As Editor, ByVal IDs As ObjectId()) As ObjectId()
         Dim Kept As New List(Of ObjectId)
         For Each ID As ObjectId In IDs
@@ -29,44 +29,46 @@ Public Class CoplotClass
     End Function
 
     ''' <summary>
-    ''' 找出所有图框（闭合矩形）：块参照或视口的范围、矩形多段线、首尾相接的四条直线；
-    ''' 位于其他图框内的图框（以及重复的图框）被去掉。
+    ''' Finds all frames (closed rectangles): the extents of block references or viewports, rectangular polylines, four lines joined end to end;
+    ''' frames inside other frames (and duplicate frames) are removed.
     ''' </summary>
     Public Shared Function GetTKList(ByVal Tr As Transaction, ByVal IDs As ObjectId()) As List(Of Extents3d)
         Dim Frames As New List(Of Extents3d)
-        Dim HLines As New Dictionary(Of String, List(Of Extents3d))    '水平线，按左右端点分组
-        Dim VLines As New HashSet(Of String)                           '竖直线：x,下端,上端
+        Dim HLines As New Dictionary(Of String, List(Of Extents3d))    'horizontal lines, grouped by left and right ends
+        Dim VLines As New HashSet(Of String)                           'vertical lines: x,bottom,top
         For Each ID As ObjectId In IDs
             Dim Ent As Entity = TryCast(Tr.GetObject(ID, OpenMode.ForRead), Entity)
-            If Ent Is Nothing Then Continue For
-            Dim Ext As Extents3d = Ent.GeometricExtents
-            If TypeOf Ent Is BlockReference OrElse TypeOf Ent Is Viewport Then
-                Frames.Add(Ext)
-            ElseIf TypeOf Ent Is Polyline Then
-                If IsRectangle(CType(Ent, Polyline), Ext) Then Frames.Add(Ext)
-            ElseIf TypeOf Ent Is Line Then
-                ' 直线的范围即其端点：高为零是水平线，宽为零是竖直线
-                If Ext.MinPoint.Y = Ext.MaxPoint.Y AndAlso Ext.MinPoint.X < Ext.MaxPoint.X Then
-                    Dim LineKey As String = Key(Ext.MinPoint.X, Ext.MaxPoint.X)
-                    If Not HLines.ContainsKey(LineKey) Then HLines(LineKey) = New List(Of Extents3d)
-                    HLines(LineKey).Add(Ext)
-                ElseIf Ext.MinPoint.X = Ext.MaxPoint.X AndAlso Ext.MinPoint.Y < Ext.MaxPoint.Y Then
-                    VLines.Add(Key(Ext.MinPoint.X, Ext.MinPoint.Y, Ext.MaxPoint.Y))
+            If Ent IsNot Nothing Then
+                Dim Ext As Extents3d = Ent.GeometricExtents
+                If TypeOf Ent Is BlockReference OrElse TypeOf Ent Is Viewport Then
+                    Frames.Add(Ext)
+                ElseIf TypeOf Ent Is Polyline Then
+                    If IsRectangle(CType(Ent, Polyline), Ext) Then Frames.Add(Ext)
+                ElseIf TypeOf Ent Is Line Then
+                    ' A line's extents are its end points: zero height is a horizontal line, zero width a vertical one
+                    If Ext.MinPoint.Y = Ext.MaxPoint.Y AndAlso Ext.MinPoint.X < Ext.MaxPoint.X Then
+                        Dim LineKey As String = Key(Ext.MinPoint.X, Ext.MaxPoint.X)
+                        If Not HLines.ContainsKey(LineKey) Then HLines(LineKey) = New List(Of Extents3d)
+                        HLines(LineKey).Add(Ext)
+                    ElseIf Ext.MinPoint.X = Ext.MaxPoint.X AndAlso Ext.MinPoint.Y < Ext.MaxPoint.Y Then
+                        VLines.Add(Key(Ext.MinPoint.X, Ext.MinPoint.Y, Ext.MaxPoint.Y))
+                    End If
                 End If
             End If
         Next
-        ' 两条等长的水平线，左右两端各有一条竖直线连接，构成一个矩形
+        ' Two horizontal lines of equal length, joined at the left and right ends by a vertical line each, make a rectangle
         For Each Group As List(Of Extents3d) In HLines.Values
             For Each Low As Extents3d In Group
                 For Each High As Extents3d In Group
-                    If High.MinPoint.Y <= Low.MinPoint.Y Then Continue For
-                    If VLines.Contains(Key(Low.MinPoint.X, Low.MinPoint.Y, High.MinPoint.Y)) AndAlso VLines.Contains(Key(Low.MaxPoint.X, Low.MinPoint.Y, High.MinPoint.Y)) Then
-                        Frames.Add(New Extents3d(Low.MinPoint, High.MaxPoint))
+                    If High.MinPoint.Y > Low.MinPoint.Y Then
+                        If VLines.Contains(Key(Low.MinPoint.X, Low.MinPoint.Y, High.MinPoint.Y)) AndAlso VLines.Contains(Key(Low.MaxPoint.X, Low.MinPoint.Y, High.MinPoint.Y)) Then
+                            Frames.Add(New Extents3d(Low.MinPoint, High.MaxPoint))
+                        End If
                     End If
                 Next
             Next
         Next
-        ' 去掉位于其他图框内的图框；范围相同的只保留第一个
+        ' Remove frames inside other frames; of frames with the same extents only the first is kept
         Dim TKList As New List(Of Extents3d)
         For i As Integer = 0 To Frames.Count - 1
             Dim Inner As Boolean = False
@@ -78,13 +80,13 @@ Public Class CoplotClass
         Return TKList
     End Function
 
-    ''' <summary>闭合且各顶点依次沿坐标轴走过范围的四个角。</summary>
+    ''' <summary>Closed, its vertices going in turn along the axes through the four corners of the extents.</summary>
     Private Shared Function IsRectangle(ByVal Pl As Polyline, ByVal Ext As Extents3d) As Boolean
         Dim Pts As New List(Of Point2d)
         For i As Integer = 0 To Pl.NumberOfVertices - 1
             Pts.Add(Pl.GetPoint2dAt(i))
         Next
-        ' 末点与首点重合也算闭合
+        ' A last point on the first point also counts as closed
         If Pts.Count > 4 AndAlso Pts(0).X = Pts(Pts.Count - 1).X AndAlso Pts(0).Y = Pts(Pts.Count - 1).Y Then
             Pts.RemoveAt(Pts.Count - 1)
         ElseIf Not Pl.Closed Then

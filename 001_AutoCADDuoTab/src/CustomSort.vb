@@ -1,10 +1,10 @@
 Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
-''' 图框的 8 种排列顺序（对应 sort0～sort7 和 TKSortStyle 的各项）：
-''' 0 横向，左上右下；1 横向，右上左下；2 横向，左下右上；3 横向，右下左上；
-''' 4 竖向，左上右下；5 竖向，左下右上；6 竖向，右上左下；7 竖向，右下左上。
-''' 横向按行排（行内比较左右，行间比较上下），竖向按列排（列内比较上下，列间比较左右）。
-''' 一个图框的中心落在另一个图框的高度（竖向为宽度）内，两者就在同一行（列）。
+''' The 8 orders of frames (matching sort0 to sort7 and the items of TKSortStyle):
+''' 0 across, top left to bottom right; 1 across, top right to bottom left; 2 across, bottom left to top right; 3 across, bottom right to top left;
+''' 4 down, top left to bottom right; 5 down, bottom left to top right; 6 down, top right to bottom left; 7 down, bottom right to top left.
+''' Across goes by rows (left and right compared within a row, up and down between rows), down by columns (up and down within a column, left and right between columns).
+''' When a frame's centre falls within another frame's height (width, going down), the two are in the same row (column).
 ''' </summary>
 Public Class CustomSort : Implements IComparer(Of Extents3d)
     Dim Style As Byte

@@ -3,21 +3,21 @@ Imports Autodesk.AutoCAD.DatabaseServices
 Imports Acad = Autodesk.AutoCAD.ApplicationServices.Application
 
 ''' <summary>
-''' 主菜单（MainMenu 下拉 MainMenuS）、收藏夹（WorkGroup）、异常关闭的文件和同步滚动。
+''' The main menu (MainMenu drops down MainMenuS), favourites (WorkGroup), the files of an abnormal exit and synchronised scrolling.
 ''' </summary>
 Partial Public Class DocumentsTabPanel
-    ''' <summary>WorkGroup 弹出的收藏夹菜单，每次弹出时按 Com.WGS 重建。</summary>
+    ''' <summary>The favourites menu WorkGroup pops up, rebuilt from Com.WGS each time.</summary>
     Friend FavMenu As New ContextMenuStrip
 
     Public Sub New()
         InitializeComponent()
         MainMenu.DropDown = MainMenuS
         Crashdeal.DropDown = CrashFiles
-        ' 设计器中禁用；悬浮菜单设置只能从这里打开
+        ' Disabled in the designer; the mouse menu settings open only from here
         MouseMenu.Enabled = True
     End Sub
 
-    ''' <summary>各标签的图纸，按标签顺序；SkipLocked 时略过锁定的标签。</summary>
+    ''' <summary>The tabs' drawings, in tab order; with SkipLocked, locked tabs are skipped.</summary>
     Private Function TabDocs(ByVal SkipLocked As Boolean) As Document()
         Dim DocList As New List(Of Document)
         For Each Tb As ToolstripButtonWithCloseButton In Tabs()
@@ -26,11 +26,13 @@ Partial Public Class DocumentsTabPanel
         Return DocList.ToArray()
     End Function
 
-    ''' <summary>保存图纸；未命名的（或另存为 AskName 时）先询问文件名，取消时返回 False。</summary>
+    ''' <summary>Saves a drawing; an unnamed one (or Save As, with AskName) first asks for the file name, and Cancel returns False.</summary>
     Private Function SaveDwg(ByVal Doc As Document, Optional ByVal AskName As Boolean = False) As Boolean
         Dim Path As String = Doc.GetAcadDocument.FullName
         If Path = "" OrElse AskName Then
-            Using SaveDialog As New SaveFileDialog With {.FileName = IO.Path.GetFileName(Doc.Name), .Filter = "AutoCAD 图形 (*.dwg)|*.dwg"}
+            Using SaveDialog As New SaveFileDialog
+                SaveDialog.FileName = IO.Path.GetFileName(Doc.Name)
+                SaveDialog.Filter = "AutoCAD 图形 (*.dwg)|*.dwg"
                 If IO.File.Exists(Doc.Name) Then SaveDialog.InitialDirectory = IO.Path.GetDirectoryName(Doc.Name)
                 If SaveDialog.ShowDialog() <> DialogResult.OK Then Return False
                 Path = SaveDialog.FileName
@@ -42,10 +44,10 @@ Partial Public Class DocumentsTabPanel
         Return True
     End Function
 
-    ''' <summary>打开图纸；已打开的切换过去。</summary>
+    ''' <summary>Opens a drawing; one already open is switched to.</summary>
     Friend Sub OpenDwgFile(ByVal FileName As String)
         For Each acDoc As Document In Acad.DocumentManager
-            If String.Equals(acDoc.Name, FileName, StringComparison.OrdinalIgnoreCase) Then Acad.DocumentManager.MdiActiveDocument = acDoc : Exit Sub
+            If UCase(acDoc.Name) = UCase(FileName) Then Acad.DocumentManager.MdiActiveDocument = acDoc : Exit Sub
         Next
         Try
             Acad.DocumentManager.Open(FileName, False)
@@ -60,14 +62,14 @@ Partial Public Class DocumentsTabPanel
         Next
     End Sub
 
-    ''' <summary>保存并关闭、不保存关闭：锁定的标签保留。</summary>
+    ''' <summary>Save and close, close without saving: locked tabs stay.</summary>
     Private Sub CloseAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAndCloseAll.Click, CloseNotSave.Click
         For Each acDoc As Document In TabDocs(True)
             If sender Is CloseNotSave OrElse SaveDwg(acDoc) Then acDoc.CloseAndDiscard()
         Next
     End Sub
 
-    ''' <summary>（全部保存后）关闭所有图纸并退出 AutoCAD；有图纸未能保存则不退出。</summary>
+    ''' <summary>Closes all drawings (after saving them all) and quits AutoCAD; if a drawing could not be saved it does not quit.</summary>
     Private Sub Exit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAllThenExit.Click, NoSaveThenExit.Click
         Dim Ds As Document() = TabDocs(False)
         If sender Is SaveAllThenExit Then
@@ -88,7 +90,7 @@ Partial Public Class DocumentsTabPanel
         RefreshTabs()
     End Sub
 
-    ''' <summary>异常关闭的文件（CrashFileList）列在 CrashFiles 中，没有时不可用。</summary>
+    ''' <summary>The files of an abnormal exit (CrashFileList) are listed in CrashFiles, disabled when there are none.</summary>
     Private Sub MainMenuS_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MainMenuS.Opening
         Do While CrashFiles.Items.Count > 2
             CrashFiles.Items(2).Dispose()
@@ -116,7 +118,7 @@ Partial Public Class DocumentsTabPanel
         OpenDwgFile(FileName)
     End Sub
 
-    ''' <summary>收藏夹：点击打开，"移除"中点击移除。</summary>
+    ''' <summary>Favourites: a click opens, a click in the remove submenu removes.</summary>
     Private Sub WorkGroup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WorkGroup.Click
         FavMenu.Items.Clear()
         Dim Rm As New ToolStripMenuItem("移除")
@@ -145,10 +147,12 @@ Partial Public Class DocumentsTabPanel
         Com.WGS.Remove(CType(sender, ToolStripItem).Tag)
     End Sub
 
-    ''' <summary>添加收藏时收藏夹按钮的动画（Com.WG）。</summary>
+    ''' <summary>The favourites button's animation when a favourite is added (Com.WG).</summary>
     Friend Sub FlashWorkGroup()
-        ' 动画走到第几帧记在计时器的 Tag 中
-        Dim FlashTimer As New Timer With {.Interval = 60, .Tag = 0}
+        ' The animation's current frame is kept in the timer's Tag
+        Dim FlashTimer As New Timer
+        FlashTimer.Interval = 60
+        FlashTimer.Tag = 0
         AddHandler FlashTimer.Tick, AddressOf FlashTimer_Tick
         FlashTimer.Start()
     End Sub
@@ -162,7 +166,7 @@ Partial Public Class DocumentsTabPanel
         If FlashStep = 6 Then FlashTimer.Dispose()
     End Sub
 
-    ''' <summary>同步滚动开关；开启时显示平铺和校准基准点。</summary>
+    ''' <summary>Synchronised scrolling on or off; when on, tiling and base point alignment are shown.</summary>
     Private Sub SynViewButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SynViewButton.Click
         SynViewButton.Checked = Not SynViewButton.Checked
         PareToStyle.Visible = SynViewButton.Checked
@@ -181,12 +185,12 @@ Partial Public Class DocumentsTabPanel
         End Try
     End Sub
 
-    ''' <summary>像 SYSWINDOWS 一样水平或垂直平铺图纸窗口。</summary>
+    ''' <summary>Tiles the drawing windows horizontally or vertically, as SYSWINDOWS does.</summary>
     Private Sub PareTo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PareToH.Click, PareToV.Click
         Acad.DocumentManager.MdiActiveDocument.SendStringToExecute("_SYSWINDOWS " & If(sender Is PareToH, "_H ", "_V "), True, False, False)
     End Sub
 
-    ''' <summary>各图纸都以原点为基准点，按当前图纸重新对齐。</summary>
+    ''' <summary>Every drawing takes the origin as its base point and is realigned to the current drawing.</summary>
     Private Sub SameSynPoint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SameSynPoint.Click
         SynDocs.Clear()
         SynDocs.LastSize = Double.NaN
@@ -200,7 +204,7 @@ Partial Public Class DocumentsTabPanel
         Acad.DocumentManager.MdiActiveDocument.SendStringToExecute("CLIPBOARD ", True, False, False)
     End Sub
 
-    ''' <summary>多图打印、悬浮菜单设置：同时只开一个，已开着的激活它。</summary>
+    ''' <summary>Batch plot, mouse menu settings: only one open at a time; one already open is activated.</summary>
     Private Shared Sub ShowOne(Of TForm As {Form, New})(ByRef OneForm As TForm)
         If OneForm IsNot Nothing Then OneForm.Activate() : Exit Sub
         OneForm = New TForm

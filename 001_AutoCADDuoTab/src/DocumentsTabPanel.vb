@@ -203,12 +203,12 @@ Partial Public Class DocumentsTabPanel
     ''' </summary>
     Friend CADsList As List(Of CADs)
     ''' <summary>
-    ''' 上次异常退出时仍打开的图纸（IniDocs 从 CrashDeal 读出）。
+    ''' The drawings still open at the last abnormal exit (IniDocs reads them from CrashDeal).
     ''' </summary>
     Friend CrashFileList As New List(Of String)
 
     ''' <summary>
-    ''' 本插件的注册表项：设置、CrashDeal、备注名等都在其下。
+    ''' This add-in's registry key: the settings, CrashDeal, the remarks and so on are under it.
     ''' </summary>
     Friend Shared ReadOnly Property AppKeyName As String
         Get
@@ -216,15 +216,15 @@ Partial Public Class DocumentsTabPanel
         End Get
     End Property
     ''' <summary>
-    ''' 着色后的主题图片：0–2 为标签的左、中、右，3–5 为当前图纸标签的（RefreshTabs 按 Com.C_R… 给 Com.LL… 着色）。
+    ''' The tinted theme pictures: 0–2 a tab's left, middle and right, 3–5 those of the current drawing's tab (RefreshTabs tints Com.LL… by Com.C_R…).
     ''' </summary>
     Friend ThemeBm As Bitmap()
-    ''' <summary>上次 RefreshTabs 时的设置（CheckTime 比较它，设置一变标签栏就按新设置显示）。</summary>
+    ''' <summary>The settings at the last RefreshTabs (CheckTime compares them; once a setting changes, the strip shows the new settings).</summary>
     Dim LookSig As String
     Dim ThumTip As String
 
     ''' <summary>
-    ''' 从注册表读出各项设置（值名即 AboutTab 所存的），标签颜色 Theme（"R,G,B,W"，即 AboutTab 的滑块值）与主题 themeico。
+    ''' Reads the settings from the registry (the value names AboutTab stores), the tab colour Theme ("R,G,B,W", AboutTab's slider values) and the theme themeico.
     ''' </summary>
     Friend Sub ReadSettings()
         Using Reg As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(AppKeyName)
@@ -255,7 +255,7 @@ Partial Public Class DocumentsTabPanel
         End Using
     End Sub
 
-    ''' <summary>所有标签，按显示顺序。</summary>
+    ''' <summary>All tabs, in display order.</summary>
     Friend Function Tabs() As ToolstripButtonWithCloseButton()
         Dim TabList As New List(Of ToolstripButtonWithCloseButton)
         For Each Item As ToolStripItem In DocsPanels.Items
@@ -265,7 +265,7 @@ Partial Public Class DocumentsTabPanel
     End Function
 
     ''' <summary>
-    ''' 按当前设置重新显示标签栏：菜单栏、主题图片、每个标签的文字/提示/图标/宽度、滚动范围、OneHide、状态栏图标。
+    ''' Shows the strip again by the current settings: the menu bar, theme pictures, each tab's text/tip/icon/width, the scroll range, OneHide, the status bar icon.
     ''' </summary>
     Friend Sub RefreshTabs()
         MenuBa.Visible = Not HideMenu
@@ -276,7 +276,7 @@ Partial Public Class DocumentsTabPanel
             ThemeBm(i) = Com.ColorChange(ThemeBm(i), Com.C_R / 100, Com.C_G / 100, Com.C_B / 100, Com.C_W / 50)
         Next
         Dim Tbs() As ToolstripButtonWithCloseButton = Tabs()
-        ' 未设置最大标签宽度时，长标签截到让所有标签放得下的平均宽度
+        ' Without a maximum tab width, long labels are cut to the average width at which all tabs fit
         Dim ShownCount As Integer = 0
         For Each Tb As ToolstripButtonWithCloseButton In Tbs
             If Tb.Available Then ShownCount += 1
@@ -310,7 +310,7 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' 启动时：读设置，取出上次异常退出时 CrashDeal 中留下的图纸（CrashFileList），再为每个打开的图纸建标签并记入 CrashDeal。
+    ''' At start: reads the settings, takes the drawings the last abnormal exit left in CrashDeal (CrashFileList), then makes a tab for each open drawing and records it in CrashDeal.
     ''' </summary>
     Friend Sub IniDocs(ByVal Docs As Document(), ByVal Active As Document)
         Me.Docs = Docs
@@ -331,7 +331,7 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' 新建或打开的图纸：加一个标签（文件归类时放在同目录文件的标签之后），记入 CrashDeal。
+    ''' A new or opened drawing: adds a tab (with file grouping, after the tabs of files in the same folder) and records it in CrashDeal.
     ''' </summary>
     Friend Sub AddDocs(ByVal Doc As Document)
         Dim Tb As New ToolstripButtonWithCloseButton(Doc, Me)
@@ -340,7 +340,7 @@ Partial Public Class DocumentsTabPanel
         If ShowDataChange Then
             Dim Dir As String = IO.Path.GetDirectoryName(Tb.FileName)
             For i As Integer = DocsPanels.Items.Count - 1 To 0 Step -1
-                If String.Equals(IO.Path.GetDirectoryName(CType(DocsPanels.Items(i), ToolstripButtonWithCloseButton).FileName), Dir, StringComparison.OrdinalIgnoreCase) Then At = i + 1 : Exit For
+                If UCase(IO.Path.GetDirectoryName(CType(DocsPanels.Items(i), ToolstripButtonWithCloseButton).FileName)) = UCase(Dir) Then At = i + 1 : Exit For
             Next
         End If
         If SaveRemarkName Then Tb.Remark = StoredRemark(Tb.FileName)
@@ -352,17 +352,17 @@ Partial Public Class DocumentsTabPanel
         RefreshTabs()
     End Sub
 
-    ''' <summary>打开着的图纸记在 CrashDeal 下（值名与数据都是完整路径）；未保存过的新图没有文件，不记。</summary>
+    ''' <summary>Open drawings are recorded under CrashDeal (value name and data both the full path); a new drawing never saved has no file and is not recorded.</summary>
     Private Sub RecordCrash(ByVal FileName As String)
         If IO.Path.IsPathRooted(FileName) Then crashs.SetValue(FileName, FileName)
     End Sub
 
     ''' <summary>
-    ''' 图纸保存后（另存为后标签显示新名称）：CrashDeal 改记新文件；自动备份开启时做一个备份。
+    ''' After a drawing is saved (after Save As the tab shows the new name): CrashDeal records the new file instead; with automatic backup on, a backup is made.
     ''' </summary>
     Private Sub Doc_SaveComplete(ByVal sender As Object, ByVal e As DatabaseIOEventArgs)
         For Each Tb As ToolstripButtonWithCloseButton In Tabs()
-            If Tb.Tag.doc.Database Is sender AndAlso Not String.Equals(Tb.FileName, e.FileName, StringComparison.OrdinalIgnoreCase) Then
+            If Tb.Tag.doc.Database Is sender AndAlso UCase(Tb.FileName) <> UCase(e.FileName) Then
                 crashs.DeleteValue(Tb.FileName, False)
                 If SaveRemarkName Then Tb.Remark = StoredRemark(e.FileName)
             End If
@@ -373,7 +373,7 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' 激活的图纸：标记它的标签并滚动到它。
+    ''' The activated drawing: marks its tab and scrolls to it.
     ''' </summary>
     Friend Sub ChangeDocs(ByVal Doc As Document)
         CurDoc = Doc
@@ -386,11 +386,11 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' 关闭的图纸：去掉它的标签，从 CrashDeal 中删除。
+    ''' A closed drawing: removes its tab and deletes it from CrashDeal.
     ''' </summary>
     Friend Sub DelDocs(ByVal FileName As String)
         For Each Tb As ToolstripButtonWithCloseButton In Tabs()
-            If String.Equals(Tb.FileName, FileName, StringComparison.OrdinalIgnoreCase) Then
+            If UCase(Tb.FileName) = UCase(FileName) Then
                 DocsPanels.Items.Remove(Tb)
                 If Tb Is ActiveTbn1 Then ActiveTbn1 = Nothing
                 If Tb Is DragTargetTbn Then DragTargetTbn = Nothing
@@ -407,14 +407,14 @@ Partial Public Class DocumentsTabPanel
         RefreshTabs()
     End Sub
 
-    ''' <summary>像 AutoCAD 关闭图纸那样关闭标签的图纸（在当前事件处理完之后）。</summary>
+    ''' <summary>Closes the tab's drawing as AutoCAD closes a drawing (after the current event has been handled).</summary>
     Friend Sub CloseTab(ByVal Tb As ToolstripButtonWithCloseButton)
         Dim Doc As Document = Tb.Tag.doc
         BeginInvoke(New MethodInvoker(AddressOf Doc.Window.Close))
     End Sub
 
     ''' <summary>
-    ''' 左键：按下后移动超过 5 像素开始拖放标签；中键：记下按下的标签（MidClose）。
+    ''' Left button: moving more than 5 pixels after pressing starts dragging the tab; middle button: notes the pressed tab (MidClose).
     ''' </summary>
     Private Sub DocsPanels_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DocsPanels.MouseDown
         Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
@@ -434,13 +434,13 @@ Partial Public Class DocumentsTabPanel
         Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
         If TbnisMouseDown AndAlso Not IsDropping AndAlso Math.Abs(e.X - PO.X) > 5 Then IsDropping = True
         If IsDropping Then DragTargetTbn = If(Tb Is DragTbn, Nothing, Tb)
-        ' 关闭按钮随鼠标变化
+        ' The close button follows the mouse
         If Tb IsNot Nothing Then Tb.Invalidate()
     End Sub
 
     ''' <summary>
-    ''' 左键：拖放时把标签移到拖到的标签的位置（向右拖放在它之后，向左拖放在它之前）；否则点在关闭按钮上关闭图纸，点在标签上切换到它的图纸（并取消选择）。
-    ''' 中键：MidClose 时关闭按下与松开都在其上的未锁定标签。右键：标签菜单。
+    ''' Left button: a drag moves the tab to the place of the tab it is dropped on (after it when dragged right, before it when dragged left); otherwise a click on the close button closes the drawing, a click on the tab switches to its drawing (and clears the choice).
+    ''' Middle button: with MidClose, closes the unlocked tab pressed and released on. Right button: the tab menu.
     ''' </summary>
     Private Sub DocsPanels_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DocsPanels.MouseUp
         Dim Tb As ToolstripButtonWithCloseButton = TryCast(DocsPanels.GetItemAt(e.Location), ToolstripButtonWithCloseButton)
@@ -449,7 +449,7 @@ Partial Public Class DocumentsTabPanel
             If IsDropping Then
                 IsDropping = False
                 If DragTargetTbn IsNot Nothing Then
-                    ' 先移走拖动的标签：向右拖时目标的序号减一，拖动的标签就落在它之后
+                    ' Remove the dragged tab first: dragging right, the target's index drops by one, so the dragged tab lands after it
                     Dim TargetIndex As Integer = DocsPanels.Items.IndexOf(DragTargetTbn)
                     DocsPanels.Items.Remove(DragTbn)
                     DocsPanels.Items.Insert(TargetIndex, DragTbn)
@@ -479,7 +479,7 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' ShowThum：鼠标移到标签上时，ImgToolTips1 显示图纸的缩略图和按 PathTips 的提示。
+    ''' ShowThum: when the mouse moves onto a tab, ImgToolTips1 shows the drawing's thumbnail and the tip by PathTips.
     ''' </summary>
     Private Sub Tab_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
         If Not IsShowThum Then Exit Sub
@@ -515,7 +515,7 @@ Partial Public Class DocumentsTabPanel
         If ThumTip <> "" Then TextRenderer.DrawText(e.Graphics, ThumTip, Font, New Point(4, TipTop), Color.Black)
     End Sub
     ''' <summary>
-    ''' 运行 MagicHook 快捷键：把它的命令发送到当前图纸的命令行（末尾没有空格或换行时补一个回车）。
+    ''' Runs a MagicHook shortcut: sends its command to the current drawing's command line (adding a return when it does not end in a space or line break).
     ''' </summary>
     Friend Sub HandleMagicHook(ByVal MchookStr As MagicHookStr)
         Dim Doc As Document = Core.Application.DocumentManager.MdiActiveDocument
@@ -525,12 +525,13 @@ Partial Public Class DocumentsTabPanel
         Doc.SendStringToExecute(Cmd, True, False, True)
     End Sub
     ''' <summary>
-    ''' 标签比标签栏宽时滚动：Panel2（装着 DocsPanels）在 Panel1 中左移，Panel2Left 为目标位置，Panel2Scroll 逐步移过去。
+    ''' Scrolls when the tabs are wider than the strip: Panel2 (holding DocsPanels) moves left in Panel1, Panel2Left is the target position and Panel2Scroll moves it there step by step.
     ''' </summary>
     Private Sub ScrollTo(ByVal Left As Integer)
         Panel2Left = Math.Min(0, Math.Max(Panel1.Width - Panel2.Width, Left))
         If Panel2Scroll Is Nothing Then
-            Panel2Scroll = New System.Windows.Forms.Timer With {.Interval = 15}
+            Panel2Scroll = New System.Windows.Forms.Timer
+            Panel2Scroll.Interval = 15
             AddHandler Panel2Scroll.Tick, AddressOf Panel2Scroll_Tick
         End If
         Panel2Scroll.Start()
@@ -552,7 +553,7 @@ Partial Public Class DocumentsTabPanel
     Friend Sub Panel2Scroll2Last()
         ScrollTo(Panel1.Width - Panel2.Width)
     End Sub
-    ''' <summary>当前图纸的标签不在可见范围内时滚动到刚好看得见它。</summary>
+    ''' <summary>When the current drawing's tab is out of view, scrolls just far enough to see it.</summary>
     Friend Sub Panel2Scroll2Cur()
         If ActiveTbn1 Is Nothing OrElse Not ActiveTbn1.Available Then Exit Sub
         Dim CurBounds As Rectangle = ActiveTbn1.Bounds
@@ -563,13 +564,13 @@ Partial Public Class DocumentsTabPanel
         End If
     End Sub
 
-    ' ---------------- 标签菜单 Rmenu（右击标签时 WhosParent 为该标签） ----------------
+    ' ---------------- The tab menu Rmenu (WhosParent is the right-clicked tab) ----------------
 
     <DllImport("shell32.dll", CharSet:=CharSet.Unicode)> _
     Private Shared Function SHObjectProperties(ByVal hwnd As IntPtr, ByVal shopObjectType As Integer, ByVal pszObjectName As String, ByVal pszPropertyPage As String) As Boolean
     End Function
 
-    ''' <summary>菜单所作用的标签：右击的标签已被选中时为所有选中的标签，否则只是它。</summary>
+    ''' <summary>The tabs the menu acts on: all chosen tabs when the right-clicked tab is chosen, otherwise only it.</summary>
     Private Function Targets() As ToolstripButtonWithCloseButton()
         If Not WhosParent.Chosen Then Return New ToolstripButtonWithCloseButton() {WhosParent}
         Dim ChosenTabs As New List(Of ToolstripButtonWithCloseButton)
@@ -580,7 +581,7 @@ Partial Public Class DocumentsTabPanel
     End Function
 
     ''' <summary>
-    ''' 按右击的标签准备菜单：要有文件才能用的项、锁定/图标显示的勾、备注名、已安装的 AutoCAD、同目录的图纸、可移动磁盘。
+    ''' Prepares the menu for the right-clicked tab: the items that need a file, the lock/icon-only checks, the remark, the installed AutoCADs, the drawings in the same folder, removable drives.
     ''' </summary>
     Private Sub Rmenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Rmenu.Opening
         If WhosParent Is Nothing OrElse WhosParent.IsDisposed Then e.Cancel = True : Exit Sub
@@ -607,7 +608,7 @@ Partial Public Class DocumentsTabPanel
         MoreDwgs.DropDownItems.Clear()
         If HasFile Then
             For Each DwgFile As String In IO.Directory.GetFiles(IO.Path.GetDirectoryName(FileName), "*.dwg")
-                If Not String.Equals(DwgFile, FileName, StringComparison.OrdinalIgnoreCase) Then MoreDwgs.DropDownItems.Add(IO.Path.GetFileName(DwgFile), Nothing, AddressOf FileItem_Click).Tag = DwgFile
+                If UCase(DwgFile) <> UCase(FileName) Then MoreDwgs.DropDownItems.Add(IO.Path.GetFileName(DwgFile), Nothing, AddressOf FileItem_Click).Tag = DwgFile
             Next
         End If
         MoreDwgs.Enabled = MoreDwgs.DropDownItems.Count > 0
@@ -629,7 +630,7 @@ Partial Public Class DocumentsTabPanel
         SendTo(CType(sender, ToolStripItem).Tag)
     End Sub
 
-    ''' <summary>在资源管理器中打开图纸所在的文件夹并选中它。</summary>
+    ''' <summary>Opens the drawing's folder in Explorer and selects the drawing.</summary>
     Private Sub ShowInDirs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowInDirs.Click
         Try
             Shell("Explorer /select,""" & WhosParent.FileName & """")
@@ -644,7 +645,7 @@ Partial Public Class DocumentsTabPanel
         Next
     End Sub
 
-    ''' <summary>另存为：图纸改用新文件名（保存完成后标签显示新名称）。</summary>
+    ''' <summary>Save As: the drawing takes the new file name (once saved, the tab shows the new name).</summary>
     Private Sub SaveMeAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveMeAs.Click
         SaveDwg(WhosParent.Tag.doc, True)
     End Sub
@@ -663,7 +664,7 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' 在图纸旁做一个备份：文件名带上时间（同一秒内再加序号），以后的备份不会覆盖它。
+    ''' Makes a backup beside the drawing: the file name carries the time (plus a number within the same second), so later backups never overwrite it.
     ''' </summary>
     Private Sub MakeBak(ByVal FileName As String)
         Dim Bak As String = IO.Path.Combine(IO.Path.GetDirectoryName(FileName), IO.Path.GetFileNameWithoutExtension(FileName) & "_" & Now.ToString("yyyyMMdd_HHmmss"))
@@ -681,7 +682,7 @@ Partial Public Class DocumentsTabPanel
         Next
     End Sub
 
-    ''' <summary>把图纸文件作为文件复制到系统剪贴板（可在资源管理器中粘贴）。</summary>
+    ''' <summary>Copies the drawing file as a file to the system clipboard (it can be pasted in Explorer).</summary>
     Private Sub CopyToSys_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToSys.Click
         Dim Fs As New System.Collections.Specialized.StringCollection
         For Each Tb As ToolstripButtonWithCloseButton In Targets()
@@ -693,37 +694,42 @@ Partial Public Class DocumentsTabPanel
     End Sub
 
     ''' <summary>
-    ''' 已安装的 AutoCAD：注册表 Software\Autodesk\AutoCAD\R*\ACAD-* 中 AcadLocation 下有 acad.exe 的产品（先本机，后当前用户）。
+    ''' The installed AutoCADs: the products under Software\Autodesk\AutoCAD\R*\ACAD-* in the registry whose AcadLocation holds acad.exe (the machine first, then the current user).
     ''' </summary>
     Private Function FindCADs() As List(Of CADs)
         Dim FoundCADs As New List(Of CADs)
         For Each Root As RegistryKey In New RegistryKey() {Registry.LocalMachine, Registry.CurrentUser}
             Using AcadKey As RegistryKey = Root.OpenSubKey("Software\Autodesk\AutoCAD")
-                If AcadKey Is Nothing Then Continue For
-                For Each Release As String In AcadKey.GetSubKeyNames()
-                    Using RK As RegistryKey = AcadKey.OpenSubKey(Release)
-                        For Each Product As String In RK.GetSubKeyNames()
-                            Using PK As RegistryKey = RK.OpenSubKey(Product)
-                                Dim Loc As String = PK.GetValue("AcadLocation", "")
-                                If Loc = "" Then Continue For
-                                Dim Exe As String = IO.Path.Combine(Loc, "acad.exe")
-                                Dim Found As Boolean = False
-                                For Each Cad As CADs In FoundCADs
-                                    If String.Equals(Cad.Exe, Exe, StringComparison.OrdinalIgnoreCase) Then Found = True
-                                Next
-                                If IO.File.Exists(Exe) AndAlso Not Found Then
-                                    FoundCADs.Add(New CADs With {.Name = PK.GetValue("ProductName", "AutoCAD " & Release), .Exe = Exe})
-                                End If
-                            End Using
-                        Next
-                    End Using
-                Next
+                If AcadKey IsNot Nothing Then
+                    For Each Release As String In AcadKey.GetSubKeyNames()
+                        Using RK As RegistryKey = AcadKey.OpenSubKey(Release)
+                            For Each Product As String In RK.GetSubKeyNames()
+                                Using PK As RegistryKey = RK.OpenSubKey(Product)
+                                    Dim Loc As String = PK.GetValue("AcadLocation", "")
+                                    If Loc <> "" Then
+                                        Dim Exe As String = IO.Path.Combine(Loc, "acad.exe")
+                                        Dim Found As Boolean = False
+                                        For Each Cad As CADs In FoundCADs
+                                            If UCase(Cad.Exe) = UCase(Exe) Then Found = True
+                                        Next
+                                        If IO.File.Exists(Exe) AndAlso Not Found Then
+                                            Dim NewCad As New CADs
+                                            NewCad.Name = PK.GetValue("ProductName", "AutoCAD " & Release)
+                                            NewCad.Exe = Exe
+                                            FoundCADs.Add(NewCad)
+                                        End If
+                                    End If
+                                End Using
+                            Next
+                        End Using
+                    Next
+                End If
             End Using
         Next
         Return FoundCADs
     End Function
 
-    ''' <summary>在另一个 AutoCAD 进程中打开图纸；设置了"在新进程打开前保存"时先保存。</summary>
+    ''' <summary>Opens the drawing in another AutoCAD process; saves it first when SaveOrNotInNewProcess is set.</summary>
     Private Sub OpenInCAD(ByVal Cad As CADs)
         Dim Tb As ToolstripButtonWithCloseButton = WhosParent
         Using Reg As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(AppKeyName)
@@ -746,7 +752,7 @@ Partial Public Class DocumentsTabPanel
         Next
     End Sub
 
-    ''' <summary>锁定、图标显示（再点取消）：锁定的标签没有关闭按钮，不被全部关闭、关闭其它与中键关闭。</summary>
+    ''' <summary>Lock, icon only (a second click undoes them): a locked tab has no close button and is not closed by close all, close others or a middle click.</summary>
     Private Sub LockMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LockMe.Click, OnlyICON.Click
         Dim NewState As Boolean = Not CType(sender, ToolStripMenuItem).Checked
         For Each Tb As ToolstripButtonWithCloseButton In Targets()
@@ -755,7 +761,7 @@ Partial Public Class DocumentsTabPanel
         RefreshTabs()
     End Sub
 
-    ''' <summary>隐藏标签（主菜单"取消隐藏"重新显示）。</summary>
+    ''' <summary>Hides tabs (the main menu's ShowAll shows them again).</summary>
     Private Sub hideMe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles hideMe.Click
         For Each Tb As ToolstripButtonWithCloseButton In Targets()
             Tb.Visible = False
@@ -763,20 +769,23 @@ Partial Public Class DocumentsTabPanel
         RefreshTabs()
     End Sub
 
-    ''' <summary>全选，或选中与右击的图纸同一目录的标签。点击标签取消选择。</summary>
+    ''' <summary>Chooses all tabs, or the tabs in the right-clicked drawing's folder. A click on a tab clears the choice.</summary>
     Private Sub Choose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ChooseAll.Click, ChooseChain.Click
         Dim Dir As String = IO.Path.GetDirectoryName(WhosParent.FileName)
         For Each Tb As ToolstripButtonWithCloseButton In Tabs()
-            Tb.Chosen = sender Is ChooseAll OrElse String.Equals(IO.Path.GetDirectoryName(Tb.FileName), Dir, StringComparison.OrdinalIgnoreCase)
+            Tb.Chosen = sender Is ChooseAll OrElse UCase(IO.Path.GetDirectoryName(Tb.FileName)) = UCase(Dir)
         Next
         DocsPanels.Invalidate()
     End Sub
 
-    ''' <summary>备注名（留空为清除，取消则不变）；保存备注名时按文件记在注册表 Remarks 下，再次打开该文件时显示。</summary>
+    ''' <summary>The remark (an empty one clears it, Cancel leaves it); when remarks are saved it is kept per file under Remarks in the registry and shown when the file is opened again.</summary>
     Private Sub SetRemark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetRemark.Click
         Dim Tb As ToolstripButtonWithCloseButton = WhosParent
         Using AskRemark As New CeDialog("设置备注名", New Size(300, 110), "备注名（留空则显示文件名）：")
-            Dim RemarkBox As New TextBox With {.Text = Tb.Remark, .Location = New Point(12, 36), .Width = 276}
+            Dim RemarkBox As New TextBox
+            RemarkBox.Text = Tb.Remark
+            RemarkBox.Location = New Point(12, 36)
+            RemarkBox.Width = 276
             AskRemark.Controls.Add(RemarkBox)
             AskRemark.CeButton1.DialogResult = Windows.Forms.DialogResult.OK
             If AskRemark.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
@@ -796,7 +805,7 @@ Partial Public Class DocumentsTabPanel
         End Using
     End Function
 
-    ''' <summary>发送到可移动磁盘的根目录。</summary>
+    ''' <summary>Sends to the root folder of a removable drive.</summary>
     Private Sub SendTo(ByVal Root As String)
         Try
             For Each Tb As ToolstripButtonWithCloseButton In Targets()
@@ -807,7 +816,7 @@ Partial Public Class DocumentsTabPanel
         End Try
     End Sub
 
-    ''' <summary>关闭其它未锁定的图纸（像 AutoCAD 关闭图纸那样）。</summary>
+    ''' <summary>Closes the other unlocked drawings (as AutoCAD closes a drawing).</summary>
     Private Sub CloseOthers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseOthers.Click
         Dim Keep() As ToolstripButtonWithCloseButton = Targets()
         For Each Tb As ToolstripButtonWithCloseButton In Tabs()
@@ -815,7 +824,7 @@ Partial Public Class DocumentsTabPanel
         Next
     End Sub
 
-    ''' <summary>Windows 的文件属性对话框（shell32）。</summary>
+    ''' <summary>The Windows file properties dialog (shell32).</summary>
     Private Sub ShowSysPro_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowSysPro.Click
         Try
             ' SHOP_FILEPATH

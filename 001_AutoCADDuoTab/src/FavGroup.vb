@@ -4,13 +4,13 @@ Imports Autodesk.AutoCAD.Geometry
 Imports Acad = Autodesk.AutoCAD.ApplicationServices.Application
 
 ''' <summary>
-''' 收藏夹：收藏的图纸，保存在注册表中（本插件项下的 FavGroup 子项，值名为序号）。
+''' Favourites: the favourite drawings, kept in the registry (the FavGroup subkey of this add-in's key, the value names are numbers).
 ''' </summary>
 Public Class FavGroup
     Public Files As New List(Of String)
     Public Sub New()
         Using RegKey As Microsoft.Win32.RegistryKey = Key()
-            ' 按序号排列，序号相同的保持原来的先后
+            ' Sorted by number; equal numbers keep their original order
             Dim ValueNames As New List(Of String)
             For Each ValueName As String In RegKey.GetValueNames()
                 Dim Index As Integer = ValueNames.Count
@@ -25,11 +25,11 @@ Public Class FavGroup
         End Using
     End Sub
     ''' <summary>
-    ''' 已收藏的不再添加；添加后收藏夹按钮闪一下。
+    ''' A favourite already there is not added again; after adding, the favourites button flashes.
     ''' </summary>
     Public Sub Add(ByVal FileName As String)
         For Each FavFile As String In Files
-            If String.Equals(FavFile, FileName, StringComparison.OrdinalIgnoreCase) Then Exit Sub
+            If UCase(FavFile) = UCase(FileName) Then Exit Sub
         Next
         Files.Add(FileName)
         Save()
@@ -37,7 +37,7 @@ Public Class FavGroup
     End Sub
     Public Sub Remove(ByVal FileName As String)
         For i As Integer = Files.Count - 1 To 0 Step -1
-            If String.Equals(Files(i), FileName, StringComparison.OrdinalIgnoreCase) Then Files.RemoveAt(i)
+            If UCase(Files(i)) = UCase(FileName) Then Files.RemoveAt(i)
         Next
         Save()
     End Sub
@@ -57,13 +57,13 @@ Public Class FavGroup
 End Class
 
 ''' <summary>
-''' 同步滚动中的图纸及其基准点（未指定的为原点）：当前图纸的视图移动或缩放时，其它打开的图纸随之移动、缩放，
-''' 各自的基准点对齐当前图纸的基准点。
+''' The drawings in synchronised scrolling and their base points (the origin where none is set): when the current drawing's view moves or zooms, the other open drawings move and zoom with it,
+''' each one's base point aligned with the current drawing's base point.
 ''' </summary>
 Public Class SynDocs
     Inherits Dictionary(Of Document, Point3d)
     ''' <summary>
-    ''' 上次看到的当前图纸及其视图（VIEWCTR、VIEWSIZE）；LastSize 设为 NaN 则下次按当前视图重新对齐。
+    ''' The current drawing last seen and its view (VIEWCTR, VIEWSIZE); LastSize set to NaN realigns by the current view next time.
     ''' </summary>
     Friend Last As Document, LastCenter As Point3d, LastSize As Double
 
@@ -74,7 +74,7 @@ Public Class SynDocs
     End Function
 
     ''' <summary>
-    ''' SynTimer 每次调用。刚切换到的图纸只记下它的视图，不带动其它图纸。
+    ''' Called on each SynTimer tick. A drawing just switched to only has its view noted and does not move the other drawings.
     ''' </summary>
     Public Sub Follow()
         Dim Doc As Document = Acad.DocumentManager.MdiActiveDocument
@@ -89,15 +89,16 @@ Public Class SynDocs
         If Not Moved Then Exit Sub
         Dim MyBasePoint As Point3d = BasePoint(Doc)
         For Each acDoc As Document In Acad.DocumentManager
-            If acDoc Is Doc Then Continue For
-            Dim DocPoint As Point3d = BasePoint(acDoc)
-            Using acView As ViewTableRecord = acDoc.Editor.GetCurrentView()
-                ' 保持该图纸窗口的宽高比
-                acView.Width = ViewSize * acView.Width / acView.Height
-                acView.Height = ViewSize
-                acView.CenterPoint = New Point2d(ViewCenter.X - MyBasePoint.X + DocPoint.X, ViewCenter.Y - MyBasePoint.Y + DocPoint.Y)
-                acDoc.Editor.SetCurrentView(acView)
-            End Using
+            If acDoc IsNot Doc Then
+                Dim DocPoint As Point3d = BasePoint(acDoc)
+                Using acView As ViewTableRecord = acDoc.Editor.GetCurrentView()
+                    ' Keep that drawing window's aspect ratio
+                    acView.Width = ViewSize * acView.Width / acView.Height
+                    acView.Height = ViewSize
+                    acView.CenterPoint = New Point2d(ViewCenter.X - MyBasePoint.X + DocPoint.X, ViewCenter.Y - MyBasePoint.Y + DocPoint.Y)
+                    acDoc.Editor.SetCurrentView(acView)
+                End Using
+            End If
         Next
     End Sub
 End Class

@@ -1,8 +1,8 @@
 ''' <summary>
-''' 重新初始化 DuoTab 的设置：删除本插件注册表项下的选项值，只留加载所需的 LOADER、MANAGED、LOADCTRLS、
-''' DESCRIPTION（DuoTab.Initialize 所写）、显示方式 BASEST（更改它要重启 AutoCAD）与浮动菜单的开关 UseMM，颜色回到 "0,0,0,50"，
-''' 主题回到预设；子项（加载配置、收藏、批量打印、浮动菜单等）不动。也可以取消。
-''' AboutTab.ReIniApp_Click 先禁用了标签栏，关闭时（确定或取消）把它交还。
+''' Re-initialises DuoTab's settings: deletes the option values under this add-in's registry key, keeping only LOADER, MANAGED, LOADCTRLS,
+''' DESCRIPTION (written by DuoTab.Initialize) needed for loading, the display mode BASEST (changing it needs an AutoCAD restart) and the mouse menu switch UseMM; the colour goes back to "0,0,0,50",
+''' the theme to the preset; the subkeys (profiles, favourites, batch plot, mouse menu and so on) are left alone. It can also be cancelled.
+''' AboutTab.ReIniApp_Click disabled the strip first; closing (OK or Cancel) hands it back.
 ''' </summary>
 Public Class IniApp : Inherits CeDialog
     Shared ReadOnly Kept As String() = {"LOADER", "MANAGED", "LOADCTRLS", "DESCRIPTION", "BASEST", "UseMM"}
@@ -28,7 +28,7 @@ Public Class IniApp : Inherits CeDialog
 
     Private Shared Function IsKept(ByVal ValueName As String) As Boolean
         For Each KeptName As String In Kept
-            If String.Equals(KeptName, ValueName, StringComparison.OrdinalIgnoreCase) Then Return True
+            If UCase(KeptName) = UCase(ValueName) Then Return True
         Next
         Return False
     End Function
@@ -43,7 +43,7 @@ Public Class IniApp : Inherits CeDialog
         Com.TP.MenuBa.Enabled = True
         Com.TP.ExtraCMD.Enabled = True
         Com.TP.RefreshTabs()
-        ' Mono 在模态的 AboutTab 被 Dispose（ReIniApp_Click）后不再启用它所禁用的窗口（.NET 会启用）
+        ' Mono does not re-enable the windows the modal AboutTab disabled once it is disposed (ReIniApp_Click); .NET does
         For Each OpenForm As Form In Application.OpenForms
             OpenForm.Enabled = True
         Next
@@ -51,11 +51,11 @@ Public Class IniApp : Inherits CeDialog
 End Class
 
 ''' <summary>
-''' DuoTab 的小对话框（ProFileSet、IniApp、GetName、LocalWorkSet）：固定边框、居中，左上是提示，右下是"确定"（CeButton1）和"取消"（CeButton2）。
+''' DuoTab's small dialogs (ProFileSet, IniApp, GetName, LocalWorkSet): fixed border, centred, the prompt at top left, OK (CeButton1) and Cancel (CeButton2) at bottom right.
 ''' </summary>
 Public Class CeDialog : Inherits Form
-    Friend WithEvents CeButton1 As New CeButton With {.Text = "确定", .Size = New Size(75, 26)}
-    Friend WithEvents CeButton2 As New CeButton With {.Text = "取消", .Size = New Size(75, 26), .DialogResult = Windows.Forms.DialogResult.Cancel}
+    Friend WithEvents CeButton1 As New CeButton
+    Friend WithEvents CeButton2 As New CeButton
 
     Public Sub New(ByVal Title As String, ByVal Size As Size, ByVal Prompt As String)
         Me.Text = Title
@@ -68,11 +68,20 @@ Public Class CeDialog : Inherits Form
         Me.ShowInTaskbar = False
         Me.StartPosition = FormStartPosition.CenterScreen
         Me.ClientSize = Size
+        CeButton1.Text = "确定"
+        CeButton1.Size = New Size(75, 26)
         CeButton1.Location = New Point(Size.Width - 168, Size.Height - 38)
+        CeButton2.Text = "取消"
+        CeButton2.Size = New Size(75, 26)
+        CeButton2.DialogResult = Windows.Forms.DialogResult.Cancel
         CeButton2.Location = New Point(Size.Width - 87, Size.Height - 38)
         Me.AcceptButton = CeButton1
         Me.CancelButton = CeButton2
-        Me.Controls.AddRange(New Control() {New Label With {.Text = Prompt, .Location = New Point(10, 12), .AutoSize = True}, CeButton1, CeButton2})
+        Dim PromptLabel As New Label
+        PromptLabel.Text = Prompt
+        PromptLabel.Location = New Point(10, 12)
+        PromptLabel.AutoSize = True
+        Me.Controls.AddRange(New Control() {PromptLabel, CeButton1, CeButton2})
     End Sub
 
     ''' <summary>The focus goes to the first control added after the buttons (the dialog's own box).</summary>

@@ -1,20 +1,20 @@
 Imports Autodesk.AutoCAD.ApplicationServices
 ''' <summary>
-''' DocsPanels 中的一个图纸标签，Tag 为 DocTag（其 doc 为所对应的 Document）。
-''' 标签自己画：主题图片（左、中、右，当前图纸用第二套）、文件图标、DWG 版本、标签文字、锁、关闭按钮。
+''' A drawing tab in DocsPanels; Tag is a DocTag (whose doc is the matching Document).
+''' The tab paints itself: theme pictures (left, middle, right; the second set for the current drawing), file icon, DWG version, label text, lock, close button.
 ''' </summary>
 Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     Public ActiveDoc As Boolean
     Public Locked As Boolean
-    ''' <summary>只显示图标（标签菜单"图标显示"）。</summary>
+    ''' <summary>Shows the icon only (the tab menu's OnlyICON).</summary>
     Public OnlyIcon As Boolean
-    ''' <summary>被"选择"选中：保存、关闭等菜单项作用于所有选中的标签。</summary>
+    ''' <summary>Chosen through the choose items: save, close and the other menu items act on all chosen tabs.</summary>
     Public Chosen As Boolean
-    ''' <summary>备注名，不为空时代替文件名显示。</summary>
+    ''' <summary>The remark, shown instead of the file name when not empty.</summary>
     Public Remark As String = ""
-    ''' <summary>图纸的完整文件名（新图为 DrawingN.dwg），Refit 时更新；关闭事件按它找到标签。</summary>
+    ''' <summary>The drawing's full file name (DrawingN.dwg for a new drawing), updated by Refit; the close event finds the tab by it.</summary>
     Friend FileName As String = ""
-    ''' <summary>ShowVer 时文件的 DWG 版本（文件前六个字节经 Com.ConvertVersion），否则为空。</summary>
+    ''' <summary>With ShowVer, the file's DWG version (its first six bytes through Com.ConvertVersion), otherwise empty.</summary>
     Friend Ver As String = ""
     Dim ParentPanel As DocumentsTabPanel
     Dim IconKey As String = ""
@@ -22,21 +22,22 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     Shared VerFont As New Font("Arial", 6.75!)
 
     Public Sub New(ByVal Doc As Document, ByVal Panel As DocumentsTabPanel)
-        Tag = New DocTag With {.doc = Doc}
+        Tag = New DocTag
+        Tag.doc = Doc
         ParentPanel = Panel
         AutoSize = False
         AutoToolTip = False
         Margin = New Padding(0, 0, 1, 0)
     End Sub
 
-    ''' <summary>关闭按钮的位置（标签内的坐标）。</summary>
+    ''' <summary>The close button's place (in the tab's coordinates).</summary>
     Friend ReadOnly Property CloseRect As Rectangle
         Get
             Return New Rectangle(Width - 19, (Height - 16) \ 2, 16, 16)
         End Get
     End Property
 
-    ''' <summary>显示关闭按钮：设置了总是显示，或鼠标在标签上；锁定的标签没有关闭按钮。</summary>
+    ''' <summary>Shows the close button: when set to always show, or when the mouse is on the tab; a locked tab has no close button.</summary>
     Friend ReadOnly Property ShowClose As Boolean
         Get
             Return Not Locked AndAlso (ParentPanel.ShowCloseButton OrElse Hover)
@@ -44,7 +45,7 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     End Property
 
     ''' <summary>
-    ''' 按 TP 的设置重新算出标签文字、版本、图标、提示和宽度。
+    ''' Works out the label text, version, icon, tip and width again from TP's settings.
     ''' </summary>
     Friend Sub Refit()
         Dim Doc As Document = CType(Tag, DocTag).doc
@@ -79,7 +80,7 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
         Dim Lab As String = IO.Path.GetFileName(FileName)
         If ParentPanel.HideExtension Then Lab = IO.Path.GetFileNameWithoutExtension(FileName)
         If Remark <> "" Then Lab = Remark
-        ' 长标签处理：截到最大标签宽度（像素），未设置宽度时截到平均宽度（除去图标与版本所占的宽度）
+        ' Long labels: cut to the maximum tab width (pixels), or without one to the average width (less the width of the icon and version)
         If ParentPanel.ShortLab Then
             Dim Max As Integer = If(ParentPanel.ShortLabLength, ParentPanel.MaxLabLength, Math.Max(40, ParentPanel.Averagewidth + 6 - TextX))
             If TextRenderer.MeasureText(Lab, Font).Width > Max Then
@@ -97,7 +98,7 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
             Case PathTipsEnum.FileNameAlways
                 ToolTipText = IO.Path.GetFileName(FileName)
             Case PathTipsEnum.FileNameAuto
-                ' 只在标签上看不全文件名时提示
+                ' A tip only when the tab does not show the whole file name
                 ToolTipText = If(OnlyIcon OrElse Lab <> IO.Path.GetFileName(FileName), IO.Path.GetFileName(FileName), "")
             Case Else
                 ToolTipText = ""
@@ -107,7 +108,7 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
         Size = New Size(PosX + 22, 22)
     End Sub
 
-    ''' <summary>鼠标在标签上。</summary>
+    ''' <summary>The mouse is on the tab.</summary>
     Friend Hover As Boolean
     Protected Overrides Sub OnMouseEnter(ByVal e As EventArgs)
         Hover = True
@@ -123,7 +124,7 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         Dim G As Graphics = e.Graphics
         Dim TabWidth As Integer = Width, TabHeight As Integer = Height
-        ' 主题图片：左、中（拉伸）、右
+        ' Theme pictures: left, middle (stretched), right
         Dim Bm() As Bitmap = ParentPanel.ThemeBm
         If Bm IsNot Nothing Then
             Dim BmIndex As Integer = If(ActiveDoc, 3, 0)
@@ -155,13 +156,13 @@ Public Class ToolstripButtonWithCloseButton : Inherits ToolStripButton
 
         Dim CloseArea As Rectangle = CloseRect
         If Locked Then
-            ' 锁：锁身与锁梁
+            ' Lock: body and shackle
             Using Pn As New Pen(Fc)
                 G.DrawArc(Pn, CloseArea.X + 5, CloseArea.Y + 2, 6, 8, 180, 180)
                 G.FillRectangle(New SolidBrush(Fc), CloseArea.X + 3, CloseArea.Y + 7, 10, 7)
             End Using
         ElseIf ShowClose Then
-            ' 关闭按钮：平时、鼠标在上、按下
+            ' Close button: normal, mouse over, pressed
             Dim MousePt As Point = Point.Empty
             If Owner IsNot Nothing Then MousePt = Owner.PointToClient(Control.MousePosition) - New Size(Bounds.Location)
             Dim CloseState As Integer = If(CloseArea.Contains(MousePt), If(Control.MouseButtons = MouseButtons.Left, 2, 1), 0)
@@ -182,11 +183,11 @@ Public Enum PathTipsEnum
 End Enum
 
 ''' <summary>
-''' 已安装的一个 AutoCAD（注册表中带 AcadLocation 的产品项）。
+''' One installed AutoCAD (a product key with AcadLocation in the registry).
 ''' </summary>
 Public Class CADs
-    ''' <summary>产品名（ProductName，没有时为版本项名）。</summary>
+    ''' <summary>The product name (ProductName, or the release key's name without it).</summary>
     Public Name As String
-    ''' <summary>acad.exe 的完整路径。</summary>
+    ''' <summary>The full path of acad.exe.</summary>
     Public Exe As String
 End Class

@@ -1,6 +1,6 @@
 Namespace PureSpace
     ''' <summary>
-    ''' 基础模式：把标签栏放进 AutoCAD 主窗口（user32）。
+    ''' Docked mode: puts the strip into AutoCAD's main window (user32).
     ''' </summary>
     Public Module Common
         Public Delegate Function CallProc(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
@@ -19,21 +19,21 @@ Namespace PureSpace
         <System.Runtime.InteropServices.DllImport("user32.dll")> Public Function MoveWindow(ByVal hWnd As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Boolean) As Boolean
         End Function
         ''' <summary>
-        ''' 与 GestureClass.Api.SetWindowLong 相同，但新窗口过程是本模块的 CallProc（DrawCode 使用的类型）。
+        ''' The same as GestureClass.Api.SetWindowLong, but the new window procedure is this module's CallProc (the type DrawCode uses).
         ''' </summary>
         <System.Runtime.InteropServices.DllImport("user32.dll")> Public Function SetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As Integer
         End Function
         Private Const GWL_WNDPROC As Integer = -4, WM_SIZE As Integer = &H5, SIZE_MINIMIZED As Integer = 1
 
         ''' <summary>
-        ''' 主窗口及其窗口过程；委托放在字段中，避免在原生窗口仍调用时被回收。
+        ''' The main window and its window procedure; the delegates are kept in fields so they are not collected while the native window still calls them.
         ''' </summary>
         Private Frame, Frame_OldP As IntPtr
         Private Frame_CallWProc As CallProc
 
         ''' <summary>
-        ''' 把 Com.PureN 放进主窗口，从图纸区（MDI 客户区）的顶部（IsBaseLoc = 0）或底部让出它的高度；
-        ''' 子类化图纸区，没有打开的图纸时由 DrawCode.AlipayWndProc 绘图；子类化主窗口，使标签栏随窗口改变大小。
+        ''' Puts Com.PureN into the main window, taking its height from the top (IsBaseLoc = 0) or bottom of the drawing area (the MDI client);
+        ''' subclasses the drawing area, painted by DrawCode.AlipayWndProc when no drawing is open; subclasses the main window so the strip resizes with it.
         ''' </summary>
         Public Sub AddPureN()
             Frame = Autodesk.AutoCAD.ApplicationServices.Core.Application.MainWindow.Handle
@@ -53,8 +53,8 @@ Namespace PureSpace
         End Sub
 
         ''' <summary>
-        ''' 主窗口的排布（原窗口过程处理 WM_SIZE 时）把图纸区铺满后，再从中让出标签栏。
-        ''' 最小化时不排布；卸载后不再让出，图纸区在下次排布时恢复原大小。
+        ''' After the main window's layout (the original window procedure handling WM_SIZE) has filled the drawing area, the strip's room is taken from it.
+        ''' No layout when minimised; after uninstalling no room is taken, and the drawing area gets its full size back at the next layout.
         ''' </summary>
         Private Function FrameWndProc(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
             Dim Result As IntPtr = CallWindowProc(Frame_OldP, hWnd, msg, wParam, lParam)

@@ -1,6 +1,6 @@
 ''' <summary>
-''' AutoSweeper：打开图纸前清理其文件夹中与模式相符的文件（如随图纸传播的病毒文件）。
-''' 模式支持 * 与 ?，@me 代表所打开文件的文件名（不含扩展名）。
+''' AutoSweeper: before a drawing opens, clears the files in its folder that match the patterns (such as virus files that travel with drawings).
+''' Patterns support * and ?; @me stands for the opened file's name (without extension).
 ''' </summary>
 Public Class AutoSweeperClass
     Public Enum ASHandleStyle
@@ -14,7 +14,7 @@ Public Class AutoSweeperClass
     End Function
 
     ''' <summary>
-    ''' AboutTab 保存的模式列表（多字符串值 AutoSweeper），没有时为空。
+    ''' The pattern list AboutTab stores (the multi-string value AutoSweeper), empty when there is none.
     ''' </summary>
     Public Shared Function GetASFile() As String()
         Dim Reg As Microsoft.Win32.RegistryKey = AppKey()
@@ -36,8 +36,8 @@ Public Class AutoSweeperClass
     End Function
 
     ''' <summary>
-    ''' Path 为文件夹或所打开文件的路径。按 Com.ASHStyle 处理文件夹中相符的文件，
-    ''' 返回 (0) 已处理的文件、(1) 无法处理的文件，每个文件一行。
+    ''' Path is a folder or the path of the opened file. Handles the matching files in the folder by Com.ASHStyle and
+    ''' returns (0) the files handled, (1) the files that could not be handled, one file a line.
     ''' </summary>
     Public Shared Function FindFileAndTryDel(ByVal Path As String, ByVal Patterns As String()) As String()
         Dim Done As String = "", Failed As String = ""
@@ -48,28 +48,28 @@ Public Class AutoSweeperClass
         End If
         If Folder = "" OrElse Not IO.Directory.Exists(Folder) Then Return New String() {"", ""}
         For Each Pattern As String In Patterns
-            If Pattern.Contains("@me") Then
-                If Me1 Is Nothing Then Continue For
-                Pattern = Pattern.Replace("@me", Me1)
+            If Not Pattern.Contains("@me") OrElse Me1 IsNot Nothing Then
+                If Pattern.Contains("@me") Then Pattern = Pattern.Replace("@me", Me1)
+                Dim Rx As New System.Text.RegularExpressions.Regex("^" & System.Text.RegularExpressions.Regex.Escape(Pattern).Replace("\*", ".*").Replace("\?", ".") & "$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                For Each FileName As String In IO.Directory.GetFiles(Folder)
+                    If Rx.IsMatch(IO.Path.GetFileName(FileName)) Then
+                        Try
+                            IO.File.SetAttributes(FileName, IO.FileAttributes.Normal)
+                            Select Case Com.ASHStyle
+                                Case ASHandleStyle.RecycleBin
+                                    FileIO.FileSystem.DeleteFile(FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                                Case ASHandleStyle.Rename
+                                    IO.File.Move(FileName, FileName & "!")
+                                Case Else
+                                    IO.File.Delete(FileName)
+                            End Select
+                            Done &= FileName & vbLf
+                        Catch ex As Exception
+                            Failed &= FileName & vbLf
+                        End Try
+                    End If
+                Next
             End If
-            Dim Rx As New System.Text.RegularExpressions.Regex("^" & System.Text.RegularExpressions.Regex.Escape(Pattern).Replace("\*", ".*").Replace("\?", ".") & "$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            For Each FileName As String In IO.Directory.GetFiles(Folder)
-                If Not Rx.IsMatch(IO.Path.GetFileName(FileName)) Then Continue For
-                Try
-                    IO.File.SetAttributes(FileName, IO.FileAttributes.Normal)
-                    Select Case Com.ASHStyle
-                        Case ASHandleStyle.RecycleBin
-                            FileIO.FileSystem.DeleteFile(FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
-                        Case ASHandleStyle.Rename
-                            IO.File.Move(FileName, FileName & "!")
-                        Case Else
-                            IO.File.Delete(FileName)
-                    End Select
-                    Done &= FileName & vbLf
-                Catch ex As Exception
-                    Failed &= FileName & vbLf
-                End Try
-            Next
         Next
         Return New String() {Done, Failed}
     End Function

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Lisp批处理窗口（未实现，仅为 Com.BatchW 的类型）。
+''' The Lisp batch window (not built, only the type of Com.BatchW).
 ''' </summary>
 Public Class BatchWindow : Inherits Form
 End Class

@@ -1,6 +1,6 @@
 ''' <summary>
-''' 剪贴板历史中的一项：快照图像或文字（过长时以省略号结尾）。双击时按 DbMode 放回系统剪贴板，
-''' 图元数据在 DbMode 为 1 时再发送粘贴命令。
+''' An entry in the clipboard history: a snapshot image or text (ending in an ellipsis when too long). A double-click puts it back on the system clipboard,
+''' and for drawing data with DbMode 1 then sends the paste command.
 ''' </summary>
 Public Class ClipLabel : Inherits Button
     Public ClipS As ClipBoardContent.ClipStyle
@@ -19,7 +19,7 @@ Public Class ClipLabel : Inherits Button
         End If
     End Sub
     ''' <summary>
-    ''' 捕捉时复制各格式的数据，剪贴板之后再变化也不影响这一项。
+    ''' Copies the data of each format when captured, so later clipboard changes do not affect this entry.
     ''' </summary>
     Public Property ClipData As DataObject
         Get
@@ -40,7 +40,7 @@ Public Class ClipLabel : Inherits Button
     End Property
     Protected Overrides Sub OnDoubleClick(ByVal e As System.EventArgs)
         MyBase.OnDoubleClick(e)
-        ' 面板自己放入的内容不再被捕捉。
+        ' What the palette puts there itself is not captured again.
         ClipApi.GetClipBoard = False
         If Not Data Is Nothing Then
             Clipboard.SetDataObject(Data, True)

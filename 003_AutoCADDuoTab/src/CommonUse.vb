@@ -1,22 +1,22 @@
 ''' <summary>
-''' 剪贴板面板的共享状态。
+''' The clipboard palette's shared state.
 ''' </summary>
 Module CommonUse
     Public ClipBoardPanel As Autodesk.AutoCAD.Windows.PaletteSet
     Public ClipBoardC As ClipBoardContent
-    ''' <summary>剪贴板列表的高度（注册表 ClipBoardHeight）。</summary>
+    ''' <summary>The clipboard list's height (registry ClipBoardHeight).</summary>
     Public ClipBoardHeight As Integer
-    ''' <summary>最后一个图纸关闭前面板是否可见。</summary>
+    ''' <summary>Whether the palette was visible before the last drawing closed.</summary>
     Public PreVi As Boolean
-    ''' <summary>双击动作：1 发送粘贴命令，0 复制到系统剪贴板（注册表 DBMODE）。</summary>
+    ''' <summary>Double-click action: 1 sends the paste command, 0 copies to the system clipboard (registry DBMODE).</summary>
     Public DbMode As Integer = 1
-    ''' <summary>1 捕捉所有数据，0 仅捕捉 AutoCAD 图元（注册表 AllClip）。</summary>
+    ''' <summary>1 captures all data, 0 only AutoCAD entities (registry AllClip).</summary>
     Public AllClip As Integer = 0
-    ''' <summary>选择集模式：0 重载，1 叠加（注册表 SelSty）。</summary>
+    ''' <summary>Selection set mode: 0 replace, 1 add (registry SelSty).</summary>
     Public SelSty As Integer = 0
-    ''' <summary>1 仅面板可见时捕捉，0 总是捕捉（仅本次运行）。</summary>
+    ''' <summary>1 captures only while the palette is visible, 0 always (this session only).</summary>
     Public OneEyeMode As Integer = 0
-    ''' <summary>AutoCAD 放入剪贴板的图元数据格式名，随版本而定（R20 为 AutoCAD.r20）。</summary>
+    ''' <summary>The format name of the drawing data AutoCAD puts on the clipboard, by version (AutoCAD.r20 for R20).</summary>
     Public ReadOnly Property Fs As String
         Get
             Return "AutoCAD.r" & Autodesk.AutoCAD.ApplicationServices.Core.Application.Version.Major

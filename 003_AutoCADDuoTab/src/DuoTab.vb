@@ -98,7 +98,7 @@ Partial Public Class DuoTab
         DM.CopyTo(doco, 0)
         '记录集合中的图纸
         Com.TP = New DocumentsTabPanel
-        ' 彩蛋已发现（EGG）：显示工作组通信菜单并开始收听局域网消息
+        ' The egg already found (EGG): show the work group menu and start listening for local messages
         If Global.AutoCAD_DuoTab.UDP.EggOn() Then
             Com.TP.ToolStripSeparator6.Visible = True
             Com.TP.LocalMsg.Visible = True
@@ -168,7 +168,7 @@ Partial Public Class DuoTab
             End If
         End If
 
-        ' 快捷键：键盘钩子（user32）；鼠标手势：子类化每个图纸窗口（标签栏上的滚轮也由它处理）
+        ' Hotkeys: the keyboard hook (user32); mouse gestures: each drawing window subclassed (it also handles the wheel over the strip)
         If HL.GetValue("USEHOTKEY", 0) = 1 Then
             Com.UseHotKey = True
             Try
@@ -246,7 +246,7 @@ Partial Public Class DuoTab
 
     Private Sub DocActive(ByVal sender As Object, ByVal e As Autodesk.AutoCAD.ApplicationServices.DocumentCollectionEventArgs)
         Com.TP.ChangeDocs(e.Document)
-        ' 别的程序换掉了窗口过程时重新挂上手势
+        ' Hook the gestures again when another program has replaced the window procedure
         Try
             GestureClass.ChageGesture(e.Document.Window.Handle)
         Catch ex As Exception
@@ -254,7 +254,7 @@ Partial Public Class DuoTab
     End Sub
 
     ''' <summary>
-    ''' GestureClass 调用 user32，失败（如其它平台）时跳过，启动照常进行。
+    ''' GestureClass calls user32; when that fails (on other platforms, say) it is skipped and the start goes on as usual.
     ''' </summary>
     Private Sub AddGestureTo(ByVal Doc As Document)
         Try
@@ -479,7 +479,7 @@ Partial Public Class DuoTab
         UDP()
     End Sub
     ''' <summary>
-    ''' 命令 setsynpoint：指定当前图纸的同步滚动基准点。
+    ''' Command setsynpoint: sets the current drawing's base point for synchronised scrolling.
     ''' </summary>
     Public Sub setsynpoint()
         Dim Doc As Document = Acad.DocumentManager.MdiActiveDocument
@@ -487,7 +487,7 @@ Partial Public Class DuoTab
         If Res.Status <> PromptStatus.OK Then Exit Sub
         If Com.TP.SynDocs Is Nothing Then Com.TP.SynDocs = New SynDocs
         Com.TP.SynDocs(Doc) = Res.Value
-        ' 其它图纸按新的基准点对齐到本图纸
+        ' The other drawings align to this one by the new base point
         Com.TP.SynDocs.LastSize = Double.NaN
     End Sub
 End Class

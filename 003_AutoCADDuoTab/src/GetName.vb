@@ -1,5 +1,5 @@
 ''' <summary>
-''' 询问一个未被占用的名称，预填建议的名称。
+''' Asks for a name not yet taken, prefilled with a suggested name.
 ''' </summary>
 Public Class GetName : Inherits CeDialog
     Public SName As String

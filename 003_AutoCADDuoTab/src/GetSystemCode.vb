@@ -1,5 +1,5 @@
 ''' <summary>
-''' 本机的识别码：由计算机名和用户名算出，同一台机器上不变。
+''' This machine's code: worked out from the computer and user names, the same on one machine.
 ''' </summary>
 Module GetSystemCode
     Public Function j() As String

@@ -1,18 +1,35 @@
 ''' <summary>
-''' 局域网消息设置：本机的工作名和端口（存于本插件的注册表项），以及回答了 @LIST 的在线工作站。
-''' CeButton3 向局域网查询在线工作站。
+''' Local message settings: this station's work name and port (kept in this add-in's registry key), and the online stations that answered @LIST.
+''' CeButton3 asks the local network for the online stations.
 ''' </summary>
 Public Class LocalWorkSet : Inherits CeDialog
-    Friend WithEvents CeButton3 As New CeButton With {.Text = "查询在线", .Location = New Point(12, 206), .Size = New Size(80, 26)}
-    Friend NameBox As New CeTextbox With {.Location = New Point(100, 12), .Size = New Size(160, 21)}
-    Friend PortBox As New CeNumericUpDown With {.Location = New Point(100, 42), .Size = New Size(80, 21), .Minimum = 1024, .Maximum = 65535}
-    Friend OnlineList As New CeListBox With {.Location = New Point(12, 96), .Size = New Size(248, 100)}
+    Friend WithEvents CeButton3 As New CeButton
+    Friend NameBox As New CeTextbox
+    Friend PortBox As New CeNumericUpDown
+    Friend OnlineList As New CeListBox
 
     Public Sub New()
         MyBase.New("工作组通信设置", New Size(272, 244), "本机工作名：")
-        Me.Controls.AddRange(New Control() {NameBox,
-            New Label With {.Text = "端口：", .Location = New Point(10, 45), .AutoSize = True}, PortBox,
-            New Label With {.Text = "在线工作站：", .Location = New Point(10, 76), .AutoSize = True}, OnlineList, CeButton3})
+        CeButton3.Text = "查询在线"
+        CeButton3.Location = New Point(12, 206)
+        CeButton3.Size = New Size(80, 26)
+        NameBox.Location = New Point(100, 12)
+        NameBox.Size = New Size(160, 21)
+        PortBox.Location = New Point(100, 42)
+        PortBox.Size = New Size(80, 21)
+        PortBox.Minimum = 1024
+        PortBox.Maximum = 65535
+        OnlineList.Location = New Point(12, 96)
+        OnlineList.Size = New Size(248, 100)
+        Dim PortLabel As New Label
+        PortLabel.Text = "端口："
+        PortLabel.Location = New Point(10, 45)
+        PortLabel.AutoSize = True
+        Dim OnlineLabel As New Label
+        OnlineLabel.Text = "在线工作站："
+        OnlineLabel.Location = New Point(10, 76)
+        OnlineLabel.AutoSize = True
+        Me.Controls.AddRange(New Control() {NameBox, PortLabel, PortBox, OnlineLabel, OnlineList, CeButton3})
         UDP.LoadSet()
         NameBox.Text = UDP.WorkName
         PortBox.Value = UDP.UsePort
@@ -32,7 +49,7 @@ Public Class LocalWorkSet : Inherits CeDialog
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    ''' <summary>向 UsePort 广播 @LIST，回答陆续列在上面。</summary>
+    ''' <summary>Broadcasts @LIST to UsePort; the answers are listed above as they come.</summary>
     Private Sub CeButton3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CeButton3.Click
         UDP.Online.Clear()
         ShowOnline()
@@ -41,7 +58,7 @@ Public Class LocalWorkSet : Inherits CeDialog
         End If
     End Sub
 
-    ''' <summary>关闭后按（新的）设置重新收听。</summary>
+    ''' <summary>After closing, listens again by the (new) settings.</summary>
     Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
         MyBase.OnFormClosed(e)
         UDP.Listen()

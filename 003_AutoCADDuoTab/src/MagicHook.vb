@@ -1,7 +1,7 @@
 ''' <summary>
-''' MagicHook：用户在注册表中定义的快捷键及其要执行的命令。
-''' 保存在插件键下的子键 MagicHook 中：值名是快捷键（修饰键与按键的 Keys 组合值，十进制），
-''' 值是要执行的命令，例如 "393286"（Ctrl+Alt+F）= "ZOOM E"。
+''' MagicHook: shortcuts the user defines in the registry and the commands they run.
+''' Kept in the subkey MagicHook under the add-in's key: the value name is the shortcut (the combined Keys value of the modifiers and key, in decimal),
+''' the value is the command to run, for example "393286" (Ctrl+Alt+F) = "ZOOM E".
 ''' </summary>
 Module MagicHookMod
     Public Structure MagicHookStr
@@ -9,7 +9,7 @@ Module MagicHookMod
     End Structure
 
     ''' <summary>
-    ''' 键盘钩子中调用：找到修饰键加按键 wParam 的快捷键时填写 MchookStr 并返回 True。
+    ''' Called in the keyboard hook: when a shortcut for the modifiers plus the key wParam is found, fills in MchookStr and returns True.
     ''' </summary>
     Public Function CheckMagicHook(ByVal Modifiers As Keys, ByVal wParam As Integer, ByRef MchookStr As MagicHookStr) As Boolean
         Try

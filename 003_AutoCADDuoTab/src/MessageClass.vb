@@ -1,12 +1,12 @@
 ''' <summary>
-''' 一条局域网消息。一行文字："标志|工作名|内容"。
+''' One local message. One line of text: "flag|work name|text".
 ''' </summary>
 Public Class MessageClass
     Public Enum MsgFlags
-        ''' <summary>查询在线（@LIST）</summary>
+        ''' <summary>Asks who is online (@LIST)</summary>
         Online
         Message
-        ''' <summary>对 Online 的回答，内容为空，工作名为回答者</summary>
+        ''' <summary>The answer to Online: empty text, the answerer's work name</summary>
         OnlineBack
     End Enum
     Public Text As String
@@ -18,13 +18,13 @@ Public Class MessageClass
         Me.WorkName = WorkName
     End Sub
     ''' <summary>
-    ''' 工作名中的"|"换成空格；内容是最后一个字段，可以含"|"。
+    ''' A "|" in the work name becomes a space; the text is the last field and may hold "|".
     ''' </summary>
     Public Function CovertToString() As String
         Return Flag.ToString() & "|" & Replace(WorkName & "", "|", " ") & "|" & Text
     End Function
     ''' <summary>
-    ''' 由一行文字还原消息；不合格式的行返回 Nothing。
+    ''' Restores a message from a line of text; a line not in the format returns Nothing.
     ''' </summary>
     Public Shared Function FromString(ByVal Line As String) As MessageClass
         Dim Fields() As String = Line.Split(New Char() {"|"c}, 3)

@@ -3,33 +3,33 @@ Imports Autodesk.AutoCAD.DatabaseServices
 Imports Autodesk.AutoCAD.EditorInput
 Imports Acad = Autodesk.AutoCAD.ApplicationServices.Application
 ''' <summary>
-''' 悬浮菜单的设置与状态（MouseMenuSettting 写入注册表，插件启动时读入）。
-''' 设置由 IniMM 读入，默认值与 MouseMenuSettting 首次使用时写入的相同。
+''' The mouse menu's settings and state (MouseMenuSettting writes them to the registry; they are read when the add-in starts).
+''' IniMM reads the settings; the defaults are those MouseMenuSettting writes when first used.
 ''' </summary>
 Module MouseMenuMod
     Public UseMM As Boolean
     Public MMS As MouseMenuSettting
-    ''' <summary>菜单在光标的哪一角：1 左上，2 右上，3 左下，4 右下（注册表 Loction）。</summary>
+    ''' <summary>The cursor corner the menu is at: 1 top left, 2 top right, 3 bottom left, 4 bottom right (registry Loction).</summary>
     Public MMPos As Short
-    ''' <summary>每行按钮数减一（注册表 RowCount，即下拉框的序号）。</summary>
+    ''' <summary>Buttons per row less one (registry RowCount, the drop-down's index).</summary>
     Public MM_Max As Integer
-    ''' <summary>公共命令：0 位于定义命令之前，1 之后，2 不叠加（注册表 CommonCommand）。</summary>
+    ''' <summary>Common commands: 0 before the defined commands, 1 after, 2 not added (registry CommonCommand).</summary>
     Public MM_CPos As Integer
-    ''' <summary>不透明度 10–100（注册表 Opacity）。</summary>
+    ''' <summary>Opacity 10–100 (registry Opacity).</summary>
     Public MM_Op As Integer
-    ''' <summary>菜单与光标的距离（注册表 Offset）。</summary>
+    ''' <summary>The menu's distance from the cursor (registry Offset).</summary>
     Public MM_Dis As Integer
-    ''' <summary>光标远离时自动隐藏（注册表 AutoLost）。</summary>
+    ''' <summary>Hides itself when the cursor moves away (registry AutoLost).</summary>
     Public MM_Lost As Boolean
-    ''' <summary>已建好的菜单，键为对象类型名、"SoMany" 或 "Other"。</summary>
+    ''' <summary>The menus built so far, keyed by object type name, "SoMany" or "Other".</summary>
     Public MMWindow As New Dictionary(Of String, MouseMenuWindow)
-    ''' <summary>有自己菜单的对象类型（MouseMenu 下不以“对象”结尾的子键）。</summary>
+    ''' <summary>The object types with a menu of their own (the subkeys of MouseMenu not ending in “对象”).</summary>
     Public MM_Keys As New List(Of String)
     Public CurrentMM As MouseMenuWindow
     Public LastPoint As Point
 
     ''' <summary>
-    ''' 插件启动时：读入设置，按 UseMM 挂鼠标钩子，并让已打开与以后打开的图纸在选择集改变时调用 SelectChange。
+    ''' At add-in start: reads the settings, sets the mouse hook by UseMM, and has the drawings open now and later call SelectChange when their selection changes.
     ''' </summary>
     Public Sub IniMM()
         Dim ThisApp As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey(DocumentsTabPanel.AppKeyName)
@@ -52,7 +52,7 @@ Module MouseMenuMod
         End If
         ThisApp.Close()
         If UseMM Then
-            ' 鼠标钩子（user32），不可用时跳过
+            ' The mouse hook (user32), skipped when not available
             Try
                 Com.SetMouseHook()
             Catch ex As Exception
@@ -65,7 +65,7 @@ Module MouseMenuMod
     End Sub
 
     ''' <summary>
-    ''' MouseMenu 下的值 Name；没有 MouseMenu 键时为 DefaultValue。
+    ''' The value Name under MouseMenu; DefaultValue when there is no MouseMenu key.
     ''' </summary>
     Private Function MMValue(ByVal MMKey As Microsoft.Win32.RegistryKey, ByVal Name As String, ByVal DefaultValue As Integer) As Object
         If MMKey Is Nothing Then Return DefaultValue
@@ -77,8 +77,8 @@ Module MouseMenuMod
     End Sub
 
     ''' <summary>
-    ''' 选择集改变时显示所选对象类型的菜单（一种类型且有其菜单：该类型；多种类型："SoMany"；否则："Other"），
-    ''' 无选择时隐藏。Again 为 True 时在上次的位置重新显示（com 中打开悬浮菜单时）。
+    ''' When the selection changes, shows the menu of the selected objects' type (one type with a menu of its own: that type; several types: "SoMany"; otherwise: "Other"),
+    ''' and hides it when nothing is selected. With Again True it shows again at the last place (when com turns the mouse menu on).
     ''' </summary>
     Public Sub SelectChange(ByVal sender As Object, ByVal e As EventArgs, Optional ByVal Again As Boolean = False)
         If Not UseMM Then Exit Sub
@@ -102,15 +102,15 @@ Module MouseMenuMod
             Key = "SoMany"
         Else
             For Each KeyName As String In MM_Keys
-                If String.Equals(KeyName, Types(0), StringComparison.OrdinalIgnoreCase) Then
-                    ' 注册表键名不分大小写（Mono 的注册表列出的子键名为小写）
+                If UCase(KeyName) = UCase(Types(0)) Then
+                    ' Registry key names ignore case (Mono's registry lists subkey names in lower case)
                     Key = Types(0)
                     Exit For
                 End If
             Next
         End If
         If CurrentMM IsNot Nothing AndAlso CurrentMM.Key <> Key Then CurrentMM.Hide()
-        ' 未设置过菜单（缺少“其他对象”等子键）时建不成，不显示；显示时把焦点交回主窗口（SetForegroundWindow，user32）
+        ' Without menu settings (the subkey for other objects and the rest missing) it cannot be built and is not shown; when shown, the focus goes back to the main window (SetForegroundWindow, user32)
         Try
             If Not MMWindow.ContainsKey(Key) Then MMWindow.Add(Key, New MouseMenuWindow(Key))
             CurrentMM = MMWindow(Key)

@@ -117,7 +117,7 @@ Public Class MouseMenuSettting
     End Property
 
     Private Sub EntityList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EntityList.SelectedIndexChanged
-        ' 换选对象前，先把增删、排序过的命令存回原对象
+        ' Before another object is chosen, store the added, removed or reordered commands back in the previous one
         RefreshCMDlist()
         ' The Force flags mark which of the two entity lists is active. Selecting in one list
         ' clears the mark on the other.

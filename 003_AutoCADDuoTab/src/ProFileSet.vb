@@ -1,14 +1,18 @@
 Imports Autodesk.AutoCAD.DatabaseServices
 ''' <summary>
-''' 选择不加载 DuoTab 的 AutoCAD 配置。列出 AutoCAD 的配置（产品注册表项下 Profiles 的子项），
-''' 勾选的配置存为本插件 ProFiles 子项下的值（值名与数据都是配置名；DuoTab.CheckLoad 不分大小写比较其数据与 CPROFILE），
-''' 以后在这些配置中启动 AutoCAD 时 DuoTab 不加载。
+''' Chooses the AutoCAD profiles DuoTab does not load in. Lists AutoCAD's profiles (the subkeys of Profiles under the product registry key);
+''' the ticked profiles are stored as values under this add-in's ProFiles subkey (value name and data both the profile name; DuoTab.CheckLoad compares the data with CPROFILE ignoring case),
+''' and when AutoCAD later starts in one of these profiles, DuoTab does not load.
 ''' </summary>
 Public Class ProFileSet : Inherits CeDialog
-    Friend ProList As New CheckedListBox With {.Location = New Point(12, 52), .Size = New Size(296, 150), .CheckOnClick = True, .IntegralHeight = False}
+    Friend ProList As New CheckedListBox
 
     Public Sub New()
         MyBase.New("DuoTab加载配置管理", New Size(320, 250), "勾选不加载DuoTab的AutoCAD配置，" & vbLf & "重新启动AutoCAD后生效：")
+        ProList.Location = New Point(12, 52)
+        ProList.Size = New Size(296, 150)
+        ProList.CheckOnClick = True
+        ProList.IntegralHeight = False
         Me.Controls.Add(ProList)
 
         Dim NotLoad As New List(Of String)
@@ -19,10 +23,10 @@ Public Class ProFileSet : Inherits CeDialog
         End Using
         Using RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey & "\Profiles")
             If RegKey IsNot Nothing Then
-                ' 默认值是当前配置名（CPROFILE 的写法）；Mono 的注册表把子项名存成小写，这里换回原来的写法
+                ' The default value is the current profile name (as CPROFILE spells it); Mono's registry stores subkey names in lower case, so the original spelling is put back here
                 Dim Cur As String = CStr(RegKey.GetValue(""))
                 For Each ProName As String In RegKey.GetSubKeyNames()
-                    If String.Equals(ProName, Cur, StringComparison.OrdinalIgnoreCase) Then ProName = Cur
+                    If UCase(ProName) = UCase(Cur) Then ProName = Cur
                     ProList.Items.Add(ProName, NotLoad.Contains(UCase(ProName)))
                 Next
             End If

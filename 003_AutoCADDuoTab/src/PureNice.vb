@@ -1,6 +1,6 @@
 ''' <summary>
-''' 基础模式下承载标签栏的无边框窗体：PureSpace.Common.AddPureN 把它作为子窗口放进 AutoCAD 主窗口，
-''' 位于图纸区的上方或下方。
+''' The borderless form that holds the strip in docked mode: PureSpace.Common.AddPureN puts it as a child window into AutoCAD's main window,
+''' above or below the drawing area.
 ''' </summary>
 Public Class PureNice : Inherits Form
     Public Sub New()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' 一个保存的选择集，Tag 为所属图纸名。双击时按 SelSty 重载（0）或叠加（1）到当前选择集。
+''' A saved selection set; Tag is its drawing's name. A double-click replaces (0) or adds to (1) the current selection by SelSty.
 ''' </summary>
 Public Class SlecetionLabel : Inherits Button
     Public ClipData As Autodesk.AutoCAD.DatabaseServices.ObjectId()
@@ -13,7 +13,7 @@ Public Class SlecetionLabel : Inherits Button
         If CommonUse.SelSty = 1 Then
             Dim Res As Autodesk.AutoCAD.EditorInput.PromptSelectionResult = Ed.SelectImplied
             If Res.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
-                ' 先是当前选择的对象，再是保存的对象，重复的只留一个
+                ' First the objects selected now, then the saved ones, each only once
                 Dim IdList As New List(Of Autodesk.AutoCAD.DatabaseServices.ObjectId)(Res.Value.GetObjectIds)
                 For Each Id As Autodesk.AutoCAD.DatabaseServices.ObjectId In ClipData
                     If Not IdList.Contains(Id) Then IdList.Add(Id)

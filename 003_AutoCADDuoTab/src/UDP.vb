@@ -1,13 +1,13 @@
 Imports System.Net
 Imports System.Net.Sockets
 ''' <summary>
-''' 局域网消息：本机工作名和端口（注册表 WORKNAME、UDPPORT），发送，以及在 UsePort 上收听。
+''' Local messages: this station's work name and port (registry WORKNAME, UDPPORT), sending, and listening on UsePort.
 ''' </summary>
 Module UDP
     Public UDPSet As LocalWorkSet
     Public UsePort As Integer = 8700
     Public WorkName As String = ""
-    ''' <summary>回答过 @LIST 的工作站："工作名(地址)"</summary>
+    ''' <summary>The stations that answered @LIST: "work name(address)"</summary>
     Public Online As New List(Of String)
     Dim Listener As UdpClient
     Dim UI As Control
@@ -42,7 +42,7 @@ Module UDP
     End Function
 
     ''' <summary>
-    ''' 读入设置，（重新）在 UsePort 上收听；收到的消息交给界面线程处理。
+    ''' Reads the settings and listens (again) on UsePort; received messages are handed to the UI thread.
     ''' </summary>
     Public Sub Listen()
         LoadSet()
@@ -72,7 +72,7 @@ Module UDP
             Try
                 Msg = MessageClass.FromString(System.Text.Encoding.UTF8.GetString(Client.Receive(From)))
             Catch ex As Exception
-                ' 关闭（换端口）后结束，其它错误继续收听
+                ' Ends once closed (port changed); after other errors listening goes on
                 If Listener IsNot Client Then Exit Sub
                 Continue Do
             End Try
@@ -94,7 +94,7 @@ Module UDP
         End Select
     End Sub
 
-    ''' <summary>写到当前图纸的命令行。</summary>
+    ''' <summary>Writes to the current drawing's command line.</summary>
     Private Sub Say(ByVal Message As String)
         Dim acDoc As Autodesk.AutoCAD.ApplicationServices.Document = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
         If acDoc IsNot Nothing Then acDoc.Editor.WriteMessage(vbLf & Message & vbLf)

@@ -1,5 +1,5 @@
 ''' <summary>
-''' 手势轨迹中的一段：取其较大轴的方向，Count 为同方向连续的段数。
+''' One segment of a gesture track: takes the direction of its larger axis; Count is the number of consecutive segments in that direction.
 ''' </summary>
 Public Enum VectorDirection
     None
@@ -13,7 +13,7 @@ Public Class Vector
     Public Direction As VectorDirection
     Public Count As Integer = 1
     ''' <summary>
-    ''' 屏幕坐标，Y 向下增大；两轴等长时算作水平，没有移动则无方向。
+    ''' Screen coordinates, Y growing downwards; equal axes count as horizontal, no movement has no direction.
     ''' </summary>
     Public Sub New(ByVal P1 As Point, ByVal P2 As Point)
         Dim DX As Integer = P2.X - P1.X, DY As Integer = P2.Y - P1.Y
