@@ -137,10 +137,9 @@ Partial Public Class CoPlotForm
         '加载打印偏移
         Try
             ' As with scale, the offset texts come before Offset, whose change handler replaces
-            ' them with "*" when centring is chosen. Registry value names are case-insensitive, so
-            ' "Offsety" reads the value saved as "OffsetY".
+            ' them with "*" when centring is chosen.
             OffsetX.Text = RegKeys.GetValue("OffsetX", "0")
-            OffsetY.Text = RegKeys.GetValue("Offsety", "0")
+            OffsetY.Text = RegKeys.GetValue("OffsetY", "0")
             Offset.SelectedItem = RegKeys.GetValue("Offset")
             If Offset.SelectedItem Is Nothing Then
                 Offset.SelectedIndex = 0

@@ -151,6 +151,7 @@ Public Class CoPlotTests
                 f.ScaleX.SelectedItem = "1:50"
                 f.Offset.SelectedIndex = 1
                 f.OffsetX.Text = "5"
+                f.OffsetY.Text = "7"
                 f.PrintTK.Checked = True
                 f.TKName.Text = "A?TK*"
                 f.DirectionV.Checked = True
@@ -163,7 +164,7 @@ Public Class CoPlotTests
                 Assert.Equal("ISO_A2_(594.00_x_420.00_MM)", f.PaperList.SelectedItem.Name)
                 Assert.Equal("monochrome.ctb", f.StyleList.Text)
                 Assert.Equal({"1:50", "1", "50"}, {f.ScaleX.Text, f.Scale1.Text, f.Scale2.Text})
-                Assert.Equal({"自定义", "5", "0"}, {f.Offset.Text, f.OffsetX.Text, f.OffsetY.Text})
+                Assert.Equal({"自定义", "5", "7"}, {f.Offset.Text, f.OffsetX.Text, f.OffsetY.Text})
                 Assert.True(f.PrintTK.Checked And f.DirectionV.Checked)
                 Assert.Equal("A?TK*", f.TKName.Text)
                 Assert.Equal(6, f.TKSortStyle.SelectedIndex)
