@@ -152,7 +152,7 @@ Public Class ClipBoardContent
                                 If CC.ClipS = ClipStyle.Image AndAlso Not MatchImage(SnapShot, CC.Image0) Then
                                     AddClip(Nothing, "图像", SnapShot, ClipStyle.Image)
                                 Else
-                                    If Not CC.ClipS = ClipStyle.Text Then
+                                    If Not CC.ClipS = ClipStyle.Image Then
                                         AddClip(Nothing, "图像", SnapShot, ClipStyle.Image)
                                     End If
                                 End If
@@ -215,7 +215,7 @@ Public Class ClipBoardContent
                                 If CC.ClipS = ClipStyle.Image AndAlso Not MatchImage(SnapShot, CC.Image0) Then
                                     AddClip(Nothing, "图像", SnapShot, ClipStyle.Image)
                                 Else
-                                    If Not CC.ClipS = ClipStyle.Text Then
+                                    If Not CC.ClipS = ClipStyle.Image Then
                                         AddClip(Nothing, "图像", SnapShot, ClipStyle.Image)
                                     End If
                                 End If
