@@ -359,6 +359,8 @@ Public Class MouseMenuSettting
         P.Close()
         ThisApp.Close()
 
+        If MouseMenuMod.CurrentMM IsNot Nothing Then MouseMenuMod.CurrentMM.Hide()
+
         ' The cleared window cache and the refreshed key list take effect on the next menu
         ' display.
         MouseMenuMod.MMWindow.Clear()
@@ -366,6 +368,7 @@ Public Class MouseMenuSettting
         '整理子键，方便MouseMenuModule.vb模块使用
         Dim main As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(Autodesk.AutoCAD.DatabaseServices.HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD Duotab.dll\MouseMenu", True)
         Dim Names() As String = main.GetSubKeyNames
+        MouseMenuMod.MM_Keys.Clear()
         For Each n In Names
             ' Subkeys whose names end in "对象" are treated as the fixed shared lists and are not
             ' added as per-type menus.

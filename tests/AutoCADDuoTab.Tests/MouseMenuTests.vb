@@ -112,11 +112,20 @@ Public Class MouseMenuTests
                 Host.Select("22", "24")
                 Assert.Same(MMWindow("SoMany"), CurrentMM)
                 Assert.False(Other.Visible)
+                ' Confirming the settings hides the menu shown; a type without a key of its own has no menu again.
+                Com.TP.MouseMenu.PerformClick()
+                Pump()
+                MMS.UseIt.Checked = False
+                MMS.Confirm.PerformClick()
+                Assert.False(CurrentMM.Visible)
+                UseMM = True
+                Host.Select("24")
+                Assert.Equal("Other", CurrentMM.Key)
                 Host.Select()
                 Assert.False(CurrentMM.Visible)
-                ' The mouse hook at start stops at user32 quietly; the first Load of each of the three windows
-                ' stops at SetForegroundWindow, which Mono reports to the stand-in's box.
-                Assert.Equal(3, Dialogs.Count)
+                ' The mouse hook at start stops at user32 quietly; the first Load of each of the four windows
+                ' (Other built again after Confirm) stops at SetForegroundWindow, which Mono reports to the stand-in's box.
+                Assert.Equal(4, Dialogs.Count)
                 Assert.All(Dialogs, Sub(d) Assert.Contains("SetForegroundWindow", d))
             End Sub)
     End Sub
