@@ -99,7 +99,8 @@ Partial Public Class AboutTab
         If RegKey.GetValue("ShortLab") = 1 Then Me.ShortLab.Checked = True
         ' The stored length must lie in 120..500, the range of MaxLabelLength, or setting Value
         ' throws.
-        If RegKey.GetValue("ShortLabLength") = 1 Then Me.MaxLabLabel.Checked = True : Me.MaxLabelLength.Value = Com.TP.MaxLabLength
+        If RegKey.GetValue("ShortLabLength") = 1 Then Me.MaxLabLabel.Checked = True
+        Me.MaxLabelLength.Value = Com.TP.MaxLabLength
         If RegKey.GetValue("SaveOrNotInNewProcess") = 1 Then Me.SaveOrNotInNewProcess.Checked = True
         If RegKey.GetValue("SaveBak") = 1 Then Me.SaveBak.Checked = True
         If RegKey.GetValue("ONEHIDE") = 1 Then Me.OneHide.Checked = True
@@ -256,12 +257,17 @@ Partial Public Class AboutTab
     Private Sub Hotkeys_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Hotkeys.CheckedChanged
         Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.RegistryProductRootKey & "\Applications\AutoCAD Duotab.dll", True)
         If Hotkeys.Checked Then
-            ' Only the registry value changes here; no in-memory flag is set.
             RegKey.SetValue("USEHOTKEY", 1)
         Else
             RegKey.SetValue("USEHOTKEY", 0)
         End If
         RegKey.Close()
+        ' The keyboard hook (user32), as at start
+        UseHotKey = Hotkeys.Checked
+        Try
+            If UseHotKey Then Com.SetHook() Else Com.UnHook()
+        Catch ex As Exception
+        End Try
     End Sub
     Private Sub ShowMenuAni_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowMenuAni.CheckedChanged
         Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.RegistryProductRootKey & "\Applications\AutoCAD Duotab.dll", True)

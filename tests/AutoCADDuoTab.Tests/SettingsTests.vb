@@ -83,6 +83,9 @@ Public Class SettingsTests
                 A.ShortLab.Checked = True
                 A.MaxLabLabel.Checked = True
                 A.MaxLabelLength.Value = 200
+                ' Off again: the box still shows the stored width next time.
+                A.MaxLabLabel.Checked = False
+                A.Hotkeys.Checked = True
                 A.RValue.Value = 30
                 A.Wtext.Value = 80
                 A.ADD.Text = "@me.fas"
@@ -92,6 +95,7 @@ Public Class SettingsTests
                 Assert.Equal(PathTipsEnum.FileNameAuto, Com.TP.PathTips)
                 Assert.Equal(200, Com.TP.MaxLabLength)
                 Assert.Equal({30.0F, 0, 0, 80}, {Com.C_R, Com.C_G, Com.C_B, Com.C_W})
+                Assert.True(Com.UseHotKey)
                 Assert.Equal(AutoSweeperClass.ASHandleStyle.Rename, Com.ASHStyle)
                 Assert.Equal({"acad.lsp", "@me.fas"}, Com.ASFiles)
                 Using K As RegistryKey = AppKey()
@@ -110,7 +114,9 @@ Public Class SettingsTests
                 Assert.Equal(200D, A.MaxLabelLength.Value)
                 Assert.Equal({30, 80}, {A.RValue.Value, A.WValue.Value})
                 Assert.Equal({"acad.lsp", "@me.fas"}, A.SweeperPanel.Controls.OfType(Of ASTextbox)().Select(Function(B) B.Text))
+                A.Hotkeys.Checked = False
                 A.Close()
+                Assert.False(Com.UseHotKey)
             End Sub)
     End Sub
 
