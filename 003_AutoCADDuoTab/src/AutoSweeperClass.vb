@@ -59,6 +59,8 @@ Public Class AutoSweeperClass
                                 Case ASHandleStyle.RecycleBin
                                     FileIO.FileSystem.DeleteFile(FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                                 Case ASHandleStyle.Rename
+                                    ' A file renamed before (it came back) gives way to this one
+                                    IO.File.Delete(FileName & "!")
                                     IO.File.Move(FileName, FileName & "!")
                                 Case Else
                                     IO.File.Delete(FileName)

@@ -50,6 +50,8 @@ Public Class SweeperTests
                 IO.File.WriteAllText(Sample("a.lsp"), "")
                 IO.Directory.CreateDirectory(Sample("a.lsp!"))
                 IO.File.WriteAllText(Sample("b.lsp"), "")
+                ' Renamed before: it came back.
+                IO.File.WriteAllText(Sample("b.lsp!"), "")
                 Com.ASHStyle = AutoSweeperClass.ASHandleStyle.Rename
                 Dim R As String() = AutoSweeperClass.FindFileAndTryDel(Sample(""), {"?.lsp"})
                 Assert.Equal(Sample("b.lsp") & vbLf, R(0))
