@@ -359,7 +359,10 @@ Public Class MouseMenuSettting
         P.Close()
         ThisApp.Close()
 
-        If MouseMenuMod.CurrentMM IsNot Nothing Then MouseMenuMod.CurrentMM.Hide()
+        If MouseMenuMod.CurrentMM IsNot Nothing Then
+            MouseMenuMod.CurrentMM.Hide()
+            MouseMenuMod.CurrentMM = Nothing
+        End If
 
         ' The cleared window cache and the refreshed key list take effect on the next menu
         ' display.

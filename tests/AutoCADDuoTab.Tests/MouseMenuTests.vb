@@ -113,11 +113,12 @@ Public Class MouseMenuTests
                 Assert.Same(MMWindow("SoMany"), CurrentMM)
                 Assert.False(Other.Visible)
                 ' Confirming the settings hides the menu shown; a type without a key of its own has no menu again.
+                Dim Shown As MouseMenuWindow = CurrentMM
                 Com.TP.MouseMenu.PerformClick()
                 Pump()
                 MMS.UseIt.Checked = False
                 MMS.Confirm.PerformClick()
-                Assert.False(CurrentMM.Visible)
+                Assert.False(Shown.Visible)
                 UseMM = True
                 Host.Select("24")
                 Assert.Equal("Other", CurrentMM.Key)
