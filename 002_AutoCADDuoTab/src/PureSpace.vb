@@ -21,7 +21,12 @@ Namespace PureSpace
         ''' <summary>
         ''' The same as GestureClass.Api.SetWindowLong, but the new window procedure is this module's CallProc (the type DrawCode uses).
         ''' </summary>
-        <System.Runtime.InteropServices.DllImport("user32.dll")> Public Function SetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As Integer
+        Public Sub SetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc)
+            If IntPtr.Size = 8 Then SetWindowLongPtr(hWnd, nIndex, dwNewLong) Else SetWindowLong32(hWnd, nIndex, dwNewLong)
+        End Sub
+        <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SetWindowLong")> Private Function SetWindowLong32(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As Integer
+        End Function
+        <System.Runtime.InteropServices.DllImport("user32.dll")> Private Function SetWindowLongPtr(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As IntPtr
         End Function
         Private Const GWL_WNDPROC As Integer = -4, WM_SIZE As Integer = &H5, SIZE_MINIMIZED As Integer = 1
 

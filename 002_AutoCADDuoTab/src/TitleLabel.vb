@@ -14,8 +14,10 @@ Public Class TitleLabel : Inherits Panel
         MyBase.OnPaintBackground(pevent)
         Dim g As Graphics = pevent.Graphics
         ' The band is 20 pixels high and inset one pixel, so the border drawn next stays visible.
-        g.FillRectangle(New TextureBrush(My.Resources.bk, Drawing2D.WrapMode.TileFlipX), 1, 1, Me.Width - 2, 20)
-        g.DrawRectangle(New Pen(New SolidBrush(Color.FromArgb(139, 139, 139))), 0, 0, Me.Width - 1, Me.Height - 1)
+        Using Bk As Bitmap = My.Resources.bk, BkBrush As New TextureBrush(Bk, Drawing2D.WrapMode.TileFlipX), BorderPen As New Pen(Color.FromArgb(139, 139, 139))
+            g.FillRectangle(BkBrush, 1, 1, Me.Width - 2, 20)
+            g.DrawRectangle(BorderPen, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

@@ -126,7 +126,7 @@ Public Class GestureClass
                     ' The wheel delta is the high word of wParam. Dropping the last four hex
                     ' digits keeps it, and parsing as Int16 restores the sign. Example: &HFF880000
                     ' gives "FF88", which is -120.
-                    Dim wStr As String = Hex(wParam.ToInt32()).ToString
+                    Dim wStr As String = Hex(wParam.ToInt64() And &HFFFFFFFFL).ToString
                     wStr = wStr.Substring(0, wStr.Length - 4)
                     sign = Int16.Parse(wStr, Globalization.NumberStyles.AllowHexSpecifier)
 
@@ -159,8 +159,9 @@ Public Class GestureClass
                         ' the first gesturing move. These moves are not passed on to the editor.
                         MousePosList.Add(System.Windows.Forms.Control.MousePosition)
                         Try
-                            DrawGC.DrawLine(New System.Drawing.Pen(Drawing.Color.FromArgb(100, 136, 255), 3), _
-                                                                   MousePosList(MousePosList.Count - 1), MousePosList(MousePosList.Count - 2))
+                            Using TrailPen As New System.Drawing.Pen(Drawing.Color.FromArgb(100, 136, 255), 3)
+                                DrawGC.DrawLine(TrailPen, MousePosList(MousePosList.Count - 1), MousePosList(MousePosList.Count - 2))
+                            End Using
                         Catch ex As Exception
                         End Try
                         Return IntPtr.Zero
@@ -223,11 +224,12 @@ Public Class GestureClass
                         IsRbuttonHold = False
                     ' This is a plain right click. When SHORTCUTMENU is 0 the press was swallowed
                     ' earlier, so it is replayed here before the release goes on, and the host
-                    ' still sees a full click.
+                    ' still sees a full click. The hold ends with the release.
                     Case WM_RUTTONUP
                         If Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("SHORTCUTMENU") = 0 Then  '暂停菜单
                             PureSpace.Common.SendMessage(hWnd, WM_RBUTTONDOWN, wParam, lParam)
                         End If
+                        IsRbuttonHold = False
                 End Select
                 Return PureSpace.Common.CallWindowProc(OldWndProc(hWnd), hWnd, msg, wParam, lParam)
             End If
@@ -459,8 +461,21 @@ Public Class GestureClass
         Public Delegate Function CallProc(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
         <System.Runtime.InteropServices.DllImport("user32.dll")> Public Shared Function CallWindowProc(ByVal lpPrevWndFunc As IntPtr, ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
         End Function
-        Declare Function GetWindowLong Lib "user32.dll" Alias "GetWindowLong" (ByVal hwnd As IntPtr, ByVal nIndex As Integer) As IntPtr
-        Declare Function SetWindowLong Lib "user32.dll" Alias "SetWindowLong" (ByVal hwnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As Integer
+        Declare Function GetWindowLong32 Lib "user32.dll" Alias "GetWindowLong" (ByVal hwnd As IntPtr, ByVal nIndex As Integer) As IntPtr
+        Declare Function SetWindowLong32 Lib "user32.dll" Alias "SetWindowLong" (ByVal hwnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As Integer
+        Declare Function GetWindowLongPtr Lib "user32.dll" Alias "GetWindowLongPtr" (ByVal hwnd As IntPtr, ByVal nIndex As Integer) As IntPtr
+        Declare Function SetWindowLongPtr Lib "user32.dll" Alias "SetWindowLongPtr" (ByVal hwnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As IntPtr
+        ''' <summary>
+        ''' A 64-bit host keeps the window procedure in a pointer-sized slot, which only the Ptr forms read and
+        ''' write whole; a 32-bit user32 has no Ptr forms.
+        ''' </summary>
+        Public Shared Function GetWindowLong(ByVal hwnd As IntPtr, ByVal nIndex As Integer) As IntPtr
+            If IntPtr.Size = 8 Then Return GetWindowLongPtr(hwnd, nIndex)
+            Return GetWindowLong32(hwnd, nIndex)
+        End Function
+        Public Shared Sub SetWindowLong(ByVal hwnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc)
+            If IntPtr.Size = 8 Then SetWindowLongPtr(hwnd, nIndex, dwNewLong) Else SetWindowLong32(hwnd, nIndex, dwNewLong)
+        End Sub
         Declare Function GetClassName Lib "user32.dll" Alias "GetClassName" (ByVal hwnd As IntPtr, ByVal lpClassName As System.Text.StringBuilder, ByVal nMaxCount As Integer) As Integer
         Declare Function IsWindow Lib "user32.dll" Alias "IsWindow" (ByVal hwnd As IntPtr) As Boolean
         <System.Runtime.InteropServices.DllImport("user32.dll")> Public Shared Function KillTimer(ByVal hwnd As IntPtr, ByVal ID As Integer) As Boolean

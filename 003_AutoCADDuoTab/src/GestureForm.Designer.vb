@@ -442,7 +442,7 @@ Partial Class GestureForm
         '
         'PictureBox6
         '
-        Me.PictureBox6.Image = Global.AutoCAD_DuoTab.My.Resources.Resources.Gesture_updown
+        Me.PictureBox6.Image = Global.AutoCAD_DuoTab.My.Resources.Resources.Gesture_downup
         Me.PictureBox6.Location = New System.Drawing.Point(23, 216)
         Me.PictureBox6.Name = "PictureBox6"
         Me.PictureBox6.Size = New System.Drawing.Size(25, 25)
@@ -451,7 +451,7 @@ Partial Class GestureForm
         '
         'PictureBox5
         '
-        Me.PictureBox5.Image = Global.AutoCAD_DuoTab.My.Resources.Resources.Gesture_downup
+        Me.PictureBox5.Image = Global.AutoCAD_DuoTab.My.Resources.Resources.Gesture_updown
         Me.PictureBox5.Location = New System.Drawing.Point(23, 185)
         Me.PictureBox5.Name = "PictureBox5"
         Me.PictureBox5.Size = New System.Drawing.Size(25, 25)

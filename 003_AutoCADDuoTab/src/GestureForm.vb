@@ -16,6 +16,7 @@ Public Class GestureForm
             regRoot.SetValue("UseGesture", 0)
             Com.TP.UseGesture = False
         End If
+        regRoot.Close()
     End Sub
 
     Private Sub GestureForm_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load

@@ -91,6 +91,12 @@ Module Com
     <System.Runtime.InteropServices.DllImport("user32", CharSet:=System.Runtime.InteropServices.CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
     Public Function CallNextHookEx(ByVal hHook As Integer, ByVal ncode As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     End Function
+    <System.Runtime.InteropServices.DllImport("user32", EntryPoint:="SetWindowsHookExA", CharSet:=System.Runtime.InteropServices.CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
+    Public Function SetWindowsHookEx(ByVal idHook As HookType, ByVal lpfn As MouseCallBack, ByVal hmod As Integer, ByVal dwThreadId As Integer) As Integer
+    End Function
+    <System.Runtime.InteropServices.DllImport("user32", CharSet:=System.Runtime.InteropServices.CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
+    Public Function CallNextHookEx(ByVal hHook As Integer, ByVal ncode As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    End Function
 
 
     Public Enum HookType As Integer
@@ -108,6 +114,11 @@ Module Com
 
 
     Public Delegate Function CallBack(ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+    ''' <summary>
+    ''' The low-level mouse hook's lParam points to its structure, so both parameters are pointer-sized (64 bits in a
+    ''' 64-bit host).
+    ''' </summary>
+    Public Delegate Function MouseCallBack(ByVal nCode As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     Public BatchW As BatchWindow = Nothing
 
 
@@ -318,6 +329,7 @@ Module Com
 
             ' GetResponse completes the request, and the reply content is not read.
             Dim responseStream As New System.IO.StreamReader(request.GetResponse.GetResponseStream())
+            responseStream.Close()
         Catch ex As Exception
         End Try
     End Sub
@@ -357,6 +369,7 @@ Module Com
             End If
             ig.Dispose()
             ChangeShow.Icon = Icon.FromHandle(bm.GetHicon)
+            bm.Dispose()
         End If
     End Sub
 
@@ -386,8 +399,8 @@ Module Com
     Public IsBase As Boolean = True
     Public IsBaseLoc As Byte = 1
     ''' <summary>
-    ''' Keyboard hook callback. Returning 1 swallows the key so AutoCAD never sees it, and returning
-    ''' 0 lets it through. A negative nCode is passed on to CallNextHookEx untouched.
+    ''' Keyboard hook callback. Returning 1 swallows the key so AutoCAD never sees it. A key it lets
+    ''' through, like a negative nCode, is passed on to CallNextHookEx, whose answer is returned.
     ''' </summary>
     Public Function MyKeyboardProc(ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
         Dim Reult As Integer = 0
@@ -586,6 +599,7 @@ Module Com
                                     End If
                                     Reult = 1
                                 End If
+                                g1.Dispose()
                         End Select
 
                         ' With shieldAlt set, every first press with Alt alone is swallowed, not
@@ -628,6 +642,7 @@ Module Com
                         Dim TBC As ToolstripButtonWithCloseButton = TP.DocsPanels.Items(i)
                         g1.DrawImage(MsgBoxIcon(i), TBC.Bounds.Location.X, TBC.Bounds.Y, 16, 16)
                     Next
+                    g1.Dispose()
                 End If
             Else
                 ' Key releases end up here. If Alt is still held the badges are painted again;
@@ -649,6 +664,7 @@ Module Com
                     Else
                         g1.DrawImage(My.Resources.MMoff, 2, 1, 5, 5)
                     End If
+                    g1.Dispose()
 
                     If shieldAlt Then Reult = 1
                 ElseIf Control.ModifierKeys <> Keys.Alt Then
@@ -662,6 +678,7 @@ Module Com
                 TP.DocsPanels.Refresh()
                 TP.MenuBa.Refresh()
             End If
+            If Reult = 0 Then Reult = CallNextHookEx(hnexthookproc, nCode, wParam, lParam)
         End If
         Return Reult
     End Function
@@ -673,29 +690,29 @@ Module Com
             HnextMouseHookProc = 0
         End If
     End Sub
-    Public MouseHookProc As CallBack
+    Public MouseHookProc As MouseCallBack
     Public Const WM_MOUSEMOVE As Integer = &H200
     Public Sub SetMouseHook()
         If HnextMouseHookProc <> 0 Then Exit Sub
-        MouseHookProc = New CallBack(AddressOf MyMouseProc)
+        MouseHookProc = New MouseCallBack(AddressOf MyMouseProc)
         ' Thread id 0 with the low-level mouse hook makes it global, so the menu keeps fading when
         ' the cursor leaves AutoCAD windows. The delegate is kept in a field for the same reason
         ' as HookProc.
         HnextMouseHookProc = SetWindowsHookEx(HookType.WH_MOUSE_LL, MouseHookProc, IntPtr.Zero, 0)
     End Sub
     ''' <summary>
-    ''' Mouse hook callback. It never swallows input and only reacts to moves while a mouse menu is
-    ''' shown.
+    ''' Mouse hook callback. It never swallows input, passing every event on to the next hook, and
+    ''' only reacts to moves while a mouse menu is shown.
     ''' </summary>
-    Public Function MyMouseProc(ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-        Dim Result As Integer = 0
+    Public Function MyMouseProc(ByVal nCode As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+        Dim Result As IntPtr = IntPtr.Zero
         If nCode < 0 Then
             Result = CallNextHookEx(HnextMouseHookProc, nCode, wParam, lParam)
         Else
-            If (CurrentMM IsNot Nothing) AndAlso wParam = WM_MOUSEMOVE Then
+            If (CurrentMM IsNot Nothing) AndAlso wParam.ToInt32() = WM_MOUSEMOVE Then
                 Dim mh As MouseHookStruct
                 Dim pth As IntPtr
-                pth = New IntPtr(lParam)
+                pth = lParam
                 ' Only pt is used. It is the first field of the structure lParam points to, in
                 ' screen coordinates, matching the form's Left and Top.
                 mh = Marshal.PtrToStructure(pth, GetType(MouseHookStruct))
@@ -738,7 +755,7 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                             Case MPoint.Y > rect.Bottom
                                 Dis = Point2Point(MPoint, New Point(rect.Left, rect.Bottom))
@@ -752,7 +769,7 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                             Case Else
                                 Dis = rect.Left - MPoint.X
@@ -766,7 +783,7 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                         End Select
                     Case MPoint.X > rect.Right
@@ -783,7 +800,7 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                             Case MPoint.Y > rect.Bottom
                                 Dis = Point2Point(MPoint, New Point(rect.Right, rect.Bottom))
@@ -797,7 +814,7 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                             Case Else
                                 Dis = MPoint.X - rect.Right
@@ -811,7 +828,7 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                         End Select
                     Case Else
@@ -828,7 +845,7 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                             Case MPoint.Y > rect.Bottom
                                 Dis = MPoint.Y - rect.Bottom
@@ -842,13 +859,14 @@ Module Com
                                         CurrentMM = Nothing
                                     End If
                                 Else
-                                    CurrentMM.Opacity = 0.9 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
+                                    CurrentMM.Opacity = MM_Op / 100 - ((MM_Op / 100 - 0.1) * Dis) / DisOver
                                 End If
                             Case Else
                                 CurrentMM.Opacity = MM_Op / 100
                         End Select
                 End Select
             End If
+            Result = CallNextHookEx(HnextMouseHookProc, nCode, wParam, lParam)
         End If
         Return Result
     End Function

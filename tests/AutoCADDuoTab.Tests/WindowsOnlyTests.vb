@@ -2,7 +2,7 @@ Imports AcadStandIn
 Imports AutoCAD_DuoTab
 Imports Autodesk.AutoCAD.ApplicationServices
 
-''' <summary>J15–J18: what of hotkeys, MagicHook, gestures and quitting runs without user32.</summary>
+''' <summary>J15–J18 and J13's fading: what of hotkeys, MagicHook, the hooks, gestures and quitting runs without user32.</summary>
 Public Class WindowsOnlyTests
     <Fact>
     Public Sub SegmentGoesTheWayOfItsLargerAxisAndNoMovementHasNone()
@@ -30,6 +30,31 @@ Public Class WindowsOnlyTests
                 Assert.Contains("Command: NEW", Host.History)
                 Assert.Equal(2, Application.DocumentManager.Count)
                 Assert.Equal("Drawing1.dwg", IO.Path.GetFileName(Application.DocumentManager.MdiActiveDocument.Name))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HooksPassOnWhatTheyLetThroughAndTheMouseMenuFadesFromItsOwnOpacity()
+        Run(Sub()
+                ' A key with no modifier is let through, to the next hook.
+                Dim Ex As Exception = Record.Exception(Function() MyKeyboardProc(0, Keys.A, 1))
+                Assert.Contains("CallNextHookEx", Ex.Message)
+                Start({"plain.dwg"}, "UseMM", 1)
+                Using k = AppKey().CreateSubKey("MouseMenu")
+                    k.CreateSubKey("公共对象").SetValue("COPY", "|")
+                    k.CreateSubKey("其他对象").SetValue("X", "|")
+                End Using
+                Host.Select("25")
+                MM_Op = 50 : MM_Dis = 105
+                ' What the low-level mouse hook is handed for a move 10 px left of the menu: 5 px past its margin.
+                Dim Info As IntPtr = Runtime.InteropServices.Marshal.AllocHGlobal(32)
+                Dim Move As New MouseHookStruct
+                Move.pt = New Point(CurrentMM.Left - 10, CurrentMM.Top + 1)
+                Runtime.InteropServices.Marshal.StructureToPtr(Move, Info, False)
+                Ex = Record.Exception(Function() MyMouseProc(0, New IntPtr(WM_MOUSEMOVE), Info))
+                Runtime.InteropServices.Marshal.FreeHGlobal(Info)
+                Assert.Contains("CallNextHookEx", Ex.Message)
+                Assert.Equal(0.5 - 0.4 * 5 / 100, CurrentMM.Opacity, 2)
             End Sub)
     End Sub
 
