@@ -4,6 +4,7 @@
 Module ClipApi
     Public Const WM_CLIPBOARDUPDATE As Integer = &H31D
     Public Const WM_DRAWCLIPBOARD As Integer = &H308
+    Public Const WM_CHANGECBCHAIN As Integer = &H30D
     ''' <summary>The height of each entry (registry ClipHeight).</summary>
     Public ClipHeight As Integer = 100
     ''' <summary>When False, the next clipboard change is not captured (what the palette put there itself).</summary>

@@ -106,6 +106,19 @@ Public Class ClipBoardContent
         AddHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentDestroyed, AddressOf DocClose
     End Sub
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
+        ' A window in the old viewer chain passes each change on to the next viewer and keeps the
+        ' chain whole when a viewer leaves it, also after uninstall and when it skips the change.
+        If OSVersion < 6 Then
+            If m.Msg = ClipApi.WM_DRAWCLIPBOARD Then
+                PureSpace.Common.SendMessage(nextClipboardViewer, m.Msg, m.WParam, m.LParam)
+            ElseIf m.Msg = ClipApi.WM_CHANGECBCHAIN Then
+                If m.WParam = nextClipboardViewer Then
+                    nextClipboardViewer = m.LParam
+                Else
+                    PureSpace.Common.SendMessage(nextClipboardViewer, m.Msg, m.WParam, m.LParam)
+                End If
+            End If
+        End If
         If Com.Unistalled Then
             MyBase.WndProc(m)
             Exit Sub
@@ -418,6 +431,9 @@ Public Class ClipBoardContent
         Dim BtArr1() As Byte = Ms1.GetBuffer
         Dim BtArr2() As Byte = Ms2.GetBuffer
         If BtArr1.Length <> BtArr2.Length Then Return False
+        For i As Integer = 0 To BtArr1.Length - 1
+            If BtArr1(i) <> BtArr2(i) Then Return False
+        Next
         Return Match
     End Function
 

@@ -88,6 +88,21 @@ Public Class ClipboardTests
     End Sub
 
     <Fact>
+    Public Sub AnImageRepeatsTheNewestEntryOnlyWhenItsPixelsAreTheSame()
+        Run(Sub()
+                Start({"plain.dwg"})
+                Dim c As ClipBoardContent = OpenPalette()
+                ' Mono's clipboard gives no image back in-process, so the palette's comparison is called as its capture calls it.
+                Dim matchImage As MethodInfo = GetType(ClipBoardContent).GetMethod("MatchImage", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Dim newest As New Bitmap(16, 16)
+                Dim other As New Bitmap(16, 16)
+                other.SetPixel(3, 3, Color.Red)
+                Assert.True(matchImage.Invoke(c, {New Bitmap(newest), newest}))
+                Assert.False(matchImage.Invoke(c, {other, newest}))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SaveclpBuildsThePaletteOnlyForASelectionThenStopsAtUser32()
         Run(Sub()
                 Start({"plain.dwg"})
