@@ -14,11 +14,12 @@ Public Class ClipBoardContent
         Text
         OtherOle
     End Enum
-    Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
         Try
             ' Removal must use the same mechanism that registration used in Form1_Load. The old
             ' viewer chain needs the next viewer's handle to splice this window out. Errors during
             ' teardown are swallowed.
+            ' This runs as the window is destroyed, while its handle is still valid.
             If OSVersion >= 6 Then
                 ClipApi.RemoveClipboardFormatListener(Me.Handle)
             Else
@@ -278,7 +279,7 @@ Public Class ClipBoardContent
         CL.Text = Text
         ' The newest entry goes to index 0, so index 23 is the oldest. It is removed before adding
         ' so the list never holds more than 24.
-        If FlowLayoutPanel1.Controls.Count = 24 Then FlowLayoutPanel1.Controls.RemoveAt(23)
+        If FlowLayoutPanel1.Controls.Count = 24 Then FlowLayoutPanel1.Controls(23).Dispose()
         FlowLayoutPanel1.Controls.Add(CL)
         FlowLayoutPanel1.Controls.SetChildIndex(CL, 0)
     End Sub
@@ -295,7 +296,9 @@ Public Class ClipBoardContent
     End Sub
 
     Private Sub RecButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearAllClip.Click
-        FlowLayoutPanel1.Controls.Clear()
+        For i As Integer = FlowLayoutPanel1.Controls.Count - 1 To 0 Step -1
+            FlowLayoutPanel1.Controls(i).Dispose()
+        Next
     End Sub
 
     Private Sub FlowLayoutPanel1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlowLayoutPanel1.SizeChanged
@@ -556,9 +559,9 @@ Public Class ClipBoardContent
         If NewPos < 0 Then
             NewPos = 0
         End If
-        ' The height snaps to DesP and the timer stops as soon as the new height is no more than 3
-        ' above DesP.
-        If NewPos - DesP <= 3 Then
+        ' The height snaps to DesP and the timer stops as soon as the new height is within 3 of
+        ' DesP, above or below.
+        If Math.Abs(NewPos - DesP) <= 3 Then
             TableLayoutPanel1.RowStyles(2).Height = DesP
             AniT.Stop()
         Else
@@ -613,7 +616,6 @@ Public Class ClipBoardContent
             Dim GN As New GetName("选择集 " & WholeSelect, List)
             If GN.ShowDialog = DialogResult.OK Then
                 SL.Text = GN.SName
-                GN.Dispose()
                 If FlowLayoutPanel2.Width >= 190 Then
                     SL.Size = New Drawing.Size(190, 30)
                 Else
@@ -636,6 +638,7 @@ Public Class ClipBoardContent
                     acDoc.SetImpliedSelection(MaResult.Value.GetObjectIds)
                 End If
             End If
+            GN.Dispose()
         End If
     End Sub
 
@@ -686,6 +689,8 @@ Public Class ClipBoardContent
         Try
             Dim Index As Integer
 
+            ' Only the active drawing's sets are counted in the title.
+            If e.Control.Tag <> Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Name Then Exit Sub
             Dim Array() As String = TitleLabel2.MyText.Split(New String() {"-"}, StringSplitOptions.RemoveEmptyEntries)
             Index = CInt(Array(1)) - 1
             If Index = 0 Then
