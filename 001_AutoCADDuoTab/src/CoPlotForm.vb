@@ -22,8 +22,9 @@ Partial Public Class CoPlotForm
         '将上一次的所有设置保存到注册表
         Dim RegKeys As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(Autodesk.AutoCAD.DatabaseServices.HostApplicationServices.Current.RegistryProductRootKey & "\Applications\AutoCAD Duotab.dll", True).CreateSubKey("CoPlot")
         RegKeys.SetValue("Printer", PlotList.Text)
-        ' The canonical media name is stored here, not the localized name shown in the list.
-        RegKeys.SetValue("Paper", PaperList.SelectedItem.Name)
+        ' The canonical media name is stored here, not the localized name shown in the list; ""
+        ' when the printer offers no paper.
+        RegKeys.SetValue("Paper", If(PaperList.SelectedItem Is Nothing, "", PaperList.SelectedItem.Name))
         RegKeys.SetValue("Style", StyleList.Text)
         RegKeys.SetValue("Scale", ScaleX.Text)
         RegKeys.SetValue("Scale1", Scale1.Text)
@@ -232,7 +233,7 @@ Partial Public Class CoPlotForm
         Catch ex As Exception
         End Try
         '检验打印机支持
-        Select Case Autodesk.AutoCAD.PlottingServices.PlotConfigManager.CurrentConfig.PlotToFileCapability
+        Select Case Autodesk.AutoCAD.PlottingServices.PlotConfigManager.SetCurrentConfig(PlotList.Text).PlotToFileCapability
             ' Devices that must plot to file force and lock the checkbox. Devices that cannot plot
             ' to file clear and lock it.
             Case Autodesk.AutoCAD.PlottingServices.PlotToFileCapability.MustPlotToFile
@@ -1001,6 +1002,7 @@ noNeedOpen:
         TestList.Tag = Nothing
         Dim acDoc As Document = Application.DocumentManager.MdiActiveDocument
         If acDoc Is Nothing Then MsgBox("你必须打开一个文件进行测试。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "打印测试") : Exit Sub
+        If PaperList.SelectedItem Is Nothing Then MsgBox("没有指定打印纸张！", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "检查设置") : Exit Sub
         Using acDocLock As DocumentLock = acDoc.LockDocument()
             Using acTrans As Transaction = acDoc.TransactionManager.StartTransaction()
                 Dim acPrintArea As List(Of Extents3d) = GetPrintAreaList(acDoc, acTrans)    '获取打印范围列表
@@ -1113,6 +1115,7 @@ noNeedOpen:
     End Sub
 
     Private Sub PlotPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlotPreview.Click
+        If PaperList.SelectedItem Is Nothing Then MsgBox("没有指定打印纸张！", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "检查设置") : Exit Sub
         Me.Visible = False
         Dim acDoc As Document = Application.DocumentManager.MdiActiveDocument
         Using acDocLock As DocumentLock = acDoc.LockDocument()

@@ -136,7 +136,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Public Sub RefreshLists(ByVal ps As PlotSettings)
         End Sub
 
-        ''' <summary>Sets device and media (Nothing = the device's first media); the device becomes the current config.</summary>
+        ''' <summary>Sets device and media (Nothing = the device's first media); the plot config manager's current
+        ''' config stays as it was.</summary>
         Public Sub SetPlotConfigurationName(ByVal ps As PlotSettings, ByVal plotDeviceName As String, ByVal mediaName As String)
             Dim d As Autodesk.AutoCAD.PlottingServices.PlotDevice = Autodesk.AutoCAD.PlottingServices.PlotDevice.Find(plotDeviceName)
             If d Is Nothing Then Throw New ArgumentException("eInvalidInput: unknown plot device " & plotDeviceName)
@@ -147,7 +148,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             End If
             ps.Device = d.Name
             ps.Media = mediaName
-            Autodesk.AutoCAD.PlottingServices.PlotConfigManager.CurrentConfig = New Autodesk.AutoCAD.PlottingServices.PlotConfig(d)
         End Sub
 
         Public Sub SetCurrentStyleSheet(ByVal ps As PlotSettings, ByVal styleSheetName As String)
@@ -211,14 +211,15 @@ Namespace Autodesk.AutoCAD.PlottingServices
     End Class
 
     ''' <summary>The plot devices: "None" (it has paper sizes for page setups but does not plot), a file device
-    ''' and a printer, each with its media.</summary>
+    ''' and a printer, each with its media, and a plotter whose driver offers no media.</summary>
     Friend Class PlotDevice
         Friend Name, Extension As String, Capability As PlotToFileCapability, Media As New List(Of PlotMedia)
         Friend Shared ReadOnly All As New List(Of PlotDevice) From {
             New PlotDevice("None", "", PlotToFileCapability.NoPlotToFile, "ISO_A4_(210.00_x_297.00_MM) 210 297 0|ISO_A3_(297.00_x_420.00_MM) 297 420 0"),
             New PlotDevice("DWG To PDF.pc3", ".pdf", PlotToFileCapability.MustPlotToFile,
                            "ISO_full_bleed_A4_(297.00_x_210.00_MM) 297 210 0|ISO_full_bleed_A3_(420.00_x_297.00_MM) 420 297 0|ISO_A2_(594.00_x_420.00_MM) 594 420 5"),
-            New PlotDevice("Office Laser", ".prn", PlotToFileCapability.PlotToFileAllowed, "A4 210 297 4.2|A3 297 420 4.2")}
+            New PlotDevice("Office Laser", ".prn", PlotToFileCapability.PlotToFileAllowed, "A4 210 297 4.2|A3 297 420 4.2"),
+            New PlotDevice("Old Plotter.pc3", ".plt", PlotToFileCapability.PlotToFileAllowed, "")}
 
         Private Sub New(ByVal name As String, ByVal extension As String, ByVal capability As PlotToFileCapability, ByVal media As String)
             Me.Name = name : Me.Extension = extension : Me.Capability = capability
@@ -248,8 +249,15 @@ Namespace Autodesk.AutoCAD.PlottingServices
     End Class
 
     Public Class PlotConfigManager
-        ''' <summary>The configuration of the device last set by SetPlotConfigurationName.</summary>
+        ''' <summary>The configuration of the device last set by SetCurrentConfig.</summary>
         Public Shared Property CurrentConfig As New PlotConfig(PlotDevice.All(0))
+
+        Public Shared Function SetCurrentConfig(ByVal deviceName As String) As PlotConfig
+            Dim d As PlotDevice = PlotDevice.Find(deviceName)
+            If d Is Nothing Then Throw New ArgumentException("eInvalidInput: unknown plot device " & deviceName)
+            CurrentConfig = New PlotConfig(d)
+            Return CurrentConfig
+        End Function
     End Class
 
     Public Class PlotInfo

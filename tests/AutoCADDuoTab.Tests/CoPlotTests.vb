@@ -173,6 +173,36 @@ Public Class CoPlotTests
     End Sub
 
     <Fact>
+    Public Sub ThePlotToFileBoxFollowsTheChosenPrinter()
+        Run(Sub()
+                Dim f As CoPlotForm = OpenForm("frames.dwg", "Printer", "Office Laser", "Paper", "A3")
+                Assert.True(f.PlotToFile.Enabled And Not f.PlotToFile.Checked)
+                f.PlotList.SelectedItem = "DWG To PDF.pc3"
+                Assert.True(f.PlotToFile.Checked And Not f.PlotToFile.Enabled)
+                f.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub APrinterWithoutPaperIsRefusedAndTheFormStillClosesAndSaves()
+        Run(Sub()
+                Dim f As CoPlotForm = OpenForm("frames.dwg")
+                f.TestPlot.PerformClick()
+                f.TestList.Items(0).Selected = True
+                f.PlotList.SelectedItem = "Old Plotter.pc3"
+                f.PlotPreview.PerformClick()
+                f.TestPlot.PerformClick()
+                Pump()
+                Assert.Equal({"检查设置: 没有指定打印纸张！", "检查设置: 没有指定打印纸张！"}, Dialogs.ToArray())
+                f.Close()
+                Assert.Null(CoplotClass.PlotForm)
+                Using k = AppKey().OpenSubKey("CoPlot")
+                    Assert.Equal({"Old Plotter.pc3", ""}, {k.GetValue("Printer"), k.GetValue("Paper")})
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FramesAreClosedRectanglesNotInsideAnother()
         Run(Sub()
                 IO.File.WriteAllText(Sample("mixed.dwg"), String.Join(vbLf, {"AC1027",
