@@ -10,8 +10,8 @@ Partial Public Class CoPlotForm
     Dim CancelPrint As Boolean = False
 
     Private Sub CoPlotForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' A visible cancel button means a print run is in progress.
-        If ThrowAway.Visible Then   '如果此时正在打印，则不允许关闭窗口
+        ' A disabled print button means a print run is in progress, also after cancel was clicked.
+        If CeButton1.Enabled = False Then   '如果此时正在打印，则不允许关闭窗口
             MsgBox("正在打印，不允许退出！", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "无效的操作")
             e.Cancel = True
             Exit Sub
@@ -447,8 +447,7 @@ SkipThisFile:
         CancelPrint = False
         CeButton1.Enabled = False
         CeButton1.Visible = False
-        ' The cancel button is laid over the print button. Its visibility is what FormClosing
-        ' checks to refuse closing during a run.
+        ' The cancel button is laid over the print button.
         ThrowAway.Size = CeButton1.Size
         ThrowAway.Location = CeButton1.Location
         ThrowAway.Visible = True
@@ -461,11 +460,11 @@ SkipThisFile:
             ' cancel takes effect only at the next check.
             If CancelPrint Then Exit For
             Dim GetNew As Boolean = True
+            Dim os As Document = Nothing
             Try
                 FileList.Items(FileIndex).SubItems(1).Text = "打开文件"
                 FileList.Items(FileIndex).SubItems(1).ForeColor = Me.ForeColor
                 Dim FilePath As String = FileList.Items(FileIndex).SubItems(3).Text
-                Dim os As Document = Nothing
 
                 ' A drawing already open in a tab is reused and made active, and it is left open
                 ' afterwards. Only drawings opened here are closed, and their changes are
@@ -497,8 +496,8 @@ noNeedOpen:
                 End If
 
                 If GetNew Then
-                    ' The close happens only after PlotDwg returns. If PlotDwg throws, a drawing
-                    ' opened here stays open.
+                    ' The close happens after PlotDwg returns. If PlotDwg throws, the Catch below
+                    ' closes a drawing opened here.
                     os.CloseAndDiscard()
                 End If
             Catch ex As Exception
@@ -506,6 +505,7 @@ noNeedOpen:
                 ' exception becomes a per-file error, and the loop goes on to the next file.
                 FileList.Items(FileIndex).SubItems(1).Text = If(ex.Message = "打印取消", "打印取消", "其他错误 - " & ex.Message)
                 FileList.Items(FileIndex).SubItems(1).ForeColor = Color.Red
+                If GetNew AndAlso os IsNot Nothing Then os.CloseAndDiscard()
             End Try
         Next
         ThrowAway.Visible = False
@@ -561,6 +561,7 @@ noNeedOpen:
                 If System.IO.Directory.Exists(dwgPath) = False Then
                     MsgBox("打印位置不可用，将打印到 桌面\temp plot 文件夹内，请注意查看", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "打印到文件")
                     dwgPath = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\temp plot"
+                    System.IO.Directory.CreateDirectory(dwgPath)
                 End If
                 ' The trailing separator lets the sheet file name be appended directly.
                 dwgPath = dwgPath + "\"
@@ -911,11 +912,10 @@ noNeedOpen:
             If acSelRes.Status = PromptStatus.OK Then
                 For Each tkPattern As String In blockname
                     For Each blckRefID As ObjectId In acSelRes.Value.GetObjectIds
-                        ' A "?" becomes "." and a "*" becomes ".*". The match is not anchored and
-                        ' ignores case, so "A?TK*" gives "A.TK.*" and also matches a name that
-                        ' only contains it, such as "XA3TK". Patterns form the outer loop, so a
-                        ' block matching two patterns is added once for each.
-                        If System.Text.RegularExpressions.Regex.IsMatch(CType(acTrans.GetObject(blckRefID, OpenMode.ForRead), BlockReference).AcadObject.Name, tkPattern.Replace("?", ".").Replace("*", ".*"), System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                        ' A "?" becomes "." and a "*" becomes ".*". The match takes the whole name
+                        ' and ignores case, so "A?TK*" gives "^A.TK.*$", which matches "A3TK-1" but
+                        ' not "XA3TK". A block matching two patterns is added once.
+                        If System.Text.RegularExpressions.Regex.IsMatch(CType(acTrans.GetObject(blckRefID, OpenMode.ForRead), BlockReference).AcadObject.Name, "^" & tkPattern.Replace("?", ".").Replace("*", ".*") & "$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) AndAlso TKBlock.Contains(blckRefID) = False Then
                             TKBlock.Add(blckRefID)
                         End If
                     Next
@@ -1116,7 +1116,6 @@ noNeedOpen:
 
     Private Sub PlotPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlotPreview.Click
         If PaperList.SelectedItem Is Nothing Then MsgBox("没有指定打印纸张！", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "检查设置") : Exit Sub
-        Me.Visible = False
         Dim acDoc As Document = Application.DocumentManager.MdiActiveDocument
         Using acDocLock As DocumentLock = acDoc.LockDocument()
             Dim acCurDb As Database = acDoc.Database
@@ -1196,6 +1195,9 @@ noNeedOpen:
                 End Select
                 Dim Plotter As PlotEngine = PlotFactory.CreatePreviewEngine(1)
                 Try
+                    ' The form is hidden only here and shown again in Finally, so a failure above
+                    ' or in the preview does not leave it hidden.
+                    Me.Visible = False
                     acPlInfo.OverrideSettings = acPlSet
                     Dim acPlInfoVldtr As PlotInfoValidator
                     acPlInfoVldtr = New Autodesk.AutoCAD.PlottingServices.PlotInfoValidator()
@@ -1213,10 +1215,10 @@ noNeedOpen:
                     Plotter.EndPlot(Nothing)
                 Finally
                     If Plotter IsNot Nothing Then Plotter.Dispose()
+                    Me.Visible = True
                 End Try
             End Using
         End Using
-        Me.Visible = True
     End Sub
 
     ''' <summary>
