@@ -535,7 +535,9 @@ Partial Public Class AboutTab
             ab.BorderColor = Me.ADD.BorderColor
             ab.Text = Na
             ' The width is the measured text plus 10 pixels of padding.
-            ab.Width = (ADD.CreateGraphics.MeasureString(ab.Text, ab.Font).Width + 10)
+            Using g As Graphics = ADD.CreateGraphics
+                ab.Width = (g.MeasureString(ab.Text, ab.Font).Width + 10)
+            End Using
             ' This wraps to a new row when the box would pass the panel width minus 3. With the
             ' panel at 329, a box of width 40 at X = 300 reaches 340, which is over 326, so it
             ' moves to X = 2 on the next row. The first row starts at X = 0, because InsertPoint
@@ -563,7 +565,9 @@ Partial Public Class AboutTab
             ab.BackColor = Me.ADD.BackColor
             ab.BorderColor = Me.ADD.BorderColor
             ab.Text = ADD.Text
-            ab.Width = (Me.CreateGraphics.MeasureString(ab.Text, ab.Font).Width + 10)
+            Using g As Graphics = Me.CreateGraphics
+                ab.Width = (g.MeasureString(ab.Text, ab.Font).Width + 10)
+            End Using
             If ab.Width + InsertPoint.X > SweeperPanel.Width - 3 Then
                 InsertPoint.Y += ab.Height + 4
                 InsertPoint.X = 2
