@@ -250,7 +250,7 @@ Namespace Autodesk.AutoCAD.PlottingServices
 
     Public Class PlotConfigManager
         ''' <summary>The configuration of the device last set by SetCurrentConfig.</summary>
-        Public Shared Property CurrentConfig As New PlotConfig(PlotDevice.All(0))
+        Friend Shared Property CurrentConfig As New PlotConfig(PlotDevice.All(0))
 
         Public Shared Function SetCurrentConfig(ByVal deviceName As String) As PlotConfig
             Dim d As PlotDevice = PlotDevice.Find(deviceName)
