@@ -552,7 +552,7 @@ x:
                     GoTo err
                 End If
             Next
-            CmdList.Items.Add(c)
+            CmdList.Items.Add(New MouseMenu.CMDClass(c.CMDName, c.IconPath, c.InfoMessage))
 err:    Next
         RefreshCMDlist()
     End Sub
@@ -583,8 +583,8 @@ err:    Next
 
             Dim MyEntityType As Type = Tr.GetObject(PRes.ObjectId, Autodesk.AutoCAD.DatabaseServices.OpenMode.ForRead).GetType()
             Dim MyEntityName As String = MyEntityType.Name
-            ' If the picked type already has an entry, that entry is selected and the current
-            ' entity keeps its name. Entity names therefore stay unique.
+            ' If the picked type already has an entry, that entry is selected and no entry is
+            ' renamed. Entity names therefore stay unique.
             For Each EntityTitle As MouseMenu.MouseMenuClass In EntityList.Items
                 If MyEntityName = EntityTitle.EntityName Then
                     EntityList.SelectedItem = EntityTitle
@@ -592,7 +592,7 @@ err:    Next
                 End If
             Next
 
-            CurrentEntity.EntityName = MyEntityName
+            DirectCast(EntityList.Items(i), MouseMenu.MouseMenuClass).EntityName = MyEntityName
             EntityList.DrawSelect()
 x:
             Me.WindowState = FormWindowState.Normal

@@ -49,6 +49,14 @@ Public Class MouseMenuTests
                 MMS.FastLost.Checked = True
                 AddCommands(MMS.SySEntityList, "公共对象", "COPY")
                 AddCommands(MMS.EntityList, "Line", "ERASE", "MOVE", "ROTATE")
+                ' Copied once and pasted into two lists: a hint edited in one list is not the other's.
+                MMS.CopyIt.PerformClick()
+                AddCommands(MMS.SySEntityList, "其他对象")
+                MMS.PastList.PerformClick()
+                AddCommands(MMS.SySEntityList, "混合对象")
+                MMS.PastList.PerformClick()
+                MMS.CmdList.SelectedIndex = 0
+                MMS.InfoMSG.Text = "hint"
                 ' Switched off again: on, Confirm stops at SetWindowsHookEx (user32) before storing the rest.
                 MMS.UseIt.Checked = False
                 MMS.Confirm.PerformClick()
@@ -56,6 +64,8 @@ Public Class MouseMenuTests
                 ' As the Alt+` hotkey stores it.
                 Using k = AppKey()
                     k.SetValue("UseMM", 1)
+                    Assert.Equal("|", k.OpenSubKey("MouseMenu\其他对象").GetValue("ERASE"))
+                    Assert.Equal("|hint", k.OpenSubKey("MouseMenu\混合对象").GetValue("ERASE"))
                 End Using
                 MMPos = 2 : MM_Max = 9 : MM_CPos = 1 : MM_Op = 80 : MM_Dis = 50 : MM_Lost = False : MM_Keys.Clear()
                 Host.Start({"/ld", AddInPath(), Sample("plain.dwg")})
