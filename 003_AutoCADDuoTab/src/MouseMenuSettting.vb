@@ -43,9 +43,9 @@ Public Class MouseMenuSettting
         End If
         ' The three shared lists are created on every load, so SySEntityList always shows them,
         ' even when they hold no commands.
-        ThisApp.CreateSubKey("混合对象")
-        ThisApp.CreateSubKey("公共对象")
-        ThisApp.CreateSubKey("其他对象")
+        ThisApp.CreateSubKey("混合对象").Close()
+        ThisApp.CreateSubKey("公共对象").Close()
+        ThisApp.CreateSubKey("其他对象").Close()
         For Each KeyName In ThisApp.GetSubKeyNames
             Dim SubAPP As RegistryKey = ThisApp.OpenSubKey(KeyName)
             Dim Entity As New MouseMenu.MouseMenuClass(KeyName)
@@ -63,6 +63,7 @@ Public Class MouseMenuSettting
 
                 End Try
             Next
+            SubAPP.Close()
             ' Entities are classified only by key name. These three names go to the shared list,
             ' and every other key is treated as a drawing object type.
             Select Case KeyName
@@ -72,6 +73,7 @@ Public Class MouseMenuSettting
                     MenuList.Add(Entity)
             End Select
         Next
+        ThisApp.Close()
         ' These defaults are overwritten by the module values after LoadList.
         RowCount.SelectedIndex = 9
         CommonCMDPos.SelectedIndex = 1
@@ -173,10 +175,14 @@ Public Class MouseMenuSettting
         CurrenCMDs = CmdList.SelectedItem
         If CurrenCMDs Is Nothing Then Exit Sub
         ' The placeholder image is set first, so a missing or unreadable icon file leaves it
-        ' showing.
+        ' showing. The image shown before is disposed, and the icon is copied so that its file
+        ' is not kept open.
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = My.Resources.NullFile
         Try
-            PictureBox3.Image = Image.FromFile(CurrenCMDs.IconPath)
+            Using IconImage As Image = Image.FromFile(CurrenCMDs.IconPath)
+                PictureBox3.Image = New Bitmap(IconImage)
+            End Using
         Catch ex As Exception
 
         End Try
@@ -348,6 +354,7 @@ Public Class MouseMenuSettting
                 ' the last one written survives.
                 EntityKey.SetValue(C.CMDName, Join({C.IconPath, C.InfoMessage}, "|"))
             Next
+            EntityKey.Close()
         Next
 
         For Each Ent As MouseMenu.MouseMenuClass In EntityList.Items
@@ -355,6 +362,7 @@ Public Class MouseMenuSettting
             For Each C As MouseMenu.CMDClass In Ent.Items
                 EntityKey.SetValue(C.CMDName, Join({C.IconPath, C.InfoMessage}, "|"))
             Next
+            EntityKey.Close()
         Next
         P.Close()
         ThisApp.Close()
@@ -535,9 +543,10 @@ x:
 
     Private Sub CopyIt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyIt.Click
         If CmdList.Items.Count = 0 Then Exit Sub
+        MemList.Clear()
         For Each CT As MouseMenu.CMDClass In CmdList.Items
             ' New objects are added, so later edits to the source list do not change what is
-            ' pasted. MemList is never cleared, so repeated copies accumulate in it.
+            ' pasted.
             MemList.Add(New MouseMenu.CMDClass(CT.CMDName, CT.IconPath, CT.InfoMessage))
         Next
         PastList.Enabled = True

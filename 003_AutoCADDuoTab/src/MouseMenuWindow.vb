@@ -141,6 +141,7 @@ Public Class MouseMenuWindow
                     Next
                 End If
                 RegK.Close()
+                RegK0.Close()
             ' This builds the same way as "Other", but from the 混合对象 key.
             Case "SoMany"
                 Dim AddKs As New List(Of String), BaseKs() As String = Nothing, Ks0(), TempKs() As String, RegK, RegK0 As Microsoft.Win32.RegistryKey
@@ -218,6 +219,7 @@ Public Class MouseMenuWindow
                     Next
                 End If
                 RegK.Close()
+                RegK0.Close()
             Case Else
                 ' Only this branch tolerates a missing type key. It falls back to the shared
                 ' commands alone.
@@ -296,6 +298,7 @@ Public Class MouseMenuWindow
                             Page += 1
                         Next
                     End If
+                    RegK0.Close()
                 Else
                     ' This path is reached only when no key exists for this Key.
                     Dim RegK0 = My.Computer.Registry.CurrentUser.OpenSubKey(Autodesk.AutoCAD.DatabaseServices.HostApplicationServices.Current.UserRegistryProductRootKey & "\Applications\AutoCAD Duotab.dll\MouseMenu\公共对象", True)
@@ -343,6 +346,7 @@ Public Class MouseMenuWindow
                             Page += 1
                         Next
                     End If
+                    RegK0.Close()
                 End If
                 If RegK IsNot Nothing Then RegK.Close()
         End Select
