@@ -12,7 +12,7 @@ Module DrawCode
     Private Const WM_KILLFOCUS As Integer = &H8,
     WM_SIZE As Integer = &H5, WM_PAINT As Integer = &HF, WM_ERASEBKGND As Integer = &H14,
     WM_SETCURSOR As Integer = &H20, WM_SETFOCUS As Integer = &H7, WM_WINDOWPOSCHANGED As Integer = &H47,
-    WM_WINDOWPOSCHAGING As Integer = &H46, WM_MDIGETACTIVE As Integer = &H229
+    WM_WINDOWPOSCHANGING As Integer = &H46, WM_MDIGETACTIVE As Integer = &H229
     Public Function AlipayWndProc(ByVal hWnd As IntPtr, ByVal msg As Integer,
                              ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
 

@@ -44,7 +44,7 @@ Public Class GestureClass
     Public Shared OldWndProc As New Hashtable
     Public Shared NewWndProc As New Hashtable
     Public Const WM_RBUTTONDOWN = &H204
-    Public Const WM_RUTTONUP = &H205
+    Public Const WM_RBUTTONUP = &H205
     Public Const WM_MOUSEMOVE = &H200
     Public Const WM_INPUT As Int32 = &HFF
     Public Const WM_KEYDOWN = &H100
@@ -167,9 +167,9 @@ Public Class GestureClass
                         Return IntPtr.Zero
                     ' A key press or focus loss abandons the gesture. Only a button release is
                     ' matched against a gesture.
-                    Case WM_KEYDOWN, WM_KILLFOCUS, WM_RUTTONUP
+                    Case WM_KEYDOWN, WM_KILLFOCUS, WM_RBUTTONUP
                         IsRbuttonHold = False
-                        If msg = WM_RUTTONUP Then
+                        If msg = WM_RBUTTONUP Then
                             Select Case MatchGesture(MousePosList) '手势匹配
                                 Case GestureStyle.OK
                                     ' Every match result returns zero, so the release never
@@ -225,7 +225,7 @@ Public Class GestureClass
                     ' This is a plain right click. When SHORTCUTMENU is 0 the press was swallowed
                     ' earlier, so it is replayed here before the release goes on, and the host
                     ' still sees a full click. The hold ends with the release.
-                    Case WM_RUTTONUP
+                    Case WM_RBUTTONUP
                         If Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("SHORTCUTMENU") = 0 Then  '暂停菜单
                             PureSpace.Common.SendMessage(hWnd, WM_RBUTTONDOWN, wParam, lParam)
                         End If

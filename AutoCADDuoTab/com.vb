@@ -100,8 +100,8 @@ Module Com
 
 
     Public Enum HookType As Integer
-        WH_KEYBOARD_LL = 2
-        WH_KEYBOARD_PRESS = 13
+        WH_KEYBOARD = 2
+        WH_KEYBOARD_LL = 13
         WH_MOUSE_LL = 14
     End Enum
 
@@ -394,7 +394,7 @@ Module Com
         HookProc = New CallBack(AddressOf MyKeyboardProc)
         ' Hooked on the calling thread only, so keys are seen only while that thread's windows
         ' have focus.
-        hnexthookproc = SetWindowsHookEx(HookType.WH_KEYBOARD_LL, HookProc, IntPtr.Zero, GetCurrentThreadId)
+        hnexthookproc = SetWindowsHookEx(HookType.WH_KEYBOARD, HookProc, IntPtr.Zero, GetCurrentThreadId)
     End Sub
     Public IsBase As Boolean = True
     Public IsBaseLoc As Byte = 1
