@@ -154,11 +154,11 @@ Partial Public Class DuoTab
         Else
             Com.IsBase = False
             Com.DTP = New PaletteSet("已打开的文件")
-            Com.DTP.Style = CType(33280, Autodesk.AutoCAD.Windows.PaletteSetStyles)
-            Com.DTP.DockEnabled = CType(8192, DockSides)
+            Com.DTP.Style = PaletteSetStyles.NoTitleBar Or PaletteSetStyles.Snappable
+            Com.DTP.DockEnabled = DockSides.Top
             Com.DTP.KeepFocus = True
             Com.DTP.Add("文件", (Com.TP))
-            Com.DTP.Dock = CType(8192, DockSides)
+            Com.DTP.Dock = DockSides.Top
             ' The palette spans the full working-area width at a fixed height of 25 pixels.
             Com.DTP.Size = New System.Drawing.Size(My.Computer.Screen.WorkingArea.Width, 25)
             If Com.TP.OneHide = True Then

@@ -85,11 +85,11 @@ Public Class GestureClass
         Dim ParentIntptr As IntPtr = Api.GetHwndLikeName(Hwnd)
         If ParentIntptr = IntPtr.Zero Then Exit Sub
         AfxIntptrTable.Add(Hwnd, ParentIntptr)
-        ' -4 is GWL_WNDPROC. The previous procedure is saved before replacement so every unhandled
-        ' message can be chained to it.
-        OldWndProc.Add(ParentIntptr, Api.GetWindowLong(ParentIntptr, -4))
-        Api.SetWindowLong(ParentIntptr, -4, CallWndP)
-        NewWndProc.Add(ParentIntptr, Api.GetWindowLong(ParentIntptr, -4))
+        ' The previous procedure is saved before replacement so every unhandled message can be
+        ' chained to it.
+        OldWndProc.Add(ParentIntptr, Api.GetWindowLong(ParentIntptr, PureSpace.Common.GWL_WNDPROC))
+        Api.SetWindowLong(ParentIntptr, PureSpace.Common.GWL_WNDPROC, CallWndP)
+        NewWndProc.Add(ParentIntptr, Api.GetWindowLong(ParentIntptr, PureSpace.Common.GWL_WNDPROC))
     End Sub
     ''' <summary>
     ''' If another hook has replaced our procedure, its procedure becomes the one we chain to and
@@ -98,10 +98,10 @@ Public Class GestureClass
     Public Shared Sub ChageGesture(ByVal Hwnd As IntPtr)
         Try
             Dim ParentIntptr As IntPtr = AfxIntptrTable(Hwnd)
-            Dim ResultIntptr As IntPtr = Api.GetWindowLong(ParentIntptr, -4)
+            Dim ResultIntptr As IntPtr = Api.GetWindowLong(ParentIntptr, PureSpace.Common.GWL_WNDPROC)
             If (ResultIntptr <> NewWndProc(ParentIntptr)) Then
                 OldWndProc(ParentIntptr) = ResultIntptr
-                Api.SetWindowLong(ParentIntptr, -4, CallWndP)
+                Api.SetWindowLong(ParentIntptr, PureSpace.Common.GWL_WNDPROC, CallWndP)
             End If
         Catch ex As Exception
         End Try
@@ -180,14 +180,14 @@ Public Class GestureClass
                                     Return IntPtr.Zero
                                 Case GestureStyle.CANCEL
                                     ' A down gesture cancels the current command by sending Esc
-                                    ' (0x1B) as keydown, char and keyup. The lParam gives repeat
+                                    ' as keydown, char and keyup. The lParam gives repeat
                                     ' count 1 and scan code 1.
                                     PureSpace.Common.SendMessage(hWnd, WM_KEYDOWN, _
-                                                                      New IntPtr(&H1B), New IntPtr(&H10001))
+                                                                      New IntPtr(Keys.Escape), New IntPtr(&H10001))
                                     PureSpace.Common.SendMessage(hWnd, WM_CHAR, _
-                                                                       New IntPtr(&H1B), New IntPtr(&H10001))
+                                                                       New IntPtr(Keys.Escape), New IntPtr(&H10001))
                                     PureSpace.Common.SendMessage(hWnd, WM_KEYUP, _
-                                                                       New IntPtr(&H1B), New IntPtr(&H10001))
+                                                                       New IntPtr(Keys.Escape), New IntPtr(&H10001))
                                     Return IntPtr.Zero
                                 Case GestureStyle.NONE
                                     Return IntPtr.Zero

@@ -28,7 +28,8 @@ Namespace PureSpace
         End Function
         <System.Runtime.InteropServices.DllImport("user32.dll")> Private Function SetWindowLongPtr(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As CallProc) As IntPtr
         End Function
-        Private Const GWL_WNDPROC As Integer = -4, WM_SIZE As Integer = &H5, SIZE_MINIMIZED As Integer = 1
+        Friend Const GWL_WNDPROC As Integer = -4
+        Private Const WM_SIZE As Integer = &H5, SIZE_MINIMIZED As Integer = 1
 
         ''' <summary>
         ''' The main window and its window procedure; the delegates are kept in fields so they are not collected while the native window still calls them.

@@ -566,10 +566,9 @@ Module Com
                                 Else
                                     g1.DrawImage(My.Resources.MMoff, 2, 1, 5, 5)
                                 End If
-                                ' 192 is the key code of Keys.Oemtilde. Alt plus that key turns
-                                ' the mouse hook on or off and stores the choice as 1 or 0 under
-                                ' UseMM.
-                                If wParam = 192 Then
+                                ' Alt+` turns the mouse hook on or off and stores the choice as 1
+                                ' or 0 under UseMM.
+                                If wParam = Keys.Oemtilde Then
                                     UseMM = Not UseMM
                                     If UseMM Then SetMouseHook() Else UnMouseHook()
                                     Try
