@@ -14,11 +14,11 @@ Public Class ClipBoardContent
         Text
         OtherOle
     End Enum
-    Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
+    Private Sub ClipBoardContent_HandleDestroyed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
         Try
-            ' Removal must use the same mechanism that registration used in Form1_Load. The old
-            ' viewer chain needs the next viewer's handle to splice this window out. Errors during
-            ' teardown are swallowed.
+            ' Removal must use the same mechanism that registration used in ClipBoardContent_Load.
+            ' The old viewer chain needs the next viewer's handle to splice this window out. Errors
+            ' during teardown are swallowed.
             ' This runs as the window is destroyed, while its handle is still valid.
             If OSVersion >= 6 Then
                 ClipApi.RemoveClipboardFormatListener(Me.Handle)
@@ -74,7 +74,7 @@ Public Class ClipBoardContent
             ClipMode.ImgDown = My.Resources.CopyDown
         End If
     End Sub
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ClipBoardContent_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This default for the clip list height is used only when the registry has no
         ' ClipBoardHeight.
         CommonUse.ClipBoardHeight = TableLayoutPanel1.Height - 99
@@ -96,7 +96,7 @@ Public Class ClipBoardContent
 
         ' Windows versions with major number 6 and up use the clipboard format listener. Older
         ' versions join the viewer chain, and the next viewer returned here must be kept for
-        ' removal in Form1_Disposed.
+        ' removal in ClipBoardContent_HandleDestroyed.
         If OSVersion >= 6 Then
             ClipApi.AddClipboardFormatListener(Me.Handle)
         Else
@@ -295,7 +295,7 @@ Public Class ClipBoardContent
         End If
     End Sub
 
-    Private Sub RecButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearAllClip.Click
+    Private Sub ClearAllClip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearAllClip.Click
         For i As Integer = FlowLayoutPanel1.Controls.Count - 1 To 0 Step -1
             FlowLayoutPanel1.Controls(i).Dispose()
         Next
@@ -385,7 +385,7 @@ Public Class ClipBoardContent
     Private Sub SetSelSty_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetSelSty.MouseEnter
         Tips.Show("切换选择集模式" & vbLf & "重载选择集 或 叠加选择集", CType(sender, System.Windows.Forms.IWin32Window), 0, CInt(sender.height + 5))
     End Sub
-    Private Sub MuiltClip_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles OnEye.MouseEnter
+    Private Sub OnEye_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles OnEye.MouseEnter
         Tips.Show("切换捕捉模式(临时)" & vbLf & "仅面板可见时捕捉 或 总是捕捉", CType(sender, System.Windows.Forms.IWin32Window), 0, CInt(sender.height + 5))
     End Sub
     Private Sub MoreClip_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MoreClip.MouseEnter
@@ -440,7 +440,7 @@ Public Class ClipBoardContent
         Return Match
     End Function
 
-    Private Sub Panel2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TableLayoutPanel1.MouseDown
+    Private Sub TableLayoutPanel1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TableLayoutPanel1.MouseDown
         ReSiz = True
         ' Every height below is measured against TableLayoutPanel1.Height - 99. 99 is the sum of
         ' the fixed rows 0, 1, 3 and 4 (26 + 21 + 5 + 47), so Height - 99 is the most row 2 can
@@ -452,7 +452,7 @@ Public Class ClipBoardContent
     ''' Only differences between two PointToScreen(MousePosition) readings are used, so any fixed
     ''' offset in those readings cancels out. The drag is clamped between 0 and the maximum height.
     ''' </summary>
-    Private Sub Panel2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TableLayoutPanel1.MouseMove
+    Private Sub TableLayoutPanel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TableLayoutPanel1.MouseMove
         If ReSiz Then
             If (OldHeigth + Me.PointToScreen(MousePosition).Y - OldY) < 0 Then
                 TableLayoutPanel1.RowStyles.Item(2).Height = 0
@@ -467,7 +467,7 @@ Public Class ClipBoardContent
         End If
     End Sub
 
-    Private Sub Panel2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TableLayoutPanel1.MouseUp
+    Private Sub TableLayoutPanel1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TableLayoutPanel1.MouseUp
         ReSiz = False
         ' The height is saved only when some drag or animation has set a tag. A click with no
         ' resize ever having happened writes nothing.
@@ -579,7 +579,7 @@ Public Class ClipBoardContent
         ' user can pick in the drawing.
         FlowLayoutPanel2.Focus()
         Com.SetForegroundWindow(Autodesk.AutoCAD.ApplicationServices.Core.Application.MainWindow.Handle)
-        Dim acDoc As Autodesk.AutoCAD.EditorInput.Editor = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
+        Dim acDocEd As Autodesk.AutoCAD.EditorInput.Editor = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
         Dim MaResult As Autodesk.AutoCAD.EditorInput.PromptSelectionResult
         Dim GSel As Boolean = False
         ' A passed-in result or an interactive pick sets GSel. The implied selection is restored
@@ -590,10 +590,10 @@ Public Class ClipBoardContent
         Else
             ' The current pickfirst selection is used if there is one. Otherwise the user is
             ' prompted.
-            MaResult = acDoc.SelectImplied
+            MaResult = acDocEd.SelectImplied
             If Not MaResult.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
                 GSel = True
-                MaResult = acDoc.GetSelection
+                MaResult = acDocEd.GetSelection
             End If
         End If
         If MaResult.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
@@ -635,7 +635,7 @@ Public Class ClipBoardContent
                 End If
                 WholeSelect += 1
                 If GSel Then
-                    acDoc.SetImpliedSelection(MaResult.Value.GetObjectIds)
+                    acDocEd.SetImpliedSelection(MaResult.Value.GetObjectIds)
                 End If
             End If
             GN.Dispose()

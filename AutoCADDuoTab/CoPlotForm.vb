@@ -829,11 +829,11 @@ noNeedOpen:
         If AutoAddCurrent.Checked = False Then AutoAddFolder.Checked = False
     End Sub
 
-    Private Sub EasyAnalyze_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeepAnalyze.MouseEnter
+    Private Sub DeepAnalyze_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeepAnalyze.MouseEnter
         ToolTip1.Show("深度分析会耗费大量时间和资源，但能提高命中率，一般对大型文件不建议使用", sender, 0, sender.height + 2)
     End Sub
 
-    Private Sub EasyAnalyze_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeepAnalyze.MouseLeave
+    Private Sub DeepAnalyze_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeepAnalyze.MouseLeave
         ToolTip1.RemoveAll()
     End Sub
 
@@ -994,7 +994,7 @@ noNeedOpen:
         Me.MoreStrip.Show(MoreButton, MoreButton.Width - MoreStrip.Width, MoreButton.Height + 1)
     End Sub
 
-    Private Sub TestPlot_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestPlot.Click
+    Private Sub TestPlot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestPlot.Click
         '测试并显示打印范围
         TestList.Items.Clear()
         ' TestList.Tag holds the area list, and row N maps to list index N. Double-click and

@@ -442,9 +442,9 @@ Public Class MouseMenuWindow
         ' is True.
         Me.Height = BBM.Controls.Count * BBM.Controls(0).Height + 2
         Me.Width = 10
-        For Each TP As ToolStrip In BBM.Controls
+        For Each Strip As ToolStrip In BBM.Controls
             ' The +9 is the 7-pixel close column plus 2 for the border.
-            Me.Width = Math.Max(Me.Width, TP.Width + 9)
+            Me.Width = Math.Max(Me.Width, Strip.Width + 9)
         Next
         Com.SetForegroundWindow(Autodesk.AutoCAD.ApplicationServices.Core.Application.MainWindow.Handle)
     End Sub

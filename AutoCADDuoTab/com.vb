@@ -724,10 +724,10 @@ Module Com
                 rect.Bottom = CurrentMM.Top + CurrentMM.Height
 
                 Dim MPoint As Point = mh.pt
-                ' TimeOut is compared against the pixel distance Dis. With MM_Lost set, moving
-                ' more than 305 px from the edge hides the menu and clears CurrentMM, which stops
-                ' all fading until a menu is set again.
-                Dim TimeOut As Integer = 300
+                ' With MM_Lost set, moving more than 305 px from the edge (LostDistance past the
+                ' 5 px margin) hides the menu and clears CurrentMM, which stops all fading until a
+                ' menu is set again.
+                Dim LostDistance As Integer = 300
 
                 Dim Dis As Double = 0.0
                 ' Past DisOver the menu stays at 0.1 opacity, with a linear fade before that.
@@ -749,7 +749,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
@@ -763,7 +763,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
@@ -777,7 +777,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
@@ -794,7 +794,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
@@ -808,7 +808,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
@@ -822,7 +822,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
@@ -839,7 +839,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
@@ -853,7 +853,7 @@ Module Com
                                     CurrentMM.Opacity = MM_Op / 100
                                 ElseIf Dis > DisOver Then
                                     CurrentMM.Opacity = 0.1
-                                    If MM_Lost AndAlso Dis > TimeOut Then
+                                    If MM_Lost AndAlso Dis > LostDistance Then
                                         CurrentMM.Hide()
                                         CurrentMM = Nothing
                                     End If
