@@ -424,7 +424,7 @@ Partial Public Class DuoTab
             Com.TP.LocalMsg.Visible = True
             MsgBox("恭喜你发现彩蛋！到菜单中去看一看多出来什么吧！", 64, "彩蛋")
             With My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD Duotab.dll", True)
-                .SetValue("EGG", GetSystemCode.j)
+                .SetValue("EGG", GetSystemCode.MachineCode)
                 .Close()
             End With
 

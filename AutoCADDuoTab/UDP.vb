@@ -18,7 +18,7 @@ Module UDP
 
     Public Function EggOn() As Boolean
         Using RegKey As Microsoft.Win32.RegistryKey = AppKey()
-            Return RegKey.GetValue("EGG", "") = GetSystemCode.j
+            Return RegKey.GetValue("EGG", "") = GetSystemCode.MachineCode
         End Using
     End Function
 

@@ -41,7 +41,7 @@ Public Class LocalMsgTests
                 Assert.True(hidden)
                 Assert.True(Com.TP.LocalMsg.Available AndAlso Com.TP.ToolStripSeparator6.Available)
                 Using K = AppKey()
-                    Assert.Equal(GetSystemCode.j(), K.GetValue("EGG"))
+                    Assert.Equal(GetSystemCode.MachineCode(), K.GetValue("EGG"))
                     Assert.Equal("甲 站", K.GetValue("WORKNAME"))
                     Assert.Equal(port, K.GetValue("UDPPORT"))
                 End Using
@@ -60,7 +60,7 @@ Public Class LocalMsgTests
     Public Sub StartWithTheEggShowsMessagesWithTheirSenderAndAnswersList()
         Run(Sub()
                 Dim port As Integer = FreePort()
-                Start({"plain.dwg"}, "EGG", GetSystemCode.j(), "WORKNAME", "乙站", "UDPPORT", port)
+                Start({"plain.dwg"}, "EGG", GetSystemCode.MachineCode(), "WORKNAME", "乙站", "UDPPORT", port)
                 Assert.True(Com.TP.LocalMsg.Available)
                 Dim Lo As New IPEndPoint(IPAddress.Loopback, port), H As Integer = Host.History.Length
                 Assert.True(UDP.Send(Lo, "garbage"))
