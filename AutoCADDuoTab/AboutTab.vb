@@ -38,7 +38,7 @@ Partial Public Class AboutTab
         Me.Icon = My.Resources.acad_exe
         Me.Changelog.Text = My.Resources.DouTabChangelog
         ' This default is set before the registry is read, so an out-of-range PathTips value,
-        ' which makes SelectedIndex throw at 1358, still leaves a valid selection.
+        ' which makes SelectedIndex throw below, still leaves a valid selection.
         Me.Pathtips.SelectedIndex = 0
 
         Dim MFiles() As String
@@ -135,7 +135,7 @@ Partial Public Class AboutTab
 
         If FileName <> "" AndAlso FileName <> "预设" Then
             Try
-                ' Items hold upper-cased names (see 1301). A stored theme whose file is no longer
+                ' Items hold upper-cased names (see above). A stored theme whose file is no longer
                 ' in the folder falls back to the built-in entry.
                 If Me.CurTheme.Items.Contains(FileName) Then
                     Me.CurTheme.SelectedItem = FileName
