@@ -367,7 +367,6 @@ Partial Public Class AboutTab
             Me.Theme.BackgroundImage = ColorChange(Me.MML, RValue.Value / 100, GValue.Value / 100, BValue.Value / 100, WValue.Value / 50)
         Else
             Me.FindTHeme.Enabled = True
-            Dim FileName As String = My.Application.Info.DirectoryPath & "\AutoCAD DuoTab Themes\" & CurTheme.SelectedItem
             Try
                 ' As used here, GetThum returns the preview bitmap at index 0 and the tooltip text
                 ' for FindTHeme at index 1. If it throws, MML, the Tag and the preview keep their

@@ -158,7 +158,6 @@ Public Class ClipBoardContent
                     If CommonUse.AllClip = 1 Then
                         Dim SnapShot As Bitmap = Nothing
                         SnapShot = Clipboard.GetImage
-                        Dim Formats As String() = ClipBoardData.GetFormats
                         If Not SnapShot Is Nothing Then
                             If FlowLayoutPanel1.Controls.Count Then
                                 Dim CC As ClipLabel
@@ -221,7 +220,6 @@ Public Class ClipBoardContent
                     If CommonUse.AllClip = 1 Then
                         Dim SnapShot As Bitmap = Nothing
                         SnapShot = Clipboard.GetImage
-                        Dim Formats As String() = ClipBoardData.GetFormats
                         If Not SnapShot Is Nothing Then
                             If FlowLayoutPanel1.Controls.Count Then
                                 Dim CC As ClipLabel
@@ -426,7 +424,6 @@ Public Class ClipBoardContent
         End Try
     End Sub
     Private Function MatchImage(ByVal Image1 As Bitmap, ByVal Image2 As Bitmap) As Boolean
-        Dim Match As Boolean = True
         Dim Ms1 As New IO.MemoryStream
         Dim Ms2 As New IO.MemoryStream
         Image1.Save(Ms1, Drawing.Imaging.ImageFormat.Bmp)
@@ -437,7 +434,7 @@ Public Class ClipBoardContent
         For i As Integer = 0 To BtArr1.Length - 1
             If BtArr1(i) <> BtArr2(i) Then Return False
         Next
-        Return Match
+        Return True
     End Function
 
     Private Sub TableLayoutPanel1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TableLayoutPanel1.MouseDown

@@ -1098,7 +1098,6 @@ noNeedOpen:
     Private Sub TestList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TestList.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
             If TestList.SelectedItems.Count = 0 Then Exit Sub
-            Dim Item As ListViewItem = TestList.SelectedItems(0)
             PreviewMenu.Show(MousePosition)
         End If
     End Sub

@@ -126,7 +126,7 @@ Public Class GestureClass
                     ' The wheel delta is the high word of wParam. Dropping the last four hex
                     ' digits keeps it, and parsing as Int16 restores the sign. Example: &HFF880000
                     ' gives "FF88", which is -120.
-                    Dim wStr As String = Hex(wParam.ToInt64() And &HFFFFFFFFL).ToString
+                    Dim wStr As String = Hex(wParam.ToInt64() And &HFFFFFFFFL)
                     wStr = wStr.Substring(0, wStr.Length - 4)
                     sign = Int16.Parse(wStr, Globalization.NumberStyles.AllowHexSpecifier)
 
@@ -357,11 +357,9 @@ Public Class GestureClass
                         Case VectorDirection.Down '切换到左一布局
                             Try
                                 Dim acDocObj As Object, LayoutObj As Object
-                                Dim acDocCreated As Boolean
                                 Dim acCurDoc As Autodesk.AutoCAD.ApplicationServices.Document
                                 Dim Layout As Autodesk.AutoCAD.DatabaseServices.LayoutManager
                                 Dim Index As Integer
-                                acDocCreated = False
                                 acCurDoc = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
                                 acDocObj = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.GetAcadDocument()
                                 LayoutObj = acDocObj.layouts
@@ -407,11 +405,9 @@ Public Class GestureClass
                         Case VectorDirection.Down '切换到右一布局
                             Try
                                 Dim acDocObj As Object, LayoutObj As Object
-                                Dim acDocCreated As Boolean
                                 Dim acCurDoc As Autodesk.AutoCAD.ApplicationServices.Document
                                 Dim Layout As Autodesk.AutoCAD.DatabaseServices.LayoutManager
                                 Dim Index As Integer
-                                acDocCreated = False
                                 acCurDoc = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
                                 acDocObj = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.GetAcadDocument()
                                 LayoutObj = acDocObj.layouts

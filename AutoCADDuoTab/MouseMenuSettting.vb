@@ -506,8 +506,6 @@ Public Class MouseMenuSettting
 
         Using Tr As Autodesk.AutoCAD.DatabaseServices.Transaction = MyCurrentDB.TransactionManager.StartTransaction()
 
-            Dim MyEditor As Autodesk.AutoCAD.EditorInput.Editor = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
-
             Dim PRes As Autodesk.AutoCAD.EditorInput.PromptEntityResult
 
             PRes = MyCurrentDoc.Editor.GetEntity(vbLf & "选择一个CAD对象")
@@ -576,8 +574,6 @@ err:    Next
         Dim MyCurrentDB As Autodesk.AutoCAD.DatabaseServices.Database = MyCurrentDoc.Database
 
         Using Tr As Autodesk.AutoCAD.DatabaseServices.Transaction = MyCurrentDB.TransactionManager.StartTransaction()
-
-            Dim MyEditor As Autodesk.AutoCAD.EditorInput.Editor = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
 
             Dim PRes As Autodesk.AutoCAD.EditorInput.PromptEntityResult
 

@@ -146,8 +146,7 @@ Module Com
             ' Icon.FromHandle does not free the handle, so the extracted handle is destroyed here
             ' once the 16x16 copy exists.
             DestroyIcon(hIconSmall)
-            Dim Im As Image = Ic.ToBitmap
-            TP.FileIcon.Images.Add(FileType, Im)
+            TP.FileIcon.Images.Add(FileType, Ic.ToBitmap)
         Catch ex As Exception
             TP.FileIcon.Images.Add(FileType, My.Resources.NullFile)
         End Try
@@ -162,8 +161,7 @@ Module Com
         Dim Icon1 As Icon = Icon.FromHandle(hIconSmall1)
         Icon1 = New Icon(Icon1, 16, 16)
         DestroyIcon(hIconSmall1)
-        Dim Im As Bitmap = Icon1.ToBitmap()
-        Return Im
+        Return Icon1.ToBitmap()
     End Function
     ''' <summary>
     ''' Same lookup as GetFileIcon, but it returns the bitmap and lets exceptions reach the caller.
@@ -179,8 +177,7 @@ Module Com
         Dim Ic As Icon = Icon.FromHandle(hIconSmall)
         Ic = New Icon(Ic, 16, 16)
         DestroyIcon(hIconSmall)
-        Dim Im As Bitmap = Ic.ToBitmap
-        Return Im
+        Return Ic.ToBitmap
     End Function
     Public Function GetDirectoryIcon() As Bitmap
         Dim Str1 As String = My.Computer.Registry.GetValue("Hkey_classes_root\Directory", Nothing, Nothing)
@@ -193,8 +190,7 @@ Module Com
         Dim Ic As Icon = Icon.FromHandle(hIconSmall)
         Ic = New Icon(Ic, 16, 16)
         DestroyIcon(hIconSmall)
-        Dim Im As Bitmap = Ic.ToBitmap
-        Return Im
+        Return Ic.ToBitmap
     End Function
     ''' <summary>
     ''' Maps a DWG header version code to a release name, ignoring case. Unknown codes return the
@@ -710,11 +706,9 @@ Module Com
         Else
             If (CurrentMM IsNot Nothing) AndAlso wParam.ToInt32() = WM_MOUSEMOVE Then
                 Dim mh As MouseHookStruct
-                Dim pth As IntPtr
-                pth = lParam
                 ' Only pt is used. It is the first field of the structure lParam points to, in
                 ' screen coordinates, matching the form's Left and Top.
-                mh = Marshal.PtrToStructure(pth, GetType(MouseHookStruct))
+                mh = Marshal.PtrToStructure(lParam, GetType(MouseHookStruct))
 
                 Dim rect As stucts.RECT
                 rect = New stucts.RECT
