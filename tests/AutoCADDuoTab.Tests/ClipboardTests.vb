@@ -5,7 +5,7 @@ Imports Autodesk.AutoCAD.ApplicationServices
 Imports Autodesk.AutoCAD.DatabaseServices
 Imports Autodesk.AutoCAD.Geometry
 
-''' <summary>J10/J11: the clipboard palette (CLIPBOARD), its entries and saved selection sets, the name dialog.</summary>
+''' <summary>The clipboard palette (CLIPBOARD), its entries and saved selection sets, the name dialog.</summary>
 Public Class ClipboardTests
     ''' <summary>A fresh palette from CLIPBOARD (the module keeps the last one across sessions).</summary>
     Private Function OpenPalette() As ClipBoardContent

@@ -4,7 +4,7 @@ Imports Autodesk.AutoCAD.ApplicationServices
 Imports Autodesk.AutoCAD.DatabaseServices
 Imports Autodesk.AutoCAD.Geometry
 
-''' <summary>J12: batch plot — CoPlotForm with CoplotClass and CustomSort, plotting in the stand-in.</summary>
+''' <summary>Batch plot — CoPlotForm with CoplotClass and CustomSort, plotting in the stand-in.</summary>
 Public Class CoPlotTests
     Private Const A3 As String = "ISO_full_bleed_A3_(420.00_x_297.00_MM)"
 

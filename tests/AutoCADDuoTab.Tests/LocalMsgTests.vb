@@ -2,7 +2,7 @@ Imports System.Net
 Imports AcadStandIn
 Imports AutoCAD_DuoTab
 
-''' <summary>J14: local messages — the egg, the settings, UDP on the loopback only.</summary>
+''' <summary>Local messages — the egg, the settings, UDP on the loopback only.</summary>
 Public Class LocalMsgTests
     Private Shared Function FreePort() As Integer
         Using C As New Sockets.UdpClient(0)

@@ -3,7 +3,7 @@ Imports Autodesk.AutoCAD.ApplicationServices
 Imports Autodesk.AutoCAD.Geometry
 Imports AutoCAD_DuoTab
 
-''' <summary>J5: the main menu, the favourites, the files of an abnormal exit and synchronised views.</summary>
+''' <summary>The main menu, the favourites, the files of an abnormal exit and synchronised views.</summary>
 Public Class MainMenuTests
     Private Shared Function Doc(ByVal name As String) As Document
         Return Application.DocumentManager.Cast(Of Document)().First(Function(d) IO.Path.GetFileName(d.Name) = name)

@@ -3,7 +3,7 @@ Imports AutoCAD_DuoTab
 Imports AutoCAD_DuoTab.MouseMenu
 Imports Acad = Autodesk.AutoCAD.ApplicationServices.Application
 
-''' <summary>J13: the mouse menu's settings, and the menu of the selected objects' type.</summary>
+''' <summary>The mouse menu's settings, and the menu of the selected objects' type.</summary>
 Public Class MouseMenuTests
     ''' <summary>The commands (button Tags) of each strip of the menu, one row a strip.</summary>
     Private Shared Function Rows(ByVal W As MouseMenuWindow) As String()()

@@ -3,7 +3,7 @@ Imports AcadStandIn
 Imports AutoCAD_DuoTab
 Imports Microsoft.Win32
 
-''' <summary>J6–J8: the "DuoTab" pane, ProFileSet, AboutTab (options, themes, re-initialising, uninstalling) and GestureForm.</summary>
+''' <summary>The "DuoTab" pane, ProFileSet, AboutTab (options, themes, re-initialising, uninstalling) and GestureForm.</summary>
 Public Class SettingsTests
     ''' <summary>Starts AutoCAD again on the same registry, as a new process would (no strip left from before).</summary>
     Private Sub Restart(ByVal ParamArray Switches() As String)

@@ -1,7 +1,7 @@
 Imports AcadStandIn
 Imports Autodesk.AutoCAD.ApplicationServices
 
-''' <summary>J1: the start of the add-in in the stand-in.</summary>
+''' <summary>The start of the add-in in the stand-in.</summary>
 Public Class StartTests
     <Fact>
     Public Sub TwoDrawingsOpenAtLoadShowRestartAndSetNothingUp()

@@ -3,7 +3,7 @@ Imports AcadStandIn
 Imports Autodesk.AutoCAD.ApplicationServices
 Imports AutoCAD_DuoTab
 
-''' <summary>J1 (the strip at start), J2 (drawing events) and J3 (using the strip).</summary>
+''' <summary>The strip at start, drawing events and using the strip.</summary>
 Public Class StripTests
     Private Shared Function TP() As DocumentsTabPanel
         Return Com.TP

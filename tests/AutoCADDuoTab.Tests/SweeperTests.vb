@@ -1,7 +1,7 @@
 Imports AutoCAD_DuoTab
 Imports Autodesk.AutoCAD.ApplicationServices
 
-''' <summary>J9: AutoSweeper, at the start and on its own rules.</summary>
+''' <summary>AutoSweeper, at the start and on its own rules.</summary>
 Public Class SweeperTests
     <Fact>
     Public Sub StartSweepsTheFirstDrawingsFolderWithTheStoredPatterns()

@@ -2,7 +2,7 @@ Imports AcadStandIn
 Imports Autodesk.AutoCAD.ApplicationServices
 Imports AutoCAD_DuoTab
 
-''' <summary>J4: the tab menu (Rmenu), opened by a right click on a tab.</summary>
+''' <summary>The tab menu (Rmenu), opened by a right click on a tab.</summary>
 Public Class TabMenuTests
     Private Shared Function TP() As DocumentsTabPanel
         Return Com.TP

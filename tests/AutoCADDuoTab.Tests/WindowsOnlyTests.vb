@@ -2,7 +2,7 @@ Imports AcadStandIn
 Imports AutoCAD_DuoTab
 Imports Autodesk.AutoCAD.ApplicationServices
 
-''' <summary>J15–J18 and J13's fading: what of hotkeys, MagicHook, the hooks, gestures and quitting runs without user32.</summary>
+''' <summary>What of hotkeys, MagicHook, the hooks (the mouse menu's fading), gestures and quitting runs without user32.</summary>
 Public Class WindowsOnlyTests
     <Fact>
     Public Sub SegmentGoesTheWayOfItsLargerAxisAndNoMovementHasNone()
