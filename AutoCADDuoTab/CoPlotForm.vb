@@ -420,12 +420,12 @@ SkipThisFile:
 
     Private Sub PrintTK_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintTK.CheckedChanged
         TKName.Enabled = PrintTK.Checked
-        If PrintTK.Checked Then Label12.Text = "每个dwg包含多张图，这些图图框是图块或外部参照" & Chr(10) & "程序按设定顺序搜索这些图框"
+        If PrintTK.Checked Then Label12.Text = "每个dwg包含多张图，这些图图框是图块或外部参照" & vbLf & "程序按设定顺序搜索这些图框"
     End Sub
 
     Private Sub PrintRange_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintRange.CheckedChanged
         SelectOrder.Enabled = PrintRange.Checked
-        If PrintRange.Checked Then Label12.Text = "每个dwg包含一张图，程序按图形显示范围进行打印" & Chr(10) & "或者手动选择每个图形范围"
+        If PrintRange.Checked Then Label12.Text = "每个dwg包含一张图，程序按图形显示范围进行打印" & vbLf & "或者手动选择每个图形范围"
     End Sub
 
     Private Sub CeButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CeButton1.Click
@@ -864,11 +864,11 @@ noNeedOpen:
                 Dim selOpt As PromptSelectionOptions = New PromptSelectionOptions()
                 selOpt.MessageForAdding = "正在选择第 " & TK_ext.Count + 1 & "幅图"
                 selOpt.MessageForRemoval = "正在选择第 " & TK_ext.Count + 1 & "幅图"
-                acDoc.Editor.WriteMessage("选择第 " & TK_ext.Count + 1 & "幅图" & Chr(10))
+                acDoc.Editor.WriteMessage("选择第 " & TK_ext.Count + 1 & "幅图" & vbLf)
                 Dim acSelRes As PromptSelectionResult = acDoc.Editor.GetSelection(selOpt)
                 Do While acSelRes.Status = PromptStatus.OK
                     TK_ext.Add(CoplotClass.GetSelectExtent3d(acTrans, acSelRes.Value.GetObjectIds))
-                    acDoc.Editor.WriteMessage("选择第 " & TK_ext.Count + 1 & "幅图" & Chr(10))
+                    acDoc.Editor.WriteMessage("选择第 " & TK_ext.Count + 1 & "幅图" & vbLf)
                     selOpt.MessageForAdding = "正在选择第 " & TK_ext.Count + 1 & "幅图，取消选择开始打印"
                     selOpt.MessageForRemoval = "正在选择第 " & TK_ext.Count + 1 & "幅图，取消选择开始打印"
                     acSelRes = acDoc.Editor.GetSelection(selOpt)

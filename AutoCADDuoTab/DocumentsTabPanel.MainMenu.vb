@@ -52,7 +52,7 @@ Partial Public Class DocumentsTabPanel
         Try
             Acad.DocumentManager.Open(FileName, False)
         Catch ex As Exception
-            MsgBox(ex.Message, 64, "无法打开文件")
+            MsgBox(ex.Message, MsgBoxStyle.Information, "无法打开文件")
         End Try
     End Sub
 
@@ -181,7 +181,7 @@ Partial Public Class DocumentsTabPanel
             SynDocs.Follow()
         Catch ex As Exception
             If SynViewButton.Checked Then SynViewButton.PerformClick()
-            MsgBox(ex.Message, 64, "同步滚动已关闭")
+            MsgBox(ex.Message, MsgBoxStyle.Information, "同步滚动已关闭")
         End Try
     End Sub
 

@@ -19,7 +19,7 @@ Partial Public Class DuoTab
         ' Below 17.2 nothing is registered and no handlers are attached. The add-in stays inert
         ' for that session.
         If VV < 17.2 Then
-            MsgBox("抱歉，该程序仅支持AutoCAD2009及以上版本。", 64, "较低的AutoCAD版本")
+            MsgBox("抱歉，该程序仅支持AutoCAD2009及以上版本。", MsgBoxStyle.Information, "较低的AutoCAD版本")
             Exit Sub
         End If
         Try
@@ -64,7 +64,7 @@ Partial Public Class DuoTab
     Public Sub DocTabPanelSub()
         ' If more than one drawing is open at load, setup stops before the status bar button or
         ' any handler exists. The user must restart.
-        If Acad.DocumentManager.Count > 1 Then MsgBox("重启AutoCAD以完成安装！", 64, "提示") : Exit Sub
+        If Acad.DocumentManager.Count > 1 Then MsgBox("重启AutoCAD以完成安装！", MsgBoxStyle.Information, "提示") : Exit Sub
         Dim DM As DocumentCollection
         Dim MDoc As Document
         Dim doco As Document()
@@ -112,8 +112,8 @@ Partial Public Class DuoTab
         '取得警告文件
         StrOut = AutoSweeperClass.FindFileAndTryDel(System.IO.Directory.GetParent(Acad.DocumentManager.MdiActiveDocument.Name).FullName, Com.ASFiles)
         '清理当前文件夹的预加载文件
-        If StrOut(1) <> "" Then MsgBox(StrOut(1) + "这些文件无法自动处理，请手动处理这些文件后点""确定""继续打开文件," + vbLf + "若无法处理，建议你从任务管理其强制关闭cad进程，避免中毒", 64, "AutoSweeper警告")
-        If StrOut(0) <> "" Then MsgBox(StrOut(0) + "这些文件被自动处理", 64, "AutoSweeper确认")
+        If StrOut(1) <> "" Then MsgBox(StrOut(1) + "这些文件无法自动处理，请手动处理这些文件后点""确定""继续打开文件," + vbLf + "若无法处理，建议你从任务管理其强制关闭cad进程，避免中毒", MsgBoxStyle.Information, "AutoSweeper警告")
+        If StrOut(0) <> "" Then MsgBox(StrOut(0) + "这些文件被自动处理", MsgBoxStyle.Information, "AutoSweeper确认")
 
         HL = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD Duotab.dll", True)
 
@@ -234,8 +234,8 @@ Partial Public Class DuoTab
         Dim obs() As String
         '当图纸被打开但有警告时自动处理
         obs = AutoSweeperClass.FindFileAndTryDel(nStr, Com.ASFiles)
-        If obs(1) <> "" Then MsgBox(obs(1) + "这些文件无法自动处理，请手动处理这些文件后点""确定""继续打开文件," + vbLf + "若无法处理，建议你从任务管理其强制关闭cad进程，避免中毒", 64, "AutoSweeper警告")
-        If obs(0) <> "" Then MsgBox(obs(0) + "这些文件被自动处理", 64, "AutoSweeper确认")
+        If obs(1) <> "" Then MsgBox(obs(1) + "这些文件无法自动处理，请手动处理这些文件后点""确定""继续打开文件," + vbLf + "若无法处理，建议你从任务管理其强制关闭cad进程，避免中毒", MsgBoxStyle.Information, "AutoSweeper警告")
+        If obs(0) <> "" Then MsgBox(obs(0) + "这些文件被自动处理", MsgBoxStyle.Information, "AutoSweeper确认")
     End Sub
 
     Private Sub DocCreat(ByVal sender As Object, ByVal e As Autodesk.AutoCAD.ApplicationServices.DocumentCollectionEventArgs)
@@ -422,7 +422,7 @@ Partial Public Class DuoTab
         If Not Global.AutoCAD_DuoTab.UDP.EggOn() Then
             Com.TP.ToolStripSeparator6.Visible = True
             Com.TP.LocalMsg.Visible = True
-            MsgBox("恭喜你发现彩蛋！到菜单中去看一看多出来什么吧！", 64, "彩蛋")
+            MsgBox("恭喜你发现彩蛋！到菜单中去看一看多出来什么吧！", MsgBoxStyle.Information, "彩蛋")
             With My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD Duotab.dll", True)
                 .SetValue("EGG", GetSystemCode.MachineCode)
                 .Close()

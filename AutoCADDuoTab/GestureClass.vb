@@ -332,7 +332,7 @@ Public Class GestureClass
                     Select Case Gestur(1).Direction
                         Case VectorDirection.Up
                             Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument _
-                                                        .SendStringToExecute("new" + Chr(10), True, False, True)
+                                                        .SendStringToExecute("new" + vbLf, True, False, True)
                             Return GestureStyle.OK
                         Case VectorDirection.Right '--关闭当前图形
                             Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument _
@@ -432,7 +432,7 @@ Public Class GestureClass
                             Return GestureStyle.OK
                         Case VectorDirection.Up '打开图形
                             Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument _
-                                       .SendStringToExecute("open" + Chr(10), True, False, True)
+                                       .SendStringToExecute("open" + vbLf, True, False, True)
                             Return GestureStyle.OK
                     End Select
             End Select
@@ -445,7 +445,7 @@ Public Class GestureClass
                             Select Case Gestur(2).Direction
                                 Case VectorDirection.Left
                                     Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument _
-                                        .SendStringToExecute("qsave" + Chr(10), True, False, True)
+                                        .SendStringToExecute("qsave" + vbLf, True, False, True)
                                     Return GestureStyle.OK
                             End Select
                     End Select

@@ -54,7 +54,7 @@ Public Class LocalWorkSet : Inherits CeDialog
         UDP.Online.Clear()
         ShowOnline()
         If Not UDP.Send(New Net.IPEndPoint(Net.IPAddress.Broadcast, UDP.UsePort), New MessageClass("@LIST", MessageClass.MsgFlags.Online, UDP.WorkName).CovertToString()) Then
-            MsgBox("查询没有发送成功。", 64, "工作组通信")
+            MsgBox("查询没有发送成功。", MsgBoxStyle.Information, "工作组通信")
         End If
     End Sub
 
