@@ -460,7 +460,7 @@ SkipThisFile:
             ' cancel takes effect only at the next check.
             If CancelPrint Then Exit For
             Dim GetNew As Boolean = True
-            Dim os As Document = Nothing
+            Dim PlotDoc As Document = Nothing
             Try
                 FileList.Items(FileIndex).SubItems(1).Text = "打开文件"
                 FileList.Items(FileIndex).SubItems(1).ForeColor = Me.ForeColor
@@ -469,11 +469,11 @@ SkipThisFile:
                 ' A drawing already open in a tab is reused and made active, and it is left open
                 ' afterwards. Only drawings opened here are closed, and their changes are
                 ' discarded.
-                For Each IDE As ToolstripButtonWithCloseButton In Com.TP.DocsPanels.Items
-                    If IDE.Tag.doc.name = FilePath Then
-                        os = IDE.Tag.doc
+                For Each Tb As ToolstripButtonWithCloseButton In Com.TP.DocsPanels.Items
+                    If Tb.Tag.doc.name = FilePath Then
+                        PlotDoc = Tb.Tag.doc
                         Try
-                            Application.DocumentManager.MdiActiveDocument = os
+                            Application.DocumentManager.MdiActiveDocument = PlotDoc
                         Catch ex As Exception
 
                         End Try
@@ -482,12 +482,12 @@ SkipThisFile:
                     End If
                 Next
 
-                os = Application.DocumentManager.Open(FilePath, False)
+                PlotDoc = Application.DocumentManager.Open(FilePath, False)
 
 noNeedOpen:
 
                 FileList.Items(FileIndex).SubItems(1).Text = "开始打印"
-                If PlotDwg(os, FileIndex) Then
+                If PlotDwg(PlotDoc, FileIndex) Then
                     FileList.Items(FileIndex).SubItems(1).Text = "打印完成"
                     FileList.Items(FileIndex).SubItems(1).ForeColor = Color.DarkGreen
                 Else
@@ -498,14 +498,14 @@ noNeedOpen:
                 If GetNew Then
                     ' The close happens after PlotDwg returns. If PlotDwg throws, the Catch below
                     ' closes a drawing opened here.
-                    os.CloseAndDiscard()
+                    PlotDoc.CloseAndDiscard()
                 End If
             Catch ex As Exception
                 ' PlotDwg signals a user cancel by throwing with the message "打印取消". Any other
                 ' exception becomes a per-file error, and the loop goes on to the next file.
                 FileList.Items(FileIndex).SubItems(1).Text = If(ex.Message = "打印取消", "打印取消", "其他错误 - " & ex.Message)
                 FileList.Items(FileIndex).SubItems(1).ForeColor = Color.Red
-                If GetNew AndAlso os IsNot Nothing Then os.CloseAndDiscard()
+                If GetNew AndAlso PlotDoc IsNot Nothing Then PlotDoc.CloseAndDiscard()
             End Try
         Next
         ThrowAway.Visible = False

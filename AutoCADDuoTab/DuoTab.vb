@@ -199,26 +199,26 @@ Partial Public Class DuoTab
         ' again. Otherwise the whole DuoTab.dll key is deleted.
         If Com.Unistalled Then
             If Com.HoldInis Then
-                Dim lmm2 As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD DuoTab.dll", True)
-                lmm2.SetValue("LOADER", "", Microsoft.Win32.RegistryValueKind.String)
-                lmm2.Close()
+                Dim DuoTabKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD DuoTab.dll", True)
+                DuoTabKey.SetValue("LOADER", "", Microsoft.Win32.RegistryValueKind.String)
+                DuoTabKey.Close()
             Else
-                Dim lmm As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications", True)
-                lmm.DeleteSubKeyTree("AutoCAD DuoTab.dll")
-                lmm.Close()
+                Dim AppsKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications", True)
+                AppsKey.DeleteSubKeyTree("AutoCAD DuoTab.dll")
+                AppsKey.Close()
             End If
         Else
             ' This is a normal exit: every value under CrashDeal is cleared. A missing key or
             ' subkey simply ends the handler.
-            Dim lmm As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD Duotab.dll")
-            If lmm Is Nothing Then Exit Sub
-            Dim ss2 As Microsoft.Win32.RegistryKey = lmm.OpenSubKey("CrashDeal", True)
-            If ss2 Is Nothing Then Exit Sub
+            Dim DuoTabKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(HostApplicationServices.Current.UserRegistryProductRootKey + "\Applications\AutoCAD Duotab.dll")
+            If DuoTabKey Is Nothing Then Exit Sub
+            Dim CrashKey As Microsoft.Win32.RegistryKey = DuoTabKey.OpenSubKey("CrashDeal", True)
+            If CrashKey Is Nothing Then Exit Sub
             Try
-                Dim ss As String() = ss2.GetValueNames()
+                Dim CrashNames As String() = CrashKey.GetValueNames()
                 Dim n As Short
-                For n = 0 To ss.Length - 1
-                    ss2.DeleteValue(ss(n))
+                For n = 0 To CrashNames.Length - 1
+                    CrashKey.DeleteValue(CrashNames(n))
                 Next
             Catch ex As Exception
 
